@@ -1,0 +1,192 @@
+Partial Module attiva
+
+    Public Sub att_operaz_2(cifr As Object, posx As Object, posy As Object, quando_l As Object, comm As Object, quando_comm As Object, col As Object, rig As Object, l_v As Object)
+        Select Case variabili_public.sotto_es
+            Case 1
+                LastTimer = cifr
+                CurrentObject = 0
+                CurrentIndex = 0
+                CurrentPoint = 0
+                CurrentFlag = quando_l
+                CurrentHandle = quando_comm
+                CurrentSize = comm
+                LastState = variabili_public.op_t
+                LastColor = New Object(UBound(posx)) {}
+                Dim count As Integer
+                For variabili_public.SharedIndex = 0 To UBound(LastColor)
+                    ' Turns each column/row pair into a row-major cell number, with rows
+                    ' counted from 1. With col = 5, posy = 2 and posx = 3 the cell is 5 * 1 +
+                    ' 3 = 8.
+                    LastColor(variabili_public.SharedIndex) = col * (posy(variabili_public.SharedIndex) - 1) + posx(variabili_public.SharedIndex)
+                Next
+                count = 0
+                For variabili_public.SharedIndex = 1 To 10
+                    If variabili_public.StripLines(variabili_public.SharedIndex).tag = "attiva" Then count = count + 1
+                Next
+                CurrentOffset = count - UBound(CurrentFlag) - 1
+                My.Forms.MainForm.t.Top = 800 * variabili_public.rs
+                My.Forms.MainForm.t.Visible = True
+                My.Forms.MainForm.t.Enabled = True
+                ' Key presses count only when their source is t, so t must hold the focus.
+                My.Forms.MainForm.t.Focus()
+                My.Forms.MainForm.t.BringToFront()
+                My.Forms.MainForm.curs.Top = LastState(LastColor(0)).top
+                My.Forms.MainForm.curs.Left = LastState(LastColor(0)).Left
+                My.Forms.MainForm.curs.Visible = True
+                My.Forms.MainForm.inizio.Text = ""
+                variabili_public.sotto_es = 2
+            Case 2
+                Dim sourceName As Object = ExerciseGenerator.memorizza(, , , , , , , , , , , True)
+                Dim eventName As Object = ExerciseGenerator.memorizza(, , , , , , , , , , , , , True)
+                Dim keyCode As Object = ExerciseGenerator.memorizza(, , , , , , , , , , , , , , , , , True)
+                If sourceName = "t" And eventName = "keypress" Then
+                    ' Keys pressed after the last character are ignored.
+                    If CurrentObject <= UBound(LastTimer) Then
+                        ' A wrong key only reports the error. The position does not advance,
+                        ' so the pupil retries the same character.
+                        If ChrW(keyCode) <> LastTimer(CurrentObject) Then ExerciseGenerator.errore()
+                        If ChrW(keyCode) = LastTimer(CurrentObject) Then
+                            My.Forms.MainForm.curs.Visible = True
+                            If CurrentObject < UBound(LastTimer) Then
+                                ' The cursor is hidden while a comma is the next character,
+                                ' and the next correct key shows it again.
+                                If LastTimer(CurrentObject + 1) = "," Then My.Forms.MainForm.curs.Visible = False
+                            End If
+                            ' posx and posy must be at least as long as cifr, because each
+                            ' typed character is written into the cell at the same index.
+                            LastState(LastColor(CurrentObject)).text = LastState(LastColor(CurrentObject)).text + LastTimer(CurrentObject)
+                            CurrentObject = CurrentObject + 1
+                            If CurrentObject <= UBound(LastColor) Then
+                                My.Forms.MainForm.curs.Left = LastState(LastColor(CurrentObject)).Left
+                                My.Forms.MainForm.curs.Top = LastState(LastColor(CurrentObject)).top
+                            End If
+                            If CurrentIndex <= UBound(CurrentFlag) Then
+                                ' This is checked after the increment, so each entry of
+                                ' quando_l is a count of characters already typed. Entries
+                                ' must rise strictly: only the next entry is checked, so a
+                                ' repeated or smaller value never matches and holds back all
+                                ' later lines.
+                                If CurrentObject = CurrentFlag(CurrentIndex) Then
+                                    variabili_public.StripLines(CurrentOffset + CurrentIndex + 1).Visible = True
+                                    variabili_public.StripLines(CurrentOffset + CurrentIndex + 1).BringToFront()
+                                    CurrentIndex = CurrentIndex + 1
+                                End If
+                            End If
+                            If CurrentPoint <= UBound(CurrentHandle) Then
+                                ' Hints follow the same rule. quando_comm counts typed
+                                ' characters and must rise strictly, and comm needs an entry
+                                ' for each of its positions.
+                                If CurrentObject = CurrentHandle(CurrentPoint) Then
+                                    prep_cons.p_cons1(CurrentSize(CurrentPoint))
+                                    CurrentPoint = CurrentPoint + 1
+                                End If
+                            End If
+                        End If
+                        If CurrentObject > UBound(LastTimer) Then
+                            My.Forms.MainForm.curs.Visible = False
+                            ScreenPreparer.p_inizio(3, True)
+                        End If
+                    End If
+                End If
+            Case 3
+                Dim sourceName As Object = ExerciseGenerator.memorizza(, , , , , , , , , , , True)
+                If sourceName = "inizio" Then ExerciseGenerator.Finish()
+        End Select
+    End Sub
+
+    Public Sub att_spost_im_ins1_ok(quali As Object, totale_blocc_logici As Object)
+        Select Case variabili_public.sotto_es
+            Case 1
+                CurrentCount = quali
+                CurrentState = variabili_public.StripLines(1)
+                CurrentColumn = variabili_public.pt
+                My.Forms.MainForm.inizio.Text = ""
+                My.Forms.MainForm.inizio.Enabled = False
+                My.Forms.MainForm.OkButton.Visible = True
+                My.Forms.MainForm.OkButton.Enabled = True
+                My.Forms.MainForm.OkButton.Focus()
+                For variabili_public.SharedIndex = 0 To UBound(quali)
+                    ' Marks the images that belong in the set. The check on OK reads this tag.
+                    CurrentColumn(quali(variabili_public.SharedIndex)).tag = "dentro"
+                Next
+                variabili_public.sotto_es = 2
+            Case 2
+                Dim sourceName, eventName, imageIndex, pointX, pointY, foci, totalDistance, distance1, distance2 As Object
+                Dim insideCount As Integer
+                sourceName = ExerciseGenerator.memorizza(, , , , , , , , , , , True)
+                eventName = ExerciseGenerator.memorizza(, , , , , , , , , , , , , True)
+                imageIndex = ExerciseGenerator.memorizza(, , , , , , , , True)
+                pointX = ExerciseGenerator.memorizza(, , , , , , , , , True)
+                pointY = ExerciseGenerator.memorizza(, , , , , , , , , , True)
+                If sourceName = "im" Then
+                    If eventName = "mousedown" Then
+                        ' Keeps the distance between the pointer and the image corner, so the
+                        ' image does not jump to the pointer when the drag begins.
+                        PreviousObject = Control.MousePosition.X - CurrentColumn(imageIndex).Left
+                        PreviousIndex = Control.MousePosition.Y - CurrentColumn(imageIndex).top
+                        CurrentText = imageIndex
+                        CurrentColumn(CurrentText).BringToFront()
+                        variabili_public.sotto_es = 3
+                    End If
+                End If
+                If sourceName = "ok" Then
+                    insideCount = 0
+                    foci = ExerciseGenerator.calc_fuochi(CurrentState)
+                    ' Images are indexed from 1 to totale_blocc_logici, and only their centres
+                    ' are tested.
+                    For variabili_public.SharedIndex = 1 To totale_blocc_logici
+                        pointX = CurrentColumn(variabili_public.SharedIndex).Left + CurrentColumn(variabili_public.SharedIndex).Width / 2
+                        pointY = CurrentColumn(variabili_public.SharedIndex).Top + CurrentColumn(variabili_public.SharedIndex).Height / 2
+                        distance1 = Math.Sqrt((pointX - foci(0)) ^ 2 + (pointY - foci(1)) ^ 2)
+                        distance2 = Math.Sqrt((pointX - foci(2)) ^ 2 + (pointY - foci(3)) ^ 2)
+                        totalDistance = distance1 + distance2
+                        ' A centre lies inside the oval when its distances to the two foci add
+                        ' up to less than the major axis, taken here as the shape's Width.
+                        ' Example: with foci at (40,50) and (160,50) and a Width of 200, a
+                        ' centre at (100,50) gives 60 + 60 = 120, so it is inside.
+                        If totalDistance < CurrentState.Width Then
+                            If CurrentColumn(variabili_public.SharedIndex).tag = "dentro" Then insideCount = insideCount + 1
+                            If CurrentColumn(variabili_public.SharedIndex).tag <> "dentro" Then
+                                ' Any image that does not belong in the set but lies inside
+                                ' fails the answer at once, since -1 can never equal the
+                                ' expected count.
+                                insideCount = -1
+                                Exit For
+                            End If
+                        End If
+                    Next
+                    ' The answer passes only when every image listed in quali lies inside. A
+                    ' listed image left outside is not counted, so the total falls short.
+                    If Not insideCount = UBound(CurrentCount) + 1 Then ExerciseGenerator.errore()
+                    If insideCount = UBound(CurrentCount) + 1 Then
+                        ExerciseGenerator.esatto()
+                        ScreenPreparer.p_inizio(4, False)
+                    End If
+                End If
+            Case 3
+                Dim previousLeft, previousTop As Object
+                Dim sourceName As Object = ExerciseGenerator.memorizza(, , , , , , , , , , , True)
+                Dim eventName As Object = ExerciseGenerator.memorizza(, , , , , , , , , , , , , True)
+                Dim imageIndex As Object = ExerciseGenerator.memorizza(, , , , , , , , True)
+                Dim pointX As Object = ExerciseGenerator.memorizza(, , , , , , , , , True)
+                Dim pointY As Object = ExerciseGenerator.memorizza(, , , , , , , , , , True)
+                If sourceName = "im" Then
+                    If eventName = "mousemove" Then
+                        previousLeft = CurrentColumn(CurrentText).Left
+                        previousTop = CurrentColumn(CurrentText).Top
+                        ' Both the grab offset and this position are worked out from the
+                        ' screen pointer, so the image keeps the same offset from the pointer
+                        ' while it moves.
+                        CurrentColumn(CurrentText).location = New Point(Control.MousePosition.X - PreviousObject, Control.MousePosition.Y - PreviousIndex)
+                    End If
+                End If
+                If sourceName = "im" Then
+                    If eventName = "mouseup" Then variabili_public.sotto_es = 2
+                End If
+            Case 4
+                Dim sourceName As Object = ExerciseGenerator.memorizza(, , , , , , , , , , , True)
+                If sourceName = "inizio" Then ExerciseGenerator.Finish()
+        End Select
+    End Sub
+
+End Module

@@ -1,0 +1,270 @@
+Imports System.Math
+
+Partial Module attiva
+    Private TileLayout As Object
+    Private DraggedIndex As Object
+    Private TileControls As Object
+    Private OriginalLeft As Object
+    Private OriginalTop As Object
+    Private GrabOffsetX As Object
+    Private GrabOffsetY As Object
+    Private CachedObject As Object
+    Private CachedIndex As Object
+    Private CachedOffset As Object
+    Private CachedFlag As Object
+    Private CachedHandle As Object
+    Private CachedSize As Object
+    Private CachedPoint As Object
+    Private CachedCount As Object
+    Private CachedText As Object
+    Private CachedItem As Object
+    Private CachedRow As Object
+    Private CachedColumn As Object
+    Private CachedTimer As Object
+    Private CachedColor As Object
+    Private CachedState As Object
+    Private PendingObject As Object
+    Private PendingIndex As Object
+    Private PendingOffset As Object
+    Private PendingFlag As Object
+    Private PendingHandle As Object
+    Private PendingSize As Object
+    Private PendingPoint As Object
+    Private PendingCount As Object
+    Private PendingText As Object
+    Private PendingItem As Object
+    Private PendingRow As Object
+    Private PendingColumn As Object
+    Private PendingTimer As Object
+    Private PendingColor As Object
+    Private PendingState As Object
+    Private LastObject As Object
+    Private LastIndex As Object
+    Private LastOffset As Object
+    Private LastFlag As Object
+    Private LastHandle As Object
+    Private LastSize As Object
+    Private LastPoint As Object
+    Private LastCount As Object
+    Private LastText As Object
+    Private LastItem As Object
+    Private LastRow As Object
+    Private LastColumn As Object
+    Private LastTimer As Object
+    Private LastColor As Object
+    Private LastState As Object
+    Private CurrentObject As Object
+    Private CurrentIndex As Object
+    Private CurrentOffset As Object
+    Private CurrentFlag As Object
+    Private CurrentHandle As Object
+    Private CurrentSize As Object
+    Private CurrentPoint As Object
+    Private CurrentCount As Object
+    Private CurrentText As Object
+    Private CurrentItem As Object
+    Private CurrentRow As Object
+    Private CurrentColumn As Object
+    Private CurrentTimer As Object
+    Private CurrentColor As Object
+    Private CurrentState As Object
+    Private PreviousObject As Object
+    Private PreviousIndex As Object
+    Private PreviousOffset As Object
+    Private PreviousFlag As Object
+    Private PreviousHandle As Object
+    Private PreviousSize As Object
+    Private PreviousPoint As Object
+    Private PreviousCount As Object
+    Private PreviousText As Object
+    Private PreviousItem As Object
+    Private PreviousRow As Object
+    Private PreviousColumn As Object
+    Private PreviousTimer As Object
+    Private PreviousColor As Object
+    Private PreviousState As Object
+    Private SavedObject As Object
+    Private SavedIndex As Object
+    Private SavedOffset As Object
+    Private SavedFlag As Object
+    Private SavedHandle As Object
+    Private SavedSize As Object
+    Private SavedPoint As Object
+    Private SavedCount As Object
+    Private SavedText As Object
+    Private SavedItem As Object
+    Private SavedRow As Object
+    Private SavedColumn As Object
+    Private FirstGroup As Object
+    Private SavedColor As Object
+    Private DraggedIndex2 As Object
+    Private DraftObject As Object
+    Private DraftIndex As Object
+    Private Controls As Object
+    Private DraftFlag As Object
+    Private DraftHandle As Object
+    Private DraftSize As Object
+    Private DraftPoint As Object
+    Private DraftCount As Object
+    Private DraftText As Object
+    Private DraftItem As Object
+    Private DraftRow As Object
+    Private DraftColumn As Object
+    Private DraftTimer As Object
+    Private DraftColor As Object
+    Private DraftState As Object
+    Private TempObject As Object
+    Private TempIndex As Object
+    Private TempOffset As Object
+    Private TempFlag As Object
+    Private TempHandle As Object
+    Private TempSize As Object
+    Private TempPoint As Object
+    Private TempCount As Object
+    Private TempText As Object
+    Private TempItem As Object
+    Private TempRow As Object
+    Private TempColumn As Object
+
+    ''' <summary>
+    ''' Drives the exercise as a state machine on sotto_es: 1 sets up, 2 waits for a tile to be
+    ''' grabbed, 3 drags and drops it, 4 waits for the final click. With n = UBound(TileLayout)
+    ''' + 1, the draggable tiles are TileControls indices 2n+1 to 3n.
+    ''' </summary>
+    Public Sub HandleLevelTwoEvent(ByVal pos)
+        Select Case sotto_es
+            Case 1
+                ' Holds one entry per tile. Entry k-1 gives the target for tile 2n+k, and that
+                ' target's control sits at that value plus n.
+                TileLayout = pos
+                TileControls = Line2Cells
+                ' Blanks and disables the start control so it can't fire while tiles are being
+                ' placed.
+                MainForm.inizio.Text = ""
+                MainForm.inizio.Enabled = False
+                sotto_es = 2
+            Case 2
+                Dim nome As Object = memorizza(, , , , , , , , , , , True)
+                Dim evento As Object = memorizza(, , , , , , , , , , , , , True)
+                Dim indice As Object = memorizza(, , , , , , , , True)
+                Dim valore2 As Object = memorizza(, , , , , , , , , True)
+                Dim valore3 As Object = memorizza(, , , , , , , , , , True)
+                If nome = "l2" Then
+                    If evento = "mousedown" Then
+                        ' The two bounds keep only the tile range. For n = 4 that is indices 9
+                        ' to 12, so clicks on targets or other cells are ignored.
+                        If indice <= (UBound(TileLayout) + 1) * 3 Then
+                            If indice > (UBound(TileLayout) + 1) * 2 Then
+                                ' A tile tagged "si" is already placed and can't be grabbed
+                                ' again.
+                                If TileControls(indice).tag = "no" Then
+                                    ' The cursor-to-corner offset is kept so the tile doesn't
+                                    ' jump to the pointer while dragging.
+                                    GrabOffsetX = Control.MousePosition.X - TileControls(indice).Left
+                                    GrabOffsetY = Control.MousePosition.Y - TileControls(indice).top
+                                    DraggedIndex = indice
+                                    ' Saved so a wrong drop can send the tile back to where it
+                                    ' started.
+                                    OriginalLeft = TileControls(indice).Left
+                                    OriginalTop = TileControls(indice).Top
+                                    ' Keeps the dragged tile drawn above the cells it passes
+                                    ' over.
+                                    TileControls(DraggedIndex).BringToFront()
+                                    sotto_es = 3
+                                End If
+                            End If
+                        End If
+                    End If
+                End If
+            Case 3
+                Dim nome As Object = memorizza(, , , , , , , , , , , True)
+                Dim evento As Object = memorizza(, , , , , , , , , , , , , True)
+                Dim indice As Object = memorizza(, , , , , , , , True)
+                Dim valore2 As Object = memorizza(, , , , , , , , , True)
+                Dim valore3 As Object = memorizza(, , , , , , , , , , True)
+                If nome = "l2" Then
+                    If evento = "mousemove" Then
+                        If indice <= (UBound(TileLayout) + 1) * 3 Then
+                            If indice > (UBound(TileLayout) + 1) * 2 Then
+                                ' Moves the tile grabbed on mousedown, not the one under this
+                                ' event.
+                                TileControls(DraggedIndex).location = New System.Drawing.Point(Control.MousePosition.X - GrabOffsetX, Control.MousePosition.Y - GrabOffsetY)
+                            End If
+                        End If
+                    End If
+                End If
+                If nome = "l2" Then
+                    If evento = "mouseup" Then
+                        If indice <= (UBound(TileLayout) + 1) * 3 Then
+                            If indice > (UBound(TileLayout) + 1) * 2 Then
+                                Dim senzamemo As Object = False
+                                Dim senzamemo2 As Object = False
+                                Dim senzamemo3 As Object = False
+                                ' Snap tolerance is a third of the cell size on each axis. A
+                                ' 60×45 cell accepts a drop within 20 px horizontally and 15
+                                ' px vertically of the target.
+                                Dim dx As Object = Line2Cells(indice).Width / 3
+                                Dim dy As Object = Line2Cells(indice).Height / 3
+                                ' Turns the tile index into its 1-based position. For n = 4,
+                                ' index 10 gives 2, which reads TileLayout(1). If that holds
+                                ' 3, the target is control 7.
+                                Dim ponte As Object = indice - (UBound(TileLayout) + 1) * 2
+                                Dim pv1 As Object = TileLayout(ponte - 1)
+                                Dim pv2 As Object = pv1 + ((UBound(TileLayout) + 1) * 1)
+                                If Abs(TileControls(indice).Left - TileControls(pv2).Left) <= dx Then
+                                    senzamemo = True
+                                End If
+                                If Abs(TileControls(indice).Left - TileControls(pv2).Left) > dx Then
+                                    senzamemo = False
+                                End If
+                                If Abs(TileControls(indice).Top - TileControls(pv2).Top) <= dy Then
+                                    senzamemo2 = True
+                                End If
+                                If Abs(TileControls(indice).Top - TileControls(pv2).Top) > dy Then
+                                    senzamemo2 = False
+                                End If
+                                ' Both axes must be within tolerance. Being close on only one
+                                ' of them counts as a wrong drop.
+                                If senzamemo = True And senzamemo2 = True Then
+                                    senzamemo3 = True
+                                End If
+                                If senzamemo3 = False Then
+                                    TileControls(indice).location = New System.Drawing.Point(OriginalLeft, OriginalTop)
+                                    errore()
+                                End If
+                                If senzamemo3 = True Then
+                                    ' Snaps onto the target's exact corner, so small offsets
+                                    ' inside the tolerance don't remain visible.
+                                    TileControls(indice).location = New System.Drawing.Point(TileControls(pv2).Left, TileControls(pv2).Top)
+                                    ' Marks the tile as placed. This blocks any later grab and
+                                    ' counts it towards completion.
+                                    TileControls(indice).tag = "si"
+                                    esatto()
+                                End If
+                                Dim cont As Object = 0
+                                ' Counts placed tiles over the whole tile range after every
+                                ' drop, whether the drop was right or wrong.
+                                For SharedIndex = 1 To UBound(TileLayout) + 1
+                                    If TileControls((UBound(TileLayout) + 1) * 2 + SharedIndex).tag = "si" Then
+                                        cont = cont + 1
+                                    End If
+                                Next SharedIndex
+                                ' Returns to the waiting state until every one of the n tiles
+                                ' is placed.
+                                If cont <> UBound(TileLayout) + 1 Then sotto_es = 2
+                                ' Reached only once all n tiles are tagged "si".
+                                If cont = UBound(TileLayout) + 1 Then p_inizio(4, True)
+                            End If
+                        End If
+                    End If
+                End If
+            Case 4
+                Dim nome As Object = memorizza(, , , , , , , , , , , True)
+                ' In this state only the start control's event ends the exercise. Every other
+                ' event is ignored.
+                If nome = "inizio" Then
+                    fine()
+                End If
+        End Select
+    End Sub
+End Module

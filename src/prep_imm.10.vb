@@ -1,0 +1,137 @@
+Partial Module prep_imm
+    'visualizza e posiziona una griglia
+    Sub ArrangePictureBoxes2(ByVal x, y, imm, coeff, bordo, vis)
+        ' Counts how many of slots 1 to 90 are already visible, so the new group goes into the
+        ' slots that come right after them.
+        Dim cont = 0
+        Dim inf, sup, item
+        For item = 1 To 90
+            If PanelSlots(item).visible = True Then
+                cont = cont + 1
+            End If
+        Next
+        ' With LBound(x) = 0, 3 visible slots and four x values (UBound 3), inf = 4 and sup = 7,
+        ' so slots 4 to 7 are filled and slot item reads entry item - inf of each array.
+        inf = LBound(x) + 1 + cont
+        sup = inf + UBound(x)
+        'assegno le coordinate iniziali
+        For item = inf To sup
+            PanelSlots(item).Left = x(item - inf) * RecordSet
+        Next
+        ' Here and in the same tests below, an array with as many entries as x gives each slot its
+        ' own value, and any other length shares entry 0 with every slot.
+        If UBound(y) = UBound(x) Then
+            For item = inf To sup
+                PanelSlots(item).Top = y(item - inf) * RecordHeader
+            Next
+        Else
+            For item = inf To sup
+                PanelSlots(item).Top = y(0) * RecordHeader
+            Next
+        End If
+
+        If UBound(bordo) = UBound(x) Then
+            For item = inf To sup
+                PanelSlots(item).BorderStyle = bordo(item - inf)
+            Next
+        Else
+            For item = inf To sup
+                PanelSlots(item).BorderStyle = bordo(0)
+
+            Next
+        End If
+        For item = inf To sup
+            ' AutoSize makes each slot take the natural size of its image, so the image must be
+            ' set before the width and height are read below.
+            PanelSlots(item).SizeMode = PictureBoxSizeMode.AutoSize
+        Next
+        If UBound(imm) = UBound(x) Then
+            For item = inf To sup
+                PanelSlots(item).image = mag_imm_picturebox(imm(item - inf)).image
+            Next
+        Else
+            For item = inf To sup
+                PanelSlots(item).image = mag_imm_picturebox(imm(0)).image
+            Next
+        End If
+        ' These arrays hold the natural sizes and are indexed from 0, matching the offset item -
+        ' inf.
+        Dim originalwidth(UBound(x)), originalheigth(UBound(x))
+        For item = 0 To UBound(x)
+            originalwidth(item) = (PanelSlots(inf + item).Width)
+        Next
+        For item = 0 To UBound(x)
+            originalheigth(item) = (PanelSlots(inf + item).Height)
+        Next
+        ' A natural width of 40 with coeff 0.5 becomes 20, and is then multiplied by RecordSet
+        ' when it is applied.
+        If UBound(coeff) = UBound(x) Then
+            For item = 0 To UBound(x)
+                originalwidth(item) = originalwidth(item) * coeff(item)
+            Next
+        Else
+            For item = 0 To UBound(x)
+                originalwidth(item) = originalwidth(item) * coeff(0)
+            Next
+        End If
+
+        If UBound(coeff) = UBound(x) Then
+            For item = 0 To UBound(x)
+                originalheigth(item) = originalheigth(item) * coeff(item)
+            Next
+        Else
+            For item = 0 To UBound(x)
+                originalheigth(item) = originalheigth(item) * coeff(0)
+            Next
+        End If
+        For item = inf To sup
+            ' StretchImage makes the image fill the scaled size instead of resetting the slot to
+            ' the natural size.
+            PanelSlots(item).sizemode = PictureBoxSizeMode.StretchImage
+        Next
+        For item = inf To sup
+            PanelSlots(item).Width = originalwidth(item - inf) * RecordSet
+        Next
+        For item = inf To sup
+            PanelSlots(item).Height = originalheigth(item - inf) * RecordHeader
+        Next
+
+        'assegnazione delle immagini
+        If UBound(imm) = UBound(x) Then
+            For item = inf To sup
+                PanelSlots(item).image = mag_imm_picturebox(imm(item - inf)).image
+            Next
+        Else
+            For item = inf To sup
+                PanelSlots(item).image = mag_imm_picturebox(imm(0)).image
+            Next
+        End If
+
+        'posizionamento
+        For item = inf To sup
+            ' Moving Top up by the height makes y mark the bottom edge: a top of 300 with height
+            ' 50 becomes 250.
+            PanelSlots(item).Top = PanelSlots(item).Top - PanelSlots(item).Height
+        Next
+
+        ' Slots made visible here add to the count taken at the start of the next call.
+        If UBound(vis) = UBound(x) Then
+            For item = inf To sup
+                PanelSlots(item).Visible = vis(item - inf)
+            Next
+        Else
+            For item = inf To sup
+                PanelSlots(item).Visible = vis(0)
+            Next
+        End If
+        For item = inf To sup
+            PanelSlots(item).Enabled = True
+        Next
+        For item = inf To sup
+            PanelSlots(item).BringToFront()
+        Next
+        For item = inf To sup
+            PanelSlots(item).backcolor = Color.Transparent
+        Next
+    End Sub
+End Module
