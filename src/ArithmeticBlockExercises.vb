@@ -138,12 +138,12 @@ Module ArithmeticBlockExercises
 
                 ' Focus goes to the new text box so the pupil can type and press Enter straight
                 ' away.
-                t1_t(1).Focus()
+                TextSlotGroup1(1).Focus()
 
-                att_scrivi_etich_t_3(arisp, False, t1_t(1))
+                att_scrivi_etich_t_3(arisp, False, TextSlotGroup1(1))
 
             Case Is > 1
-                att_scrivi_etich_t_3(Nothing, False, t1_t(1))
+                att_scrivi_etich_t_3(Nothing, False, TextSlotGroup1(1))
         End Select
     End Sub
 
@@ -247,7 +247,7 @@ Module ArithmeticBlockExercises
                 Dim colsfo() = {Color.White}
                 tx = {""}
                 p_t1_10(ptx, hau, tx, lung, posy, colsfo, lcol, fonts)
-                t1_t(1).Focus()
+                TextSlotGroup1(1).Focus()
 
                 p_blocchi_mille_1(arisp)
                 Dim plus, rif2 As Object
@@ -310,7 +310,7 @@ Module ArithmeticBlockExercises
                 Dim colsfo() = {Color.White}
                 tx = {""}
                 p_t1_10(ptx, hau, tx, lung, posy, colsfo, lcol, fonts)
-                t1_t(1).Focus()
+                TextSlotGroup1(1).Focus()
 
                 p_blocchi_mille_1(arisp)
                 Dim plus, rif2 As Object
@@ -373,7 +373,7 @@ Module ArithmeticBlockExercises
                 Dim colsfo() = {Color.White}
                 tx = {""}
                 p_t1_10(ptx, hau, tx, lung, posy, colsfo, lcol, fonts)
-                t1_t(1).Focus()
+                TextSlotGroup1(1).Focus()
 
                 p_blocchi_mille_1(arisp)
                 Dim plus, rif2 As Object

@@ -117,11 +117,11 @@ Module ExerciseController
                             ' scarica_es between steps.
                             If ActivityStep = 1 Then p_abaco(540, 350, 10, 450, 4, 0, num)
                             If ActivityStep > 1 Then abaco_rappr_num(pt, 4, 0, num)
-                            lt(5).Visible = False
+                            LabelSlots(5).Visible = False
                             ' Empties the entry box and restores its white background so the
                             ' previous step's answer and colour do not carry over.
-                            t1_t(1).text = ""
-                            t1_t(1).backcolor = Color.White
+                            TextSlotGroup1(1).text = ""
+                            TextSlotGroup1(1).backcolor = Color.White
                             Dim b_col_t(0) As System.Drawing.Color
                             b_col_t(0) = Color.Black
                             Dim t_t(0) As System.Drawing.Font
@@ -140,13 +140,13 @@ Module ExerciseController
                             posx_t(0) = 550
                             p_t1_10(width_t, height_t, testo_t, posy_t, posx_t, b_col_tt, b_col_t, t_t)
                             ' Focus goes to the box so typing can start without a click.
-                            t1_t(1).Focus()
+                            TextSlotGroup1(1).Focus()
                             ' The number shown on the abacus is also the expected answer.
-                            att_scrivi_etich_t_3(num, False, t1_t(1))
+                            att_scrivi_etich_t_3(num, False, TextSlotGroup1(1))
                         End If
                     Case Is > 1
                         Dim esito As Object
-                        att_scrivi_etich_t_3(esito, False, t1_t(1))
+                        att_scrivi_etich_t_3(esito, False, TextSlotGroup1(1))
                 End Select
         End Select
 
@@ -171,12 +171,12 @@ Module ExerciseController
                             Dim num As Object = Choose(ActivityStep, 27, 20, 200, 210, 2000, 2100, 2010, 2001)
                             If ActivityStep = 1 Then p_abaco(540, 350, 10, 450, 4, 0, num)
                             If ActivityStep > 1 Then abaco_rappr_num(pt, 4, 0, num)
-                            lt(5).Visible = False
+                            LabelSlots(5).Visible = False
                             ' Hides all 80 ct buttons left from the previous step before p_c lays
                             ' out the three new choices, since this exercise does not clear the
                             ' screen between steps.
                             For SharedIndex = 1 To 80
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             ' Entry k spells the k-th value of num: 27 is "ventisette" and 2001 is
                             ' "duemilauno". n2 and n3 are the wrong readings.
@@ -246,7 +246,7 @@ Module ExerciseController
                             ' Assigns the module-level num, not a local; both the label and the
                             ' check read it.
                             num = Choose(ActivityStep, 46, 40, 400, 310, 3000, 1200, 3030, 3003)
-                            lt(6).visible = False
+                            LabelSlots(6).visible = False
 
                             Dim opz1_l(0) As Integer
                             opz1_l(0) = 2
@@ -273,7 +273,7 @@ Module ExerciseController
 
                             ' Runs after the label layout so lt(5) stays in front of the new
                             ' label.
-                            lt(5).BringToFront()
+                            LabelSlots(5).BringToFront()
 
                             ' The same num is the target, so the label and the check always agree.
                             att_abaco_mod_ok(num, 4, 0)

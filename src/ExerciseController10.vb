@@ -119,16 +119,16 @@ Module ExerciseController10
                     ' in from the left, and an odd count hides them.
                     If Cont1 Mod 2 = 0 Then
                         MainForm.rtb.Visible = True
-                        lt(3).visible = True
-                        lt(3).text = "Press the 'Explanations' button again to hide the text."
-                        lt(3).Left = -200
+                        LabelSlots(3).visible = True
+                        LabelSlots(3).text = "Press the 'Explanations' button again to hide the text."
+                        LabelSlots(3).Left = -200
                         MainForm.timer.Enabled = True
                         MainForm.timer.Interval = 100
                     Else
                         MainForm.rtb.Visible = False
-                        lt(3).visible = True
-                        lt(3).text = "Press the 'Explanations' button to learn how the program works"
-                        lt(3).ForeColor = Color.Black
+                        LabelSlots(3).visible = True
+                        LabelSlots(3).text = "Press the 'Explanations' button to learn how the program works"
+                        LabelSlots(3).ForeColor = Color.Black
 
                     End If
                     Cont1 = Cont1 + 1
@@ -154,23 +154,23 @@ Module ExerciseController10
         ' again.
         If (n = "c" And t = "mousedown") AndAlso q = 2 Then
             w = memorizza(, , , , , , , , True)
-            lt(4).Visible = True
-            lt(4).text = contenuto(w)
+            LabelSlots(4).Visible = True
+            LabelSlots(4).text = contenuto(w)
         End If
 
         If (n = "c" And t = "mouseup") AndAlso q = 2 Then
             w = memorizza(, , , , , , , , True)
-            lt(4).Visible = False
-            lt(4).text = contenuto(w)
+            LabelSlots(4).Visible = False
+            LabelSlots(4).text = contenuto(w)
         End If
 
         If n = "timer" Then
             ' Each tick moves the label by 1/50 of its width, and the check below snaps it back to
             ' 43 * rs if it overshoots.
-            lt(3).Left = lt(3).Left + (lt(3).Width / 50)
-            If lt(3).Left >= 43 * rs Then
+            LabelSlots(3).Left = LabelSlots(3).Left + (LabelSlots(3).Width / 50)
+            If LabelSlots(3).Left >= 43 * rs Then
                 MainForm.timer.Enabled = False
-                lt(3).Left = 43 * rs
+                LabelSlots(3).Left = 43 * rs
             End If
         End If
 
@@ -270,7 +270,7 @@ Module ExerciseController10
         Dim coll As Object = New Color() {Color.Transparent}
         Dim colp As Object = New Color() {Color.Red, Color.Black, Color.Black, Color.Black}
         p_l_trasp(dimy, dimx, scr, coordx, coordy, font1, alig, angl, coll, colp)
-        lt(4).Visible = True
+        LabelSlots(4).Visible = True
 
         MainForm.rtb.Width = 700 * rs
         MainForm.rtb.Height = 430 * FontScale

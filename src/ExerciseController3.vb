@@ -64,7 +64,7 @@ Module ExerciseController3
                             ' Hides ct(1) to ct(4) before the next four-option set is laid out.
                             ' Step 2 comes right after the table and has no such loop. SharedIndex
                             ' is left at 5 once the loop ends.
-                            For SharedIndex = 1 To 4 : ct(SharedIndex).visible = False : Next
+                            For SharedIndex = 1 To 4 : Cells(SharedIndex).visible = False : Next
                             Dim t1, t2 As Object
                             t1 = "RIFLETTO: quale operazione si fa per eseguire un'equivalenza tra ETTOMETRI e METRI?" : t2 = ""
                             p_cons8(t1, 110, 14, 10, 3, True, t2, 3)
@@ -83,7 +83,7 @@ Module ExerciseController3
                 Select Case sotto_es
                     Case 1
                         If memorizza(, , , , , , , , , , , True) = "inizio" Then
-                            For SharedIndex = 1 To 4 : ct(SharedIndex).visible = False : Next
+                            For SharedIndex = 1 To 4 : Cells(SharedIndex).visible = False : Next
                             Dim t1, t2 As Object
                             t1 = "RIFLETTO: quale operazione si fa per eseguire un'equivalenza tra CHILOMETRI e METRI?" : t2 = ""
                             p_cons8(t1, 110, 14, 10, 3, True, t2, 3)
@@ -156,7 +156,7 @@ Module ExerciseController3
                 Select Case sotto_es
                     Case 1
                         If memorizza(, , , , , , , , , , , True) = "inizio" Then
-                            For SharedIndex = 1 To 4 : ct(SharedIndex).visible = False : Next
+                            For SharedIndex = 1 To 4 : Cells(SharedIndex).visible = False : Next
                             Dim t1, t2 As Object
                             t1 = "RIFLETTO: quale operazione si fa per eseguire un'equivalenza tra CHILOMETRI e ETTOMETRI?" : t2 = ""
                             p_cons8(t1, 110, 14, 10, 3, True, t2, 3)
@@ -175,7 +175,7 @@ Module ExerciseController3
                 Select Case sotto_es
                     Case 1
                         If memorizza(, , , , , , , , , , , True) = "inizio" Then
-                            For SharedIndex = 1 To 4 : ct(SharedIndex).visible = False : Next
+                            For SharedIndex = 1 To 4 : Cells(SharedIndex).visible = False : Next
                             Dim t1, t2 As Object
                             t1 = "RIFLETTO: quale operazione si fa per eseguire un'equivalenza tra CHILOMETRI e DECAMETRI?" : t2 = ""
                             p_cons8(t1, 110, 14, 10, 3, True, t2, 3)
@@ -249,7 +249,7 @@ Module ExerciseController3
                 Select Case sotto_es
                     Case 1
                         If memorizza(, , , , , , , , , , , True) = "inizio" Then
-                            For SharedIndex = 1 To 4 : ct(SharedIndex).visible = False : Next
+                            For SharedIndex = 1 To 4 : Cells(SharedIndex).visible = False : Next
                             Dim t1, t2 As Object
                             t1 = "RIFLETTO: quale operazione si fa per eseguire un'equivalenza tra METRI e ETTOMETRI?" : t2 = ""
                             p_cons8(t1, 110, 14, 10, 3, True, t2, 3)
@@ -268,7 +268,7 @@ Module ExerciseController3
                 Select Case sotto_es
                     Case 1
                         If memorizza(, , , , , , , , , , , True) = "inizio" Then
-                            For SharedIndex = 1 To 4 : ct(SharedIndex).visible = False : Next
+                            For SharedIndex = 1 To 4 : Cells(SharedIndex).visible = False : Next
                             Dim t1, t2 As Object
                             t1 = "RIFLETTO: quale operazione si fa per eseguire un'equivalenza tra METRI e CHILOMETRI?" : t2 = ""
                             p_cons8(t1, 110, 14, 10, 3, True, t2, 3)
@@ -340,7 +340,7 @@ Module ExerciseController3
                 Select Case sotto_es
                     Case 1
                         If memorizza(, , , , , , , , , , , True) = "inizio" Then
-                            For SharedIndex = 1 To 4 : ct(SharedIndex).visible = False : Next
+                            For SharedIndex = 1 To 4 : Cells(SharedIndex).visible = False : Next
                             Dim t1, t2 As Object
                             t1 = "RIFLETTO: quale operazione si fa per eseguire un'equivalenza tra DECAMETRI e CHILOMETRI?" : t2 = ""
                             p_cons8(t1, 110, 14, 10, 3, True, t2, 3)
@@ -359,7 +359,7 @@ Module ExerciseController3
                 Select Case sotto_es
                     Case 1
                         If memorizza(, , , , , , , , , , , True) = "inizio" Then
-                            For SharedIndex = 1 To 4 : ct(SharedIndex).visible = False : Next
+                            For SharedIndex = 1 To 4 : Cells(SharedIndex).visible = False : Next
                             Dim t1, t2 As Object
                             t1 = "RIFLETTO: quale operazione si fa per eseguire un'equivalenza tra ETTOMETRI e CHILOMETRI?" : t2 = ""
                             p_cons8(t1, 110, 14, 10, 3, True, t2, 3)

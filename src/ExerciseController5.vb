@@ -184,7 +184,7 @@ Module ExerciseController5
                         abaco_rappr_num(pt, 4, 2, n8)
                     End If
 
-                    lt(7).Visible = False
+                    LabelSlots(7).Visible = False
                     t8_t(1).visible = False
 
                     Dim n_font = New Integer() {100}
@@ -242,10 +242,10 @@ Module ExerciseController5
                         abaco_rappr_num(pt, 4, 2, num8)
                     End If
 
-                    lt(7).Visible = False
+                    LabelSlots(7).Visible = False
                     'ultimo l. per scrivere l'ultimo num
                     For SharedIndex = 1 To 3
-                        ct(SharedIndex).visible = False
+                        Cells(SharedIndex).visible = False
                     Next
 
                     Dim risp1
@@ -343,8 +343,8 @@ Module ExerciseController5
                     ' Label text uses a decimal comma. num1r below holds the same values as
                     ' numbers.
                     Dim num1 As Object = Choose(ActivityStep, "10,6", "100,9", "12,4", "13", "1,2", "3,04", "3,24", "1,98")
-                    lt(8).visible = False
-                    lt(7).forecolor = Color.Yellow
+                    LabelSlots(8).visible = False
+                    LabelSlots(7).forecolor = Color.Yellow
                     Dim n_font = New Integer() {2}
                     Dim n_colore = New Integer() {1}
                     Dim c_font As Color() = New Color() {Color.Black}

@@ -181,7 +181,7 @@ Module ExerciseController8
                                 ' Writes the finished first operation into t2_t(1), the slot
                                 ' number passed as 1 in step 3. Steps 7 and 9 fill t2_t(2) and
                                 ' t2_t(3) the same way.
-                                t2_t(1).Text = "1600 x 7 = 11200"
+                                TextSlotGroup2(1).Text = "1600 x 7 = 11200"
                                 Dim ss$ = "Scrivi nel secondo cartellino bianco la seconda operazione senza il risultato e poi premi 'Invio'."
                                 prep_cons.p_cons3(ss, "", 3)
                                 Dim test$() = {"1200x12", "1200x12=", "12x1200", "12x1200="}
@@ -254,7 +254,7 @@ Module ExerciseController8
                                     StripLines(SharedIndex).visible = False
                                 Next
                                 MainForm.curs.Visible = False
-                                t2_t(2).Text = "1200 x 12 = 14400"
+                                TextSlotGroup2(2).Text = "1200 x 12 = 14400"
                                 Dim ss$ = "Scrivi nel terzo cartellino bianco la terza operazione senza il risultato e poi premi 'Invio'."
                                 prep_cons.p_cons3(ss, "", 3)
                                 ' Adds the two costs worked in steps 4 and 6; both orders are
@@ -323,7 +323,7 @@ Module ExerciseController8
                                     StripLines(SharedIndex).visible = False
                                 Next
                                 MainForm.curs.Visible = False
-                                t2_t(3).Text = "11200 + 14400 = 25600"
+                                TextSlotGroup2(3).Text = "11200 + 14400 = 25600"
                                 Dim ss$ = "Completa il cartellino con la risposta."
                                 prep_cons.p_cons3(ss, spieg_scrivi_etich_mezzo_t, 1)
                                 Dim st, st1
@@ -505,7 +505,7 @@ Module ExerciseController8
                                     StripLines(SharedIndex).visible = False
                                 Next
                                 MainForm.curs.Visible = False
-                                t2_t(1).Text = "180 x 25 = 4500"
+                                TextSlotGroup2(1).Text = "180 x 25 = 4500"
                                 Dim ss$ = "Scrivi nel secondo cartellino bianco la seconda operazione senza il risultato e poi premi 'Invio'."
                                 prep_cons.p_cons3(ss, "", 3)
                                 Dim test$() = {"850x4", "850x4=", "4x850", "4x850="}
@@ -572,7 +572,7 @@ Module ExerciseController8
                                     StripLines(SharedIndex).visible = False
                                 Next
                                 MainForm.curs.Visible = False
-                                t2_t(2).Text = "850 x 4 = 3400"
+                                TextSlotGroup2(2).Text = "850 x 4 = 3400"
                                 Dim ss$ = "Scrivi nel terzo cartellino bianco la terza operazione senza il risultato e poi premi 'Invio'."
                                 prep_cons.p_cons3(ss, "", 3)
                                 ' Subtraction is not commutative, so only 4500-3400 is accepted,
@@ -640,7 +640,7 @@ Module ExerciseController8
                                     StripLines(SharedIndex).visible = False
                                 Next
                                 MainForm.curs.Visible = False
-                                t2_t(3).Text = "4500 - 3400 = 1100"
+                                TextSlotGroup2(3).Text = "4500 - 3400 = 1100"
                                 Dim ss$ = "Completa il cartellino con la risposta."
                                 prep_cons.p_cons3(ss, spieg_scrivi_etich_mezzo_t, 1)
                                 Dim st, st1

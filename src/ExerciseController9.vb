@@ -300,7 +300,7 @@ Module ExerciseController9
                         If risp = "inizio" Then
                             ' Step 3 hides indices 1 to 6, and steps 4 to 7 hide 1 to 5.
                             For SharedIndex = 1 To 6
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             Dim n = "Se giro una carta quante probabilità ci sono che sia un asso di cuori?"
                             Dim message As Object = ""
@@ -330,7 +330,7 @@ Module ExerciseController9
                         Dim risp As Object = ExerciseEngine.memorizza(,,,,,,,,,,, True)
                         If risp = "inizio" Then
                             For SharedIndex = 1 To 5
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             Dim n = "Se giro una carta quante probabilità ci sono che sia un asso di picche?"
                             Dim message As Object = ""
@@ -356,7 +356,7 @@ Module ExerciseController9
                         Dim risp As Object = ExerciseEngine.memorizza(,,,,,,,,,,, True)
                         If risp = "inizio" Then
                             For SharedIndex = 1 To 5
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             Dim n = "Se giro una carta quante probabilità ci sono che sia un asso di fiori?"
                             Dim message As Object = ""
@@ -382,7 +382,7 @@ Module ExerciseController9
                         Dim risp As Object = ExerciseEngine.memorizza(,,,,,,,,,,, True)
                         If risp = "inizio" Then
                             For SharedIndex = 1 To 5
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             Dim n = "Se giro una carta quante probabilità ci sono che sia un asso qualsiasi?"
                             Dim message As Object = ""
@@ -408,7 +408,7 @@ Module ExerciseController9
                         Dim risp As Object = ExerciseEngine.memorizza(,,,,,,,,,,, True)
                         If risp = "inizio" Then
                             For SharedIndex = 1 To 5
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             Dim n = "Se giro una carta quante probabilità ci sono che sia il due di cuori?"
                             Dim message As Object = ""
@@ -504,7 +504,7 @@ Module ExerciseController9
                         Dim risp As Object = ExerciseEngine.memorizza(,,,,,,,,,,, True)
                         If risp = "inizio" Then
                             For SharedIndex = 1 To 6
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             Dim n = "Se giro una carta quante probabilità ci sono che sia un asso di cuori?"
                             Dim message As Object = ""
@@ -533,7 +533,7 @@ Module ExerciseController9
                         Dim risp As Object = ExerciseEngine.memorizza(,,,,,,,,,,, True)
                         If risp = "inizio" Then
                             For SharedIndex = 1 To 5
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             Dim n = "Se giro una carta quante probabilità ci sono che sia un asso di picche?"
                             Dim message As Object = ""
@@ -559,7 +559,7 @@ Module ExerciseController9
                         Dim risp As Object = ExerciseEngine.memorizza(,,,,,,,,,,, True)
                         If risp = "inizio" Then
                             For SharedIndex = 1 To 5
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             Dim n = "Se giro una carta quante probabilità ci sono che sia un asso di fiori?"
                             Dim message As Object = ""
@@ -585,7 +585,7 @@ Module ExerciseController9
                         Dim risp As Object = ExerciseEngine.memorizza(,,,,,,,,,,, True)
                         If risp = "inizio" Then
                             For SharedIndex = 1 To 5
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             Dim n = "Se giro una carta quante probabilità ci sono che sia un asso qualsiasi?"
                             Dim message As Object = ""
@@ -611,7 +611,7 @@ Module ExerciseController9
                         Dim risp As Object = ExerciseEngine.memorizza(,,,,,,,,,,, True)
                         If risp = "inizio" Then
                             For SharedIndex = 1 To 5
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             Dim n = "Se giro una carta quante probabilità ci sono che sia il due di cuori?"
                             Dim message As Object = ""
@@ -700,7 +700,7 @@ Module ExerciseController9
                         Dim risp As Object = ExerciseEngine.memorizza(,,,,,,,,,,, True)
                         If risp = "inizio" Then
                             For SharedIndex = 1 To 6
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             Dim n = "Se giro una carta quante probabilità ci sono che sia un asso di cuori?"
                             Dim message As Object = ""
@@ -732,7 +732,7 @@ Module ExerciseController9
                         Dim risp As Object = ExerciseEngine.memorizza(,,,,,,,,,,, True)
                         If risp = "inizio" Then
                             For SharedIndex = 1 To 5
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             Dim n = "Se giro una carta quante probabilità ci sono che sia un asso di picche?"
                             Dim message As Object = ""
@@ -757,7 +757,7 @@ Module ExerciseController9
                         Dim risp As Object = ExerciseEngine.memorizza(,,,,,,,,,,, True)
                         If risp = "inizio" Then
                             For SharedIndex = 1 To 5
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             Dim n = "Se giro una carta quante probabilità ci sono che sia un asso di fiori?"
                             Dim message As Object = ""
@@ -782,7 +782,7 @@ Module ExerciseController9
                         Dim risp As Object = ExerciseEngine.memorizza(,,,,,,,,,,, True)
                         If risp = "inizio" Then
                             For SharedIndex = 1 To 5
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             Dim n = "Se giro una carta quante probabilità ci sono che sia un asso quadri?"
                             Dim message As Object = ""
@@ -807,7 +807,7 @@ Module ExerciseController9
                         Dim risp As Object = ExerciseEngine.memorizza(,,,,,,,,,,, True)
                         If risp = "inizio" Then
                             For SharedIndex = 1 To 5
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             Dim n = "Se giro una carta quante probabilità ci sono che sia un asso qualsiasi?"
                             Dim message As Object = ""

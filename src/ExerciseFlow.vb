@@ -144,7 +144,7 @@ Module ExerciseFlow
         Dim ffc() = New Color() {Color.Transparent}
         txt = New String() {"Esercitazione N° " & salva_int}
         ApplyLabelLayout(ta, al, txt, le, hei, ffc, font, inft, imm, col1)
-        lt(2).BringToFront()
+        LabelSlots(2).BringToFront()
     End Sub
     Public Sub ritorno_int()
         ritorno()

@@ -15,8 +15,8 @@ Module ExerciseFlow5
         eserc(1) = 1 : eserc(2) = 1 : eserc(3) = 8 : eserc(4) = 8 : eserc(5) = 8
         eserc(6) = 1 : eserc(7) = 1 : eserc(8) = 0 : eserc(9) = 0 : eserc(10) = 4
         eserc(11) = 0 : eserc(12) = 0 ': ripetizioni
-        ult_eserc = 1 : esercx = 1 : NEntered = 1 : sotto_es = 1 : sotto_sotto_es = 1
-        numi = 0 ' marchio che l'esercizio non c'e' nella precedente sequenza
+        ult_eserc = 1 : esercx = 1 : ActivityStep = 1 : sotto_es = 1 : sotto_sotto_es = 1
+        AttemptCount = 0 ' marchio che l'esercizio non c'e' nella precedente sequenza
         prep_intervento()
     End Sub
 
@@ -67,7 +67,7 @@ Module ExerciseFlow5
         If leggitb = "c" And er = 1 Then
             n_intervento = -1 : ExerciseEngine.scarica_tutto() : entrata.comincia()
         End If
-        Select Case NEntered
+        Select Case ActivityStep
             Case 1  'pagine di presentazione delle domande
                 Select Case sotto_es
                     Case 1
@@ -132,34 +132,34 @@ Module ExerciseFlow5
         stili2 = {2} : dimi2 = {1} : bencoli = {Color.Black}
         ' Heights and tops are scaled by RecordHeader, and widths and lefts by RecordSet,
         ' throughout the layout.
-        benfo = {New Font("arial", 18 * RecordHeader, FontStyle.Bold)}
+        benfo = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
         xx2 = {70} : yy2 = {40}
         xb = calc_posx(78 - 35, 41 + 30, 6, 10) ' 43, 71, 6, 10
         yb = calc_posy(237 + 33, 8 + 33, 6, 10) '270, 41, 6, 10
         bencol = {Color.White} : bentst = {""}
         ApplyLabelLayout(yy2, xx2, bentst, xb, yb, bencol, benfo, stili2, dimi2, bencoli)
-        benfo = {New Font("arial", 10 * RecordHeader, FontStyle.Bold)}
+        benfo = {New Font("arial", 10 * FontScale, FontStyle.Bold)}
         xx2 = {99} : yy2 = {28} : xb = {700} : yb = {571}
         ' This single button is labelled "Ritorno" and placed at 700, 571.
         bencol = {Color.DarkGray} : bentst = {"Ritorno"}
         ApplyControlLayout(yy2, xx2, bentst, xb, yb, bencol, benfo)
         xx2 = {750} : yy2 = {70} : bentst = {""} : xb = {25} : yb = {520}
-        benfo = {New Font("arial", 12 * RecordHeader, FontStyle.Bold)}
+        benfo = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
         stili2 = {1}
         dimi2 = {0}  ' vuoto
         bencol = {Color.Transparent} : bencoli = {Color.White}
         p_l_trasp(yy2, xx2, bentst, xb, yb, benfo, stili2, dimi2, bencol, bencoli)
-        MainForm.porta_cons.Height = 220 * RecordHeader : MainForm.porta_cons.Width = 780 * RecordSet
-        MainForm.porta_cons.Top = 20 * RecordHeader : MainForm.porta_cons.Left = 5 * RecordSet
-        MainForm.porta_cons.Font = New Font("arial", 12 * RecordHeader)
+        MainForm.porta_cons.Height = 220 * FontScale : MainForm.porta_cons.Width = 780 * rs
+        MainForm.porta_cons.Top = 20 * FontScale : MainForm.porta_cons.Left = 5 * rs
+        MainForm.porta_cons.Font = New Font("arial", 12 * FontScale)
         MainForm.porta_cons.AutoSize = False : MainForm.porta_cons.BorderStyle = 0
         MainForm.porta_cons.BackColor = Color.Transparent : MainForm.porta_cons.ForeColor = Color.Black
         MainForm.porta_cons.Visible = True : MainForm.porta_cons.Enabled = True
         ' porta_cons becomes a borderless, transparent 780 by 220 text area near the top that
         ' shows spieg_ri_vis2.
         MainForm.porta_cons.Text = spieg_ri_vis2
-        MainForm.sfondo.Height = 608 * RecordHeader : MainForm.sfondo.Width = 808 * RecordSet
-        MainForm.sfondo.Left = -4 * RecordSet : MainForm.sfondo.Top = -6 * RecordHeader
+        MainForm.sfondo.Height = 608 * FontScale : MainForm.sfondo.Width = 808 * rs
+        MainForm.sfondo.Left = -4 * rs : MainForm.sfondo.Top = -6 * FontScale
         MainForm.sfondo.Image = MagnifierForm1.PictureBox3.Image
         MainForm.sfondo.SizeMode = 0 ' 1 =>strecth; 2=>autosize; 3=>center
         ' The background picture is assigned but kept hidden and disabled.

@@ -701,7 +701,7 @@ Module ExerciseHandler
                                 ' previous choice step. SharedIndex is a shared field, so after
                                 ' the loop it holds 5 for any code that reads it next.
                                 For variabili_public.SharedIndex = 1 To 4
-                                    variabili_public.ct(variabili_public.SharedIndex).visible = False
+                                    variabili_public.Cells(variabili_public.SharedIndex).visible = False
                                 Next
 
                                 Dim t_sopra_riq As Object = "RIFLETTO: quale operazione si fa per eseguire un'equivalenza tra METRI e CENTIMETRI?"
@@ -737,7 +737,7 @@ Module ExerciseHandler
                                 ' Same four-step loop as sub-step 3, so SharedIndex ends at 5 here
                                 ' too.
                                 For variabili_public.SharedIndex = 1 To 4
-                                    variabili_public.ct(variabili_public.SharedIndex).visible = False
+                                    variabili_public.Cells(variabili_public.SharedIndex).visible = False
                                 Next
 
                                 Dim t_sopra_riq As Object = "RIFLETTO: quale operazione si fa per eseguire un'equivalenza tra METRI e MILLIMETRI?"
@@ -884,7 +884,7 @@ Module ExerciseHandler
                                 ' Same four-step loop as in esercizio10, so SharedIndex is left at
                                 ' 5.
                                 For variabili_public.SharedIndex = 1 To 4
-                                    variabili_public.ct(variabili_public.SharedIndex).visible = False
+                                    variabili_public.Cells(variabili_public.SharedIndex).visible = False
                                 Next
 
                                 Dim t_sopra_riq As Object = "RIFLETTO: quale operazione si fa per eseguire un'equivalenza tra CENTIMETRI e MILLIMETRI?"
@@ -918,7 +918,7 @@ Module ExerciseHandler
 
                             If ExerciseEngine.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
                                 For variabili_public.SharedIndex = 1 To 4
-                                    variabili_public.ct(variabili_public.SharedIndex).visible = False
+                                    variabili_public.Cells(variabili_public.SharedIndex).visible = False
                                 Next
 
                                 Dim t_sopra_riq As Object = "RIFLETTO: quale operazione si fa per eseguire un'equivalenza tra DECIMETRI e MILLIMETRI?"

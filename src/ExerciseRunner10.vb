@@ -152,7 +152,7 @@ Module ExerciseRunner10
                     ' 6 parts, hence "4 sesti". Keep in step with parti and fraz.
                     Dim mancanti = {"3 quarti", "2 quinti", "4 sesti", "1 terzo", "4 quarti"}
                     Dim ord = {2, 3, 4, 5, 6}
-                    Dim tab = Table5Cells
+                    Dim tab = TextSlotGroup5
                     Dim sug = {"", "", "", "", ""}
                     Dim cor = {0, 0, 0, 0, 0}
                     att_scrivi_tab_mezzo_t_6(mancanti, ord, tab, sug, cor, True)
@@ -205,7 +205,7 @@ Module ExerciseRunner10
                     ' fraz for strips 2 to 6.
                     Dim mancanti = {"7 ottavi", "4 decimi", "4 settimi", "6 decimi", "3 quarti"}
                     Dim ord = {2, 3, 4, 5, 6}
-                    Dim tab = Table5Cells
+                    Dim tab = TextSlotGroup5
                     Dim sug = {"", "", "", "", ""}
                     Dim cor = {0, 0, 0, 0, 0}
                     att_scrivi_tab_mezzo_t_6(mancanti, ord, tab, sug, cor, True)

@@ -98,7 +98,7 @@ Module ExerciseRunner15
                             ' BringToFront puts the three choice controls at the top of the
                             ' z-order, above the sheet and circle drawn earlier.
                             For SharedIndex = 1 To 3
-                                ct(SharedIndex).BringToFront()
+                                Cells(SharedIndex).BringToFront()
                             Next
 
                             ' The correct option's position must track the order of st_e

@@ -498,7 +498,7 @@ Module ExerciseRunner17
                             p_cons8(testo_7, 100, 16, 12, 6, True, tab_t_3, 1)
 
                             For SharedIndex = 1 To 4
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next SharedIndex
 
                             Dim v_b As Integer() = {100}
@@ -528,7 +528,7 @@ Module ExerciseRunner17
                             p_cons8(testo_7, 100, 16, 12, 6, True, tab_t_3, 1)
 
                             For SharedIndex = 1 To 4
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next SharedIndex
 
                             Dim v_b As Integer() = {100}
@@ -558,7 +558,7 @@ Module ExerciseRunner17
                             p_cons8(testo_7, 100, 16, 12, 6, True, tab_t_3, 1)
 
                             For SharedIndex = 1 To 4
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next SharedIndex
 
                             Dim t1 As String = "Il numero 4 (primo addendo)si è trasferito nella prima parentesi."
@@ -601,7 +601,7 @@ Module ExerciseRunner17
                             p_cons8(testo_7, 100, 12, 12, 6, True, tab_t_3, 1)
 
                             For SharedIndex = 1 To 6
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next SharedIndex
 
                             Dim v_b As Integer() = {100}

@@ -151,7 +151,7 @@ Module ExerciseRunner19
                                 ' Must equal the operation worked on the grid in step 4 (120 x 16
                                 ' = 1920). It must also match the first part of the summary label
                                 ' in esercizio02 and esercizio03.
-                                t2_t(1).Text = "120 x 16 = 1920"
+                                TextSlotGroup2(1).Text = "120 x 16 = 1920"
                                 Dim testo, note As String
                                 testo = "Scrivi nel secondo cartellino bianco la seconda operazione senza il risultato e poi premi 'Invio'."
                                 note = ""
@@ -224,7 +224,7 @@ Module ExerciseRunner19
                                 MainForm.curs.Visible = False
                                 ' Must match the grid result of step 6 and the second part of the
                                 ' summary label in esercizio02 and esercizio03.
-                                t2_t(2).Text = "90 x 12 = 1080"
+                                TextSlotGroup2(2).Text = "90 x 12 = 1080"
                                 Dim testo, note As String
                                 testo = "Scrivi nel terzo cartellino bianco la terza operazione senza il risultato e poi premi 'Invio'."
                                 note = ""
@@ -295,7 +295,7 @@ Module ExerciseRunner19
                                 MainForm.curs.Visible = False
                                 ' Must match the grid result of step 8 and the summary label. 3000
                                 ' is also the number expected in the answer line below.
-                                t2_t(3).Text = "1920 + 1080 = 3000"
+                                TextSlotGroup2(3).Text = "1920 + 1080 = 3000"
                                 Dim testo, note As String
                                 testo = "Completa il cartellino con la risposta."
                                 note = spieg_scrivi_etich_mezzo_t
@@ -706,7 +706,7 @@ Module ExerciseRunner19
                                 Loop
                                 'fine solo per le linee aggiuntive sotto
                                 MainForm.curs.Visible = False
-                                t2_t(1).Text = "25 x 13 = 325"
+                                TextSlotGroup2(1).Text = "25 x 13 = 325"
                                 Dim testo, note As String
                                 testo = "Scrivi nel secondo cartellino bianco la seconda operazione senza il risultato e poi premi 'Invio'."
                                 note = ""
@@ -775,7 +775,7 @@ Module ExerciseRunner19
                                 Loop
                                 'fine solo per le linee aggiuntive sotto
                                 MainForm.curs.Visible = False
-                                t2_t(2).Text = "840 - 325 = 515"
+                                TextSlotGroup2(2).Text = "840 - 325 = 515"
                                 Dim testo, note As String
                                 testo = "Completa il cartellino con la risposta."
                                 note = spieg_scrivi_etich_mezzo_t

@@ -42,7 +42,7 @@ Module ExerciseRunner20
                             ' Steps 3 to 5 hide ct(1) to ct(5) before placing new choices. Step 2
                             ' does not, because step 1 calls no PrepareChoices.
                             For SharedIndex = 1 To 5
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             p_cons8("Quanto guadagnerebbe, se lo vendesse a 0,5 euro ciascuno?", 80, 14, 12, 1, True, "", 3)
                             PrepareChoices({40}, {300}, calc_posx(130, 180, 4, 1), calc_posy(350, 40, 4, 1), 14, {"0,2€", "0,7€", "Niente", "Ci perderebbe 0,1€"})
@@ -57,7 +57,7 @@ Module ExerciseRunner20
                     Case 1
                         If memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
                             For SharedIndex = 1 To 5
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             p_cons8("Quanto guadagnerebbe, se lo vendesse a 0,4 euro ciascuno?", 80, 14, 12, 1, True, "", 3)
                             PrepareChoices({30}, {300}, calc_posx(130, 180, 4, 1), calc_posy(350, 40, 4, 1), 14, {"0,2€", "0,7€", "Niente", "Ci perderebbe 0,1€"})
@@ -72,7 +72,7 @@ Module ExerciseRunner20
                     Case 1
                         If memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
                             For SharedIndex = 1 To 5
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             p_cons8("Un commerciante,per poter guadagnare, a quale prezzo deve vendere un prodotto?", 80, 14, 12, 1, True, "", 3)
                             PrepareChoices({40}, {500}, calc_posx(30, 180, 3, 1), calc_posy(350, 40, 3, 1), 14, {"a un prezzo maggiore di quello di acquisto", "a un prezzo minore di quello di acquisto", "a un prezzo uguale a quello di acquisto"})
@@ -161,7 +161,7 @@ Module ExerciseRunner20
                     Case 1
                         If memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
                             For SharedIndex = 1 To 5
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             p_cons8("Un tabaccaio vende una rivista a 0,7€ e la paga 0,5€ guadagnando 0,2€. Qual è il RICAVO? Scegli la giusta risposta.", 110, 14, 12, 1, True, "", 3)
                             PrepareChoices({40}, {100}, calc_posx(130, 100, 1, 3), calc_posy(400, 40, 1, 3), 14, {"0,7€", "0,5€", "0,2€"})
@@ -176,7 +176,7 @@ Module ExerciseRunner20
                     Case 1
                         If memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
                             For SharedIndex = 1 To 5
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next
                             p_cons8("Un tabaccaio vende una rivista a 0,7€ e la paga 0,5€ guadagnando 0,2€. Qual è il GUADAGNO? Scegli la giusta risposta.", 110, 14, 12, 1, True, "", 3)
                             PrepareChoices({40}, {100}, calc_posx(130, 100, 1, 3), calc_posy(400, 40, 1, 3), 14, {"0,7€", "0,5€", "0,2€"})

@@ -195,7 +195,7 @@ Module ExerciseRunner4
                                 ' The first card is filled with the completed addition before the
                                 ' second operation is asked for. The text must match the grid
                                 ' result 766.
-                                t2_t(1).Text = "531 + 235 = 766"
+                                TextSlotGroup2(1).Text = "531 + 235 = 766"
 
                                 prep_cons.p_cons3("Scrivi nel secondo " &
                             "cartellino bianco la seconda operazione senza il risultato " &
@@ -291,7 +291,7 @@ Module ExerciseRunner4
 
                                 ' The second card shows the completed subtraction, and 479 must
                                 ' equal the answer expected in the next call.
-                                t2_t(2).Text = "1245 - 766 = 479"
+                                TextSlotGroup2(2).Text = "1245 - 766 = 479"
 
                                 prep_cons.p_cons3("Completa il cartellino con la risposta.", "Completare la risposta digitando i caratteri appropriati. Ogni errore di battitura viene registrato. Alla fine premere 'Invio'.", 1)
 
@@ -500,7 +500,7 @@ Module ExerciseRunner4
 
                                 ' The first card shows the completed addition, and the text must
                                 ' match the grid result 8100.
-                                t2_t(1).Text = "4850 + 3250 = 8100"
+                                TextSlotGroup2(1).Text = "4850 + 3250 = 8100"
 
                                 prep_cons.p_cons3("Scrivi nel secondo " &
                             "cartellino bianco la seconda operazione senza il risultato " &
@@ -591,7 +591,7 @@ Module ExerciseRunner4
 
                                 ' The second card shows the completed subtraction, and 7400 must
                                 ' equal the answer expected in the next call.
-                                t2_t(2).Text = "15500 - 8100 = 7400"
+                                TextSlotGroup2(2).Text = "15500 - 8100 = 7400"
 
                                 prep_cons.p_cons3("Completa il cartellino con la risposta.", "Completare la risposta digitando i caratteri appropriati. Ogni errore di battitura viene registrato. Alla fine premere 'Invio'.", 1)
 

@@ -270,7 +270,7 @@ Module ExerciseRunner5
 
                         If origine = "inizio" Then
                             For SharedIndex = 1 To 3
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next SharedIndex
                             Dim testo As Object = "Nella tavoletta di destra è colorato 1 CENTESIMO. Quanti centesimi ci vogliono per colorare l'intero cioè l' UNITA'? Scegli la giusta risposta fra i 3 pulsanti."
                             Dim aiuto As Object = ""
@@ -300,7 +300,7 @@ Module ExerciseRunner5
 
                         If origine = "inizio" Then
                             For SharedIndex = 1 To 3
-                                ct(SharedIndex).visible = False
+                                Cells(SharedIndex).visible = False
                             Next SharedIndex
                             ' No scarica_es here: the two tablets from scenarios 1 and 2 must stay
                             ' visible for this comparison.

@@ -126,7 +126,7 @@ Module ExerciseRunner8
                                     StripLines(SharedIndex).visible = False
                                 Next
                                 MainForm.curs.Visible = False
-                                t2_t(1).Text = "85 x 7 = 595"
+                                TextSlotGroup2(1).Text = "85 x 7 = 595"
                                 p_cons3("Scrivi nel secondo cartellino bianco la seconda operazione senza il risultato e poi premi 'Invio'.", "", 3)
 
                                 ' Both orders of the addition are accepted, with or without "=".
@@ -175,7 +175,7 @@ Module ExerciseRunner8
                                     StripLines(SharedIndex).visible = False
                                 Next
                                 MainForm.curs.Visible = False
-                                t2_t(2).Text = "595 + 160 = 755"
+                                TextSlotGroup2(2).Text = "595 + 160 = 755"
 
                                 p_cons3("Completa il cartellino con la risposta.",
                                         "Completare la risposta digitando i caratteri appropriati. Ogni errore di battitura viene registrato. Alla fine premere 'Invio'.", 1)
@@ -318,7 +318,7 @@ Module ExerciseRunner8
                                     StripLines(SharedIndex).visible = False
                                 Next
                                 MainForm.curs.Visible = False
-                                t2_t(1).Text = "18 x 14 = 252"
+                                TextSlotGroup2(1).Text = "18 x 14 = 252"
                                 p_cons3("Scrivi nel secondo cartellino bianco la seconda operazione senza il risultato e poi premi 'Invio'.", "", 3)
 
                                 ' Only the order with 648 first is accepted, because subtraction
@@ -371,7 +371,7 @@ Module ExerciseRunner8
                                     StripLines(SharedIndex).visible = False
                                 Next
                                 MainForm.curs.Visible = False
-                                t2_t(2).Text = "648 - 252 = 396"
+                                TextSlotGroup2(2).Text = "648 - 252 = 396"
 
                                 p_cons3("Completa il cartellino con la risposta.",
                                         "Completare la risposta digitando i caratteri appropriati. Ogni errore di battitura viene registrato. Alla fine premere 'Invio'.", 1)

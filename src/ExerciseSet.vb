@@ -647,7 +647,7 @@ Module ExerciseSet
                                 ' Step 4 accepted the second operation without its result, so the
                                 ' full line with 81000 is written into the second label here,
                                 ' after the grid is hidden and before the answer step.
-                                t2_t(2).Text = "1350 x 60 = 81000"
+                                TextSlotGroup2(2).Text = "1350 x 60 = 81000"
                                 Dim messaggio_videoxx As String
                                 Dim curs_videoxx As String
                                 messaggio_videoxx = "Completa il cartellino con la risposta."

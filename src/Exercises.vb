@@ -41,7 +41,7 @@ Module Exercises
                         ' order the cards are laid out.
                         Dim valori() As String = {"1", "2", "0", "0", "2", "3", "0", "0"}
                         Dim nums() As Integer = {1, 2, 3, 4, 5, 6, 7, 8}
-                        att_scrivi_tab_t_3(valori, nums, t4_t, True)
+                        att_scrivi_tab_t_3(valori, nums, TextSlotGroup4, True)
 
                     End If
 
@@ -542,7 +542,7 @@ Module Exercises
                         ' scrivi(k) is the expected name for card numeri(k). Reordering arr_im
                         ' means reordering this list as well.
                         Dim scrivi() As String = {"pentagono", "triangolo", "esagono", "quadrilatero", "ettagono", "ottagono"}
-                        att_scrivi_tab_t_3(scrivi, numeri, t4_t, True)
+                        att_scrivi_tab_t_3(scrivi, numeri, TextSlotGroup4, True)
                     End If
                 Case Is > 1
                     att_scrivi_tab_t_3(0, 0, 0, 0)

@@ -39,7 +39,7 @@ Module MetricConversionExercises
                             ' Steps 3 and 4 hide items 1 to 4 of ct before building their four new
                             ' choices, but step 2 does not. SharedIndex is not local, so this loop
                             ' leaves it at 5.
-                            For SharedIndex = 1 To 4 : ct(SharedIndex).visible = False : Next
+                            For SharedIndex = 1 To 4 : Cells(SharedIndex).visible = False : Next
                             p_cons8("RIFLETTO: quale operazione si fa per eseguire un'equivalenza tra CENTIMETRI e METRI?", 110, 14, 10, 3, True, "", 3)
                             PrepareChoices({60}, {250}, calc_posx(300, 180, 4, 1), calc_posy(230, 60, 4, 1), 12, {"Si divide per 10", "Si divide per 100", "Si divide per 1000", "Si moltlipica per 100"})
                             ' Centimetres to metres divides by 100, which is the second choice.
@@ -52,7 +52,7 @@ Module MetricConversionExercises
                 Select Case sotto_es
                     Case 1
                         If memorizza(, , , , , , , , , , , True) = "inizio" Then
-                            For SharedIndex = 1 To 4 : ct(SharedIndex).visible = False : Next
+                            For SharedIndex = 1 To 4 : Cells(SharedIndex).visible = False : Next
                             p_cons8("RIFLETTO: quale operazione si fa per eseguire un'equivalenza tra MILLIMETRI e METRI?", 110, 14, 10, 3, True, "", 3)
                             PrepareChoices({60}, {250}, calc_posx(300, 180, 4, 1), calc_posy(230, 60, 4, 1), 12, {"Si divide per 10", "Si divide per 100", "Si divide per 1000", "Si moltlipica per 1000"})
                             ' Millimetres to metres divides by 1000, which is the third choice.
@@ -95,7 +95,7 @@ Module MetricConversionExercises
                 Select Case sotto_es
                     Case 1
                         If memorizza(, , , , , , , , , , , True) = "inizio" Then
-                            For SharedIndex = 1 To 4 : ct(SharedIndex).visible = False : Next
+                            For SharedIndex = 1 To 4 : Cells(SharedIndex).visible = False : Next
                             p_cons8("RIFLETTO: quale operazione si fa per eseguire un'equivalenza tra MILLIMETRI e DECIMETRI?", 110, 14, 10, 3, True, "", 3)
                             PrepareChoices({60}, {250}, calc_posx(300, 180, 4, 1), calc_posy(230, 60, 4, 1), 12, {"Si divide per 10", "Si divide per 100", "Si divide per 1000", "Si moltlipica per 100"})
                             ' Millimetres to decimetres divides by 100, which is the second
@@ -109,7 +109,7 @@ Module MetricConversionExercises
                 Select Case sotto_es
                     Case 1
                         If memorizza(, , , , , , , , , , , True) = "inizio" Then
-                            For SharedIndex = 1 To 4 : ct(SharedIndex).visible = False : Next
+                            For SharedIndex = 1 To 4 : Cells(SharedIndex).visible = False : Next
                             p_cons8("RIFLETTO: quale operazione si fa per eseguire un'equivalenza tra MILLIMETRI e CENTIMETRI?", 110, 14, 10, 3, True, "", 3)
                             PrepareChoices({60}, {250}, calc_posx(300, 180, 4, 1), calc_posy(230, 60, 4, 1), 12, {"Si divide per 10", "Si divide per 100", "Si divide per 1000", "Si moltlipica per 1000"})
                             ' Millimetres to centimetres divides by 10, which is the first choice.

@@ -77,18 +77,18 @@ Module ObjectivesPanel
         ' ult_eserc 2 and esercx 1 make conta_es read 2 - 1 = 1 and route ritorno to esercizio01.
         ult_eserc = 2
         esercx = 1
-        NEntered = 1
+        ActivityStep = 1
         sotto_es = 1
         sotto_sotto_es = 1
-        numi = 0
+        AttemptCount = 0
         prep_intervento()
     End Sub
     Private Sub prep_intervento()
         ' Widths and left offsets scale by rs, while heights and top offsets scale by
         ' RecordHeader.
         My.Forms.MainForm.rtb.Width = 700 * rs
-        My.Forms.MainForm.rtb.Height = 580 * RecordHeader
-        My.Forms.MainForm.rtb.Top = 10 * RecordHeader
+        My.Forms.MainForm.rtb.Height = 580 * FontScale
+        My.Forms.MainForm.rtb.Top = 10 * FontScale
         My.Forms.MainForm.rtb.Left = 10 * rs
         My.Forms.MainForm.rtb.BackColor = Color.White
 
@@ -111,11 +111,11 @@ Module ObjectivesPanel
         My.Forms.MainForm.rtb.Enabled = True
 
         ' x interventi dove sono presenti spiegazione e bottone ritorno
-        My.Forms.MainForm.BackButton.Font = New Font("arial", 12 * RecordHeader, FontStyle.Bold)
+        My.Forms.MainForm.BackButton.Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
         My.Forms.MainForm.BackButton.Width = 80 * rs
-        My.Forms.MainForm.BackButton.Height = 28 * RecordHeader
+        My.Forms.MainForm.BackButton.Height = 28 * FontScale
         My.Forms.MainForm.BackButton.Left = 720 * rs
-        My.Forms.MainForm.BackButton.Top = 571 * RecordHeader
+        My.Forms.MainForm.BackButton.Top = 571 * FontScale
         My.Forms.MainForm.BackButton.BackColor = Color.LightGray
         My.Forms.MainForm.BackButton.ForeColor = Color.Black
         My.Forms.MainForm.BackButton.Text = "Ritorno"

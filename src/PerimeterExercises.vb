@@ -435,7 +435,7 @@ Module PerimeterExercises
 
                     ' The label is overwritten with this fixed order and the sum 300, whichever of
                     ' the six accepted orders was typed in step 1.
-                    t2_t(1).Text = "85+85+65+65=" + "300"
+                    TextSlotGroup2(1).Text = "85+85+65+65=" + "300"
 
                     p_cons1("L'esecizio è finito, puoi procedere.")
 
@@ -551,7 +551,7 @@ Module PerimeterExercises
 
                     '*** scarico elementi vari senza tag
                     MainForm.curs.Visible = False
-                    t2_t(1).Text = "44,5 x 4 = 178"
+                    TextSlotGroup2(1).Text = "44,5 x 4 = 178"
 
                     p_cons1("L'esecizio è finito, puoi procedere.")
 
@@ -662,7 +662,7 @@ Module PerimeterExercises
 
                     '*** scarico elementi vari senza tag
                     MainForm.curs.Visible = False
-                    t2_t(1).Text = "56,5 x 5 = 282,5"
+                    TextSlotGroup2(1).Text = "56,5 x 5 = 282,5"
 
                     p_cons1("L'esecizio è finito, puoi procedere.")
 
@@ -775,7 +775,7 @@ Module PerimeterExercises
 
                     '*** scarico elementi vari senza tag
                     MainForm.curs.Visible = False
-                    t2_t(1).Text = "68,4 :3 = 22,8"
+                    TextSlotGroup2(1).Text = "68,4 :3 = 22,8"
 
                     p_cons1("L'esecizio è finito, puoi procedere.")
 
@@ -887,7 +887,7 @@ Module PerimeterExercises
 
                     '*** scarico elementi vari senza tag
                     MainForm.curs.Visible = False
-                    t2_t(1).Text = "140,4 :6 = 23,4"
+                    TextSlotGroup2(1).Text = "140,4 :6 = 23,4"
 
                     p_cons1("L'esecizio è finito, puoi procedere.")
 

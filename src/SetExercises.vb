@@ -518,8 +518,8 @@ Module SetExercises
                             prep_cb.p_c({40}, {250}, {"Sì", "No"}, ExerciseEngine.calc_posx(170, 70, 2, 1), ExerciseEngine.calc_posy(400, 40, 2, 1), {Color.DarkGray}, f1)
                             ' BringToFront raises both choices in the z-order of their container,
                             ' so controls created earlier in the exercise cannot cover them.
-                            ct(1).bringtofront()
-                            ct(2).bringtofront()
+                            Cells(1).bringtofront()
+                            Cells(2).bringtofront()
                             ' ----------------------------------- RISPOSTE CORRETTE -------------------
 
                             att_risp.att_risposte_c({1}, True)
@@ -547,12 +547,12 @@ Module SetExercises
                             ' This reuses ct(1) and ct(2) from step 2. Only colour and text
                             ' change, so index 1 now means "Congiunti". That is the expected
                             ' answer, since oca, gatto and gomma are in both sets.
-                            ct(1).BackColor = Color.LightGray
-                            ct(2).BackColor = Color.LightGray
-                            ct(1).text = "Congiunti"
-                            ct(2).text = "Disgiunti"
-                            ct(1).bringtofront()
-                            ct(2).bringtofront()
+                            Cells(1).BackColor = Color.LightGray
+                            Cells(2).BackColor = Color.LightGray
+                            Cells(1).text = "Congiunti"
+                            Cells(2).text = "Disgiunti"
+                            Cells(1).bringtofront()
+                            Cells(2).bringtofront()
 
                             ' ----------------------------------- RISPOSTE CORRETTE -------------------
                             att_risp.att_risposte_c({1}, True)
@@ -574,12 +574,12 @@ Module SetExercises
                             prep_cons.p_cons8("Come si chiama l'insieme formato da tutti gli elementi di A e di B?", 90, 14, 12, 2, True, prep_testo.spieg_scrivi_tab_t_3, 3)
                             ' The same two controls get new texts. The expected index 1 is now
                             ' "UNIONE".
-                            ct(1).BackColor = Color.LightGray
-                            ct(2).BackColor = Color.LightGray
-                            ct(1).text = "UNIONE di A e di B."
-                            ct(2).text = "INTERSEZIONE di A e di B."
-                            ct(1).bringtofront()
-                            ct(2).bringtofront()
+                            Cells(1).BackColor = Color.LightGray
+                            Cells(2).BackColor = Color.LightGray
+                            Cells(1).text = "UNIONE di A e di B."
+                            Cells(2).text = "INTERSEZIONE di A e di B."
+                            Cells(1).bringtofront()
+                            Cells(2).bringtofront()
 
                             ' ----------------------------------- RISPOSTE CORRETTE -------------------
                             att_risp.att_risposte_c({1}, True)
@@ -602,12 +602,12 @@ Module SetExercises
                             ' The texts are the same as in step 4, but the expected index is 2,
                             ' "INTERSEZIONE", because the question now asks for the common
                             ' elements.
-                            ct(1).BackColor = Color.LightGray
-                            ct(2).BackColor = Color.LightGray
-                            ct(1).text = "UNIONE di A e di B."
-                            ct(2).text = "INTERSEZIONE di A e di B."
-                            ct(1).bringtofront()
-                            ct(2).bringtofront()
+                            Cells(1).BackColor = Color.LightGray
+                            Cells(2).BackColor = Color.LightGray
+                            Cells(1).text = "UNIONE di A e di B."
+                            Cells(2).text = "INTERSEZIONE di A e di B."
+                            Cells(1).bringtofront()
+                            Cells(2).bringtofront()
 
                             ' ----------------------------------- RISPOSTE CORRETTE -------------------
                             att_risp.att_risposte_c({2}, True)
@@ -680,8 +680,8 @@ Module SetExercises
                             ' "Congiunti" is choice 1, the expected answer, because four words
                             ' belong to both sets.
                             prep_cb.p_c({40}, {250}, {"Congiunti", "Disgiunti"}, ExerciseEngine.calc_posx(170, 70, 2, 1), ExerciseEngine.calc_posy(400, 40, 2, 1), {Color.DarkGray}, f1)
-                            ct(1).bringtofront()
-                            ct(2).bringtofront()
+                            Cells(1).bringtofront()
+                            Cells(2).bringtofront()
 
                             ' ----------------------------------- RISPOSTE CORRETTE -------------------
                             att_risp.att_risposte_c({1}, True)
@@ -752,8 +752,8 @@ Module SetExercises
                             ' "Sì" is choice 1, the expected answer, because squalo belongs to
                             ' both sets.
                             prep_cb.p_c({40}, {250}, {"Sì", "No"}, ExerciseEngine.calc_posx(170, 70, 2, 1), ExerciseEngine.calc_posy(400, 40, 2, 1), {Color.DarkGray}, f1)
-                            ct(1).bringtofront()
-                            ct(2).bringtofront()
+                            Cells(1).bringtofront()
+                            Cells(2).bringtofront()
                             ' ----------------------------------- RISPOSTE CORRETTE -------------------
 
                             att_risp.att_risposte_c({1}, True)
@@ -779,10 +779,10 @@ Module SetExercises
                             prep_cons.p_cons8("L'insieme A e l'insieme B sono insiemi congiunti o disgiunti? Scegli la giusta risposta.", 90, 14, 12, 2, True, prep_testo.spieg_scrivi_tab_t_3, 3)
                             ' This reuses ct(1) and ct(2) from step 2. Index 1 becomes
                             ' "Congiunti", the expected answer, since squalo is in both sets.
-                            ct(1).BackColor = Color.DarkGray
-                            ct(2).BackColor = Color.DarkGray
-                            ct(1).text = "Congiunti"
-                            ct(2).text = "Disgiunti"
+                            Cells(1).BackColor = Color.DarkGray
+                            Cells(2).BackColor = Color.DarkGray
+                            Cells(1).text = "Congiunti"
+                            Cells(2).text = "Disgiunti"
 
                             '  ----------------------------- RISPOSTE -------------------------
                             att_risp.att_risposte_c({1}, True)

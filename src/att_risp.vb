@@ -67,7 +67,7 @@ Module att_risp
                 qd = dove
                 ' PanelSlots and ShapeSlots are captured at the first call, so later calls work on
                 ' the same collections even if the module-level names change in between.
-                qe = PanelSlots
+                qe = pt
                 qf = ShapeSlots
                 qg = av
                 MainForm.inizio.Text = ""
@@ -91,7 +91,7 @@ Module att_risp
                     ' When av is False, NEntered counts the placed shape and sotto_es returns to
                     ' 1, so the next call captures the arguments for another shape.
                     If qg = False Then
-                        NEntered = NEntered + 1
+                        ActivityStep = ActivityStep + 1
                         sotto_es = 1
                     End If
                 End If
@@ -193,12 +193,12 @@ Module att_risp
                         Next
                         If sopraL1 = -1 Then
                             esatto()
-                            FirstLabelSlots(tuttoL1).BackColor = Color.GreenYellow
+                            l1_t(tuttoL1).BackColor = Color.GreenYellow
                             ql = ql + 1
                         End If
                         If sopraL1 <> -1 Then
                             errore()
-                            FirstLabelSlots(ris).BackColor = Color.Red
+                            l1_t(ris).BackColor = Color.Red
                         End If
                         ' ql is compared with the count of entries in qk, so the prompt appears
                         ' only after every listed label has been picked correctly.
@@ -226,7 +226,7 @@ Module att_risp
                 qq = scroll
                 qr = quali
                 qs = evid
-                qn = PanelSlots
+                qn = pt
                 qp = 0
                 ' Each participating panel is tagged "int". State 2 relies on this tag to decide
                 ' whether a pick counts at all.
@@ -287,7 +287,7 @@ Module att_risp
                 MainForm.inizio.Enabled = False
                 ' Shows eserc(esercx) minus NEntered in the esatt box, so the value depends on
                 ' NEntered from earlier shape placements.
-                MainForm.esatt.Text = eserc(esercx) - NEntered
+                MainForm.esatt.Text = eserc(esercx) - ActivityStep
                 sotto_es = 2
             Case 2
                 v_mouse_up_im(qu, 3)

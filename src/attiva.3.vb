@@ -8,7 +8,7 @@ Partial Module attiva
                 ' 1a FASE -> Inizializzazione:
                 CachedText = dati
                 CachedItem = ResultTable
-                CachedTimer = ct
+                CachedTimer = Cells
                 CachedRow = 0
                 CachedItem(1).Enabled = True
                 CachedItem(1).Focus()

@@ -5,7 +5,7 @@ Partial Module attiva
             Case 1
                 CachedState = dati
                 PendingObject = ResultTable
-                PendingFlag = ct
+                PendingFlag = Cells
                 PendingIndex = 1
                 PendingObject(2).Enabled = True : PendingObject(2).Focus() : PendingObject(2).SelectionStart = Len(PendingObject(1).Text) : MainForm.inizio.Text = ""
                 PendingHandle = tempo

@@ -27,7 +27,7 @@ Module attiva_scrivi
         dati_succ = {dato_succ}
         n_punt = {n_punt}
 
-        att_scrivi_tab_mezzo_t_6(dati, indici, TextSlots, dati_succ, n_punt, True)
+        att_scrivi_tab_mezzo_t_6(dati, indici, ResultTable, dati_succ, n_punt, True)
 
     End Sub
     ''' <summary>
@@ -44,7 +44,7 @@ Module attiva_scrivi
 
                 nb = dato
                 nc = Contr
-                np = PanelSlots
+                np = pt
                 nd = scroll
                 nl = quali
                 nf = False
@@ -201,7 +201,7 @@ Module attiva_scrivi
         Dim indici
         indici = {ind}
         dati = {dato}
-        att_scrivi_tab_t_3(dati, indici, TextSlots, scroll)
+        att_scrivi_tab_t_3(dati, indici, ResultTable, scroll)
 
     End Sub
     ''' <summary>
@@ -618,15 +618,15 @@ Module attiva_scrivi
                     If m3 = "keypress" Then
                         If oo <= UBound(om) Then
                             If m4 = om(oo) Then
-                                t61 = Len(TextSlots(om(oo)).Text)
+                                t61 = Len(ResultTable(om(oo)).Text)
                                 t62 = t61 - os(oo)
                                 s1 = Mid(oj(oo), t62 + 1, 1)
                                 ' Both sides go through UCase before comparing. Example: an
                                 ' expected "A" accepts a typed "a" or "A", and "A" is what gets
                                 ' inserted.
                                 If UCase(s1) = UCase(ChrW(m2)) Then
-                                    TextSlots(om(oo)).SelectionStart = t61 + 1
-                                    TextSlots(om(oo)).SelectedText = TextSlots(om(oo)).SelectedText + s1
+                                    ResultTable(om(oo)).SelectionStart = t61 + 1
+                                    ResultTable(om(oo)).SelectedText = ResultTable(om(oo)).SelectedText + s1
                                 End If
 
                                 If UCase(s1) <> UCase(ChrW(m2)) Then errore()
@@ -649,8 +649,8 @@ Module attiva_scrivi
                     If oo <= UBound(oj) Then
                         If oq = False Then errore()
                         If oq = True Then
-                            TextSlots(om(oo - 1)).BackColor = Color.GreenYellow
-                            TextSlots(om(oo)).Focus()
+                            ResultTable(om(oo - 1)).BackColor = Color.GreenYellow
+                            ResultTable(om(oo)).Focus()
                             ol(om(oo)).SelectionStart = Len(ol(om(oo)).Text)
                             oq = False
                         End If
@@ -659,7 +659,7 @@ Module attiva_scrivi
 
                 If m1 = "ok" Then
                     If oo > UBound(oj) Then
-                        TextSlots(om(oo - 1)).BackColor = Color.GreenYellow
+                        ResultTable(om(oo - 1)).BackColor = Color.GreenYellow
                         p_inizio(3, ot)
                     End If
 

@@ -37,14 +37,14 @@ Module int_codice
                     Dim cod
                     ' The last two characters of lt(3).text are the key into trova_codice; only
                     ' the values 10 to 99 have a table entry.
-                    cod = Right(lt(3).text, 2)
+                    cod = Right(LabelSlots(3).text, 2)
 
                     Dim code As Integer
                     code = trova_codice(cod)
 
                     ' CInt throws if the last two characters of the typed text are not a number,
                     ' including when the box is empty.
-                    cp = CInt(Right(t1_t(1).Text, 2))
+                    cp = CInt(Right(TextSlotGroup1(1).Text, 2))
                     ' Only the last two characters of each side are compared, so anything typed
                     ' before them does not affect the match.
                     If code = cp Then
@@ -81,8 +81,8 @@ Module int_codice
 
                         ' Disabling the box and moving to sub-step 2 means a second "ok" is
                         ' ignored, since Case 2 only handles the "c"/2 event.
-                        t1_t(1).Enabled = False
-                        ct(2).text = "Avanti"
+                        TextSlotGroup1(1).Enabled = False
+                        Cells(2).text = "Avanti"
 
                         sotto_es = 2
                     End If
@@ -477,7 +477,7 @@ Module int_codice
         t_10_bg = {Color.White}
         prep_tx.p_t1_10(l_tt, l_lt, t_10_tx, l_lf, l_tp, t_10_bg, l_clrtx, l_ft)
         ' Focus goes to the entry box so the pupil can type straight away.
-        t1_t(1).Focus()
+        TextSlotGroup1(1).Focus()
 
         MainForm.OkButton.Height = 40 * FontScale
         MainForm.OkButton.Width = 40 * rs

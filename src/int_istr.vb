@@ -91,10 +91,10 @@ Module int_istr
         ' esercizio01.
         ult_eserc = 2
         esercx = 1
-        NEntered = 1
+        ActivityStep = 1
         sotto_es = 1
         sotto_sotto_es = 1
-        numi = 0
+        AttemptCount = 0
         prep_intervento()
     End Sub
     Private Sub prep_intervento()
@@ -133,8 +133,8 @@ Module int_istr
         Dim top(1) As Integer
         Dim col(0) As Color
         Dim scr(1) As String
-        fo(0) = New Font("arial", 12 * RecordHeader, FontStyle.Bold)
-        fo(1) = New Font("arial", 10 * RecordHeader, FontStyle.Bold)
+        fo(0) = New Font("arial", 12 * FontScale, FontStyle.Bold)
+        fo(1) = New Font("arial", 10 * FontScale, FontStyle.Bold)
         alt(0) = 80
         alt(1) = 80
 

@@ -60,8 +60,8 @@ Module int_schede
         If inizio + Cont1 > 70 Then
             st = sch_ar_picturebox(inizio + Cont1 - 70 + 100)
         End If
-        lt(2).text = finale - inizio
-        lt(1).text = Cont1
+        LabelSlots(2).text = finale - inizio
+        LabelSlots(1).text = Cont1
         Dim rapp As Object = st.image.Width / 29700
         Dim rapph As Object = st.image.Height / 29700
         ' Width is 600*210/297, which gives the view an A4 portrait shape. Rectangle takes width
@@ -156,18 +156,18 @@ Module int_schede
         End Select
     End Sub
     Public Sub ScaleControlsToWindow()
-        st(1).Visible = False
+        Shapes(1).Visible = False
         pt(1).Visible = False
         Dim rapp As Object
         ' Below 500*rs the view is enlarged by 1.35 and above it shrunk by 1.35, so repeated calls
         ' alternate between two sizes, for example 400 to 540 and back to 400.
-        If st(1).Width < 500 * rs Then rapp = 1.35
-        If st(1).Width > 500 * rs Then rapp = 1 / 1.35
-        st(1).Height = st(1).Height * rapp
-        st(1).Width = st(1).Width * rapp
+        If Shapes(1).Width < 500 * rs Then rapp = 1.35
+        If Shapes(1).Width > 500 * rs Then rapp = 1 / 1.35
+        Shapes(1).Height = Shapes(1).Height * rapp
+        Shapes(1).Width = Shapes(1).Width * rapp
         pt(1).Height = pt(1).Height * rapp
         pt(1).Width = pt(1).Width * rapp
-        st(1).Visible = True
+        Shapes(1).Visible = True
         pt(1).Visible = True
     End Sub
 

@@ -97,7 +97,7 @@ Public Sub p_abaco(larg, alt, x, y, aste_int, aste_d, num)
     Dim tx = rs, di = sopra_0
     prep_la.ApplyLabelLayout(dist_lab, lab, tx, x_lab, y_lab, di, dif, ds, rot, dc)
     For SharedIndex = 1 To UBound(x_lab) + 1
-        lt(SharedIndex).BringToFront()
+        LabelSlots(SharedIndex).BringToFront()
     Next
 
     ' Rod height is alt rounded down to a multiple of 10, so ten beads of height Int(alt/10) fill

@@ -19,35 +19,35 @@ Module prep_cb
         ' ini; any other length gives every box element 0.
         If UBound(alt) = UBound(x) Then
             For CurrentIndex = ini To fine
-                Cells(CurrentIndex).Height = alt(CurrentIndex - ini) * RecordHeader
+                Cells(CurrentIndex).Height = alt(CurrentIndex - ini) * FontScale
             Next
         End If
         If UBound(alt) <> UBound(x) Then
             For CurrentIndex = ini To fine
-                Cells(CurrentIndex).Height = alt(0) * RecordHeader
+                Cells(CurrentIndex).Height = alt(0) * FontScale
             Next
         End If
         If UBound(larg) = UBound(x) Then
             For CurrentIndex = ini To fine
-                Cells(CurrentIndex).Width = larg(CurrentIndex - ini) * RecordSet
+                Cells(CurrentIndex).Width = larg(CurrentIndex - ini) * rs
             Next
         End If
         If UBound(larg) <> UBound(x) Then
             For CurrentIndex = ini To fine
-                Cells(CurrentIndex).Width = larg(0) * RecordSet
+                Cells(CurrentIndex).Width = larg(0) * rs
             Next
         End If
         For CurrentIndex = ini To fine
-            Cells(CurrentIndex).Left = x(CurrentIndex - ini) * RecordSet
+            Cells(CurrentIndex).Left = x(CurrentIndex - ini) * rs
         Next
         If UBound(y) = UBound(x) Then
             For CurrentIndex = ini To fine
-                Cells(CurrentIndex).Top = y(CurrentIndex - ini) * RecordHeader
+                Cells(CurrentIndex).Top = y(CurrentIndex - ini) * FontScale
             Next
         End If
         If UBound(y) <> UBound(x) Then
             For CurrentIndex = ini To fine
-                Cells(CurrentIndex).Top = y(0) * RecordHeader
+                Cells(CurrentIndex).Top = y(0) * FontScale
             Next
         End If
         ' Colours, fonts and texts are copied unscaled.
@@ -93,7 +93,7 @@ Module prep_cb
         'per sottoprogramma trovaprimosuf e variante (create per raccoglitore)
         Dim caratt(0) As Font, colorito(0) As Color
         ' For example, car 2 with RecordHeader 10 gives 20-point text.
-        caratt(0) = New Font("arial", car * RecordHeader, FontStyle.Bold)
+        caratt(0) = New Font("arial", car * FontScale, FontStyle.Bold)
         colorito(0) = Color.DarkGray
         ApplyControlLayout(alt, larg, dati, x, y, colorito, caratt)
     End Sub

@@ -6,7 +6,7 @@ Partial Module prep_imm
         Dim cont = 0
         Dim inf, sup, item
         For item = 1 To 90
-            If PanelSlots(item).visible = True Then
+            If pt(item).visible = True Then
                 cont = cont + 1
             End If
         Next
@@ -16,52 +16,52 @@ Partial Module prep_imm
         sup = inf + UBound(x)
         'assegno le coordinate iniziali
         For item = inf To sup
-            PanelSlots(item).Left = x(item - inf) * RecordSet
+            pt(item).Left = x(item - inf) * rs
         Next
         ' Here and in the same tests below, an array with as many entries as x gives each slot its
         ' own value, and any other length shares entry 0 with every slot.
         If UBound(y) = UBound(x) Then
             For item = inf To sup
-                PanelSlots(item).Top = y(item - inf) * RecordHeader
+                pt(item).Top = y(item - inf) * FontScale
             Next
         Else
             For item = inf To sup
-                PanelSlots(item).Top = y(0) * RecordHeader
+                pt(item).Top = y(0) * FontScale
             Next
         End If
 
         If UBound(bordo) = UBound(x) Then
             For item = inf To sup
-                PanelSlots(item).BorderStyle = bordo(item - inf)
+                pt(item).BorderStyle = bordo(item - inf)
             Next
         Else
             For item = inf To sup
-                PanelSlots(item).BorderStyle = bordo(0)
+                pt(item).BorderStyle = bordo(0)
 
             Next
         End If
         For item = inf To sup
             ' AutoSize makes each slot take the natural size of its image, so the image must be
             ' set before the width and height are read below.
-            PanelSlots(item).SizeMode = PictureBoxSizeMode.AutoSize
+            pt(item).SizeMode = PictureBoxSizeMode.AutoSize
         Next
         If UBound(imm) = UBound(x) Then
             For item = inf To sup
-                PanelSlots(item).image = mag_imm_picturebox(imm(item - inf)).image
+                pt(item).image = mag_imm_picturebox(imm(item - inf)).image
             Next
         Else
             For item = inf To sup
-                PanelSlots(item).image = mag_imm_picturebox(imm(0)).image
+                pt(item).image = mag_imm_picturebox(imm(0)).image
             Next
         End If
         ' These arrays hold the natural sizes and are indexed from 0, matching the offset item -
         ' inf.
         Dim originalwidth(UBound(x)), originalheigth(UBound(x))
         For item = 0 To UBound(x)
-            originalwidth(item) = (PanelSlots(inf + item).Width)
+            originalwidth(item) = (pt(inf + item).Width)
         Next
         For item = 0 To UBound(x)
-            originalheigth(item) = (PanelSlots(inf + item).Height)
+            originalheigth(item) = (pt(inf + item).Height)
         Next
         ' A natural width of 40 with coeff 0.5 becomes 20, and is then multiplied by RecordSet
         ' when it is applied.
@@ -87,23 +87,23 @@ Partial Module prep_imm
         For item = inf To sup
             ' StretchImage makes the image fill the scaled size instead of resetting the slot to
             ' the natural size.
-            PanelSlots(item).sizemode = PictureBoxSizeMode.StretchImage
+            pt(item).sizemode = PictureBoxSizeMode.StretchImage
         Next
         For item = inf To sup
-            PanelSlots(item).Width = originalwidth(item - inf) * RecordSet
+            pt(item).Width = originalwidth(item - inf) * rs
         Next
         For item = inf To sup
-            PanelSlots(item).Height = originalheigth(item - inf) * RecordHeader
+            pt(item).Height = originalheigth(item - inf) * FontScale
         Next
 
         'assegnazione delle immagini
         If UBound(imm) = UBound(x) Then
             For item = inf To sup
-                PanelSlots(item).image = mag_imm_picturebox(imm(item - inf)).image
+                pt(item).image = mag_imm_picturebox(imm(item - inf)).image
             Next
         Else
             For item = inf To sup
-                PanelSlots(item).image = mag_imm_picturebox(imm(0)).image
+                pt(item).image = mag_imm_picturebox(imm(0)).image
             Next
         End If
 
@@ -111,27 +111,27 @@ Partial Module prep_imm
         For item = inf To sup
             ' Moving Top up by the height makes y mark the bottom edge: a top of 300 with height
             ' 50 becomes 250.
-            PanelSlots(item).Top = PanelSlots(item).Top - PanelSlots(item).Height
+            pt(item).Top = pt(item).Top - pt(item).Height
         Next
 
         ' Slots made visible here add to the count taken at the start of the next call.
         If UBound(vis) = UBound(x) Then
             For item = inf To sup
-                PanelSlots(item).Visible = vis(item - inf)
+                pt(item).Visible = vis(item - inf)
             Next
         Else
             For item = inf To sup
-                PanelSlots(item).Visible = vis(0)
+                pt(item).Visible = vis(0)
             Next
         End If
         For item = inf To sup
-            PanelSlots(item).Enabled = True
+            pt(item).Enabled = True
         Next
         For item = inf To sup
-            PanelSlots(item).BringToFront()
+            pt(item).BringToFront()
         Next
         For item = inf To sup
-            PanelSlots(item).backcolor = Color.Transparent
+            pt(item).backcolor = Color.Transparent
         Next
     End Sub
 End Module

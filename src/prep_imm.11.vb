@@ -11,7 +11,7 @@ Partial Module prep_imm
         For contatore = 1 To 50
             ' Slots 1 to 50 tagged "attiva" are counted as already in use, and the new boxes are
             ' placed after them.
-            If ThirdPanelSlots(contatore).tag = "attiva" Then
+            If p3_t(contatore).tag = "attiva" Then
                 attive += 1
             End If
         Next
@@ -23,38 +23,38 @@ Partial Module prep_imm
         For contatore = primo To ultimo
             ' List values are multiplied by RecordSet horizontally and by RecordHeader vertically
             ' to get pixels.
-            ThirdPanelSlots(contatore).Left = x(contatore - primo) * RecordSet
+            p3_t(contatore).Left = x(contatore - primo) * rs
         Next
         If UBound(y) = UBound(x) Then
             For contatore = primo To ultimo
-                ThirdPanelSlots(contatore).Top = y(contatore - primo) * RecordHeader
+                p3_t(contatore).Top = y(contatore - primo) * FontScale
             Next
         Else
             For contatore = primo To ultimo
-                ThirdPanelSlots(contatore).Top = y(0) * RecordHeader
+                p3_t(contatore).Top = y(0) * FontScale
             Next
         End If
         If UBound(bordo) = UBound(x) Then
             For contatore = primo To ultimo
-                ThirdPanelSlots(contatore).BorderStyle = bordo(contatore - primo)
+                p3_t(contatore).BorderStyle = bordo(contatore - primo)
             Next
         Else
             For contatore = primo To ultimo
-                ThirdPanelSlots(contatore).BorderStyle = bordo(0)
+                p3_t(contatore).BorderStyle = bordo(0)
             Next
         End If
         For contatore = primo To ultimo
             ' AutoSize makes each box take the natural size of the image assigned below, which is
             ' then read as the starting size.
-            ThirdPanelSlots(contatore).SizeMode = PictureBoxSizeMode.AutoSize
+            p3_t(contatore).SizeMode = PictureBoxSizeMode.AutoSize
         Next
         If UBound(imm) = UBound(x) Then
             For contatore = primo To ultimo
-                ThirdPanelSlots(contatore).image = mag_imm_picturebox(imm(contatore - primo)).image
+                p3_t(contatore).image = mag_imm_picturebox(imm(contatore - primo)).image
             Next
         Else
             For contatore = primo To ultimo
-                ThirdPanelSlots(contatore).image = mag_imm_picturebox(imm(0)).image
+                p3_t(contatore).image = mag_imm_picturebox(imm(0)).image
             Next
         End If
 
@@ -64,10 +64,10 @@ Partial Module prep_imm
 
         'imposta le dimensioni x e y iniziali
         For contatore = 0 To UBound(x) Step 1
-            xl(contatore) = ThirdPanelSlots(primo + contatore).Width
+            xl(contatore) = p3_t(primo + contatore).Width
         Next
         For contatore = 0 To UBound(x) Step 1
-            yl(contatore) = ThirdPanelSlots(primo + contatore).Height
+            yl(contatore) = p3_t(primo + contatore).Height
         Next
 
         'imposta le dimensioni del coeff
@@ -98,48 +98,48 @@ Partial Module prep_imm
         For contatore = primo To ultimo Step 1
             ' StretchImage is set before the new size, so the box keeps the given size and the
             ' image fills it.
-            ThirdPanelSlots(contatore).sizemode = PictureBoxSizeMode.StretchImage
+            p3_t(contatore).sizemode = PictureBoxSizeMode.StretchImage
         Next
         For contatore = primo To ultimo Step 1
-            ThirdPanelSlots(contatore).Width = xl(contatore - primo) * RecordSet
+            p3_t(contatore).Width = xl(contatore - primo) * rs
         Next
         For contatore = primo To ultimo Step 1
-            ThirdPanelSlots(contatore).Height = yl(contatore - primo) * RecordHeader
+            p3_t(contatore).Height = yl(contatore - primo) * FontScale
         Next
 
 
         If UBound(imm) = UBound(x) Then
             For contatore = primo To ultimo
-                ThirdPanelSlots(contatore).image = mag_imm_picturebox(imm(contatore - primo)).image
+                p3_t(contatore).image = mag_imm_picturebox(imm(contatore - primo)).image
             Next
         Else
             For contatore = primo To ultimo
-                ThirdPanelSlots(contatore).image = mag_imm_picturebox(imm(0)).image
+                p3_t(contatore).image = mag_imm_picturebox(imm(0)).image
             Next
         End If
         For contatore = primo To ultimo
             ' Moving each box up by its height makes y its bottom edge, so boxes of different
             ' heights share a baseline: y gives 200, height 60, top becomes 140.
-            ThirdPanelSlots(contatore).Top = ThirdPanelSlots(contatore).Top - ThirdPanelSlots(contatore).Height
+            p3_t(contatore).Top = p3_t(contatore).Top - p3_t(contatore).Height
         Next
         If UBound(vis) = UBound(x) Then
             For contatore = primo To ultimo
-                ThirdPanelSlots(contatore).Visible = vis(contatore - primo)
+                p3_t(contatore).Visible = vis(contatore - primo)
             Next
         Else
             For contatore = primo To ultimo
-                ThirdPanelSlots(contatore).Visible = vis(0)
+                p3_t(contatore).Visible = vis(0)
             Next
         End If
         For contatore = primo To ultimo
-            ThirdPanelSlots(contatore).Enabled = True
+            p3_t(contatore).Enabled = True
         Next
         For contatore = primo To ultimo
             ' Boxes are brought forward in list order, so later boxes end up above earlier ones.
-            ThirdPanelSlots(contatore).BringToFront()
+            p3_t(contatore).BringToFront()
         Next
         For contatore = primo To ultimo
-            ThirdPanelSlots(contatore).backcolor = Color.Transparent
+            p3_t(contatore).backcolor = Color.Transparent
         Next
 
     End Sub

@@ -5,7 +5,7 @@ Partial Module prep_imm
         ' Counts every visible slot among 1 to 50 wherever it sits, so the new batch goes just
         ' past that count.
         For I = 1 To 50
-            If variabili_public.PanelSlots(I).visible = True Then
+            If variabili_public.pt(I).visible = True Then
                 c = c + 1
             End If
         Next
@@ -15,43 +15,43 @@ Partial Module prep_imm
         Q2 = Q1 + UBound(x)
 
         For I = Q1 To Q2
-            variabili_public.PanelSlots(I).Left = x(I - Q1) * variabili_public.RecordSet
+            variabili_public.pt(I).Left = x(I - Q1) * variabili_public.rs
         Next
         ' When y has as many entries as x, each slot gets its own value; otherwise every slot
         ' shares y(0). Border, image, coeff and vis follow the same rule.
         If UBound(y) = UBound(x) Then
             For I = Q1 To Q2
-                variabili_public.PanelSlots(I).Top = y(I - Q1) * variabili_public.RecordHeader
+                variabili_public.pt(I).Top = y(I - Q1) * variabili_public.FontScale
             Next
         Else
             For I = Q1 To Q2
-                variabili_public.PanelSlots(I).Top = y(0) * variabili_public.RecordHeader
+                variabili_public.pt(I).Top = y(0) * variabili_public.FontScale
             Next
         End If
 
         If UBound(bordo) = UBound(x) Then
             For I = Q1 To Q2
-                variabili_public.PanelSlots(I).BorderStyle = bordo(I - Q1)
+                variabili_public.pt(I).BorderStyle = bordo(I - Q1)
             Next
         Else
             For I = Q1 To Q2
-                variabili_public.PanelSlots(I).BorderStyle = bordo(0)
+                variabili_public.pt(I).BorderStyle = bordo(0)
             Next
         End If
 
         For I = Q1 To Q2
             ' AutoSize makes each box take its image's natural size, which the Width and Height
             ' reads below pick up as the base size.
-            variabili_public.PanelSlots(I).SizeMode = PictureBoxSizeMode.AutoSize
+            variabili_public.pt(I).SizeMode = PictureBoxSizeMode.AutoSize
         Next
 
         If UBound(imm) = UBound(x) Then
             For I = Q1 To Q2
-                variabili_public.PanelSlots(I).Image = variabili_public.mag_imm_picturebox(imm(I - Q1)).Image
+                variabili_public.pt(I).Image = variabili_public.mag_imm_picturebox(imm(I - Q1)).Image
             Next
         Else
             For I = Q1 To Q2
-                variabili_public.PanelSlots(I).Image = variabili_public.mag_imm_picturebox(imm(0)).Image
+                variabili_public.pt(I).Image = variabili_public.mag_imm_picturebox(imm(0)).Image
             Next
         End If
 
@@ -60,10 +60,10 @@ Partial Module prep_imm
         ' den and q4 hold base widths and heights indexed from 0, matching x, before coeff scales
         ' them.
         For c = 0 To UBound(x)
-            den(c) = variabili_public.PanelSlots(Q1 + c).Width
+            den(c) = variabili_public.pt(Q1 + c).Width
         Next
         For c = 0 To UBound(x)
-            q4(c) = variabili_public.PanelSlots(Q1 + c).Height
+            q4(c) = variabili_public.pt(Q1 + c).Height
         Next
 
         If UBound(coeff) = UBound(x) Then
@@ -89,54 +89,54 @@ Partial Module prep_imm
         For I = Q1 To Q2
             ' StretchImage lets the box take the scaled size below, with the image stretched to
             ' fill it.
-            variabili_public.PanelSlots(I).sizemode = PictureBoxSizeMode.StretchImage
+            variabili_public.pt(I).sizemode = PictureBoxSizeMode.StretchImage
         Next
 
         For I = Q1 To Q2
             ' Width uses RecordSet and Height uses RecordHeader, the same factors as Left and Top,
             ' so sizes and positions scale alike.
-            variabili_public.PanelSlots(I).Width = den(I - Q1) * variabili_public.RecordSet
+            variabili_public.pt(I).Width = den(I - Q1) * variabili_public.rs
         Next
         For I = Q1 To Q2
-            variabili_public.PanelSlots(I).Height = q4(I - Q1) * variabili_public.RecordHeader
+            variabili_public.pt(I).Height = q4(I - Q1) * variabili_public.FontScale
         Next
 
         If UBound(imm) = UBound(x) Then
             For I = Q1 To Q2
-                variabili_public.PanelSlots(I).Image = variabili_public.mag_imm_picturebox(imm(I - Q1)).Image
+                variabili_public.pt(I).Image = variabili_public.mag_imm_picturebox(imm(I - Q1)).Image
             Next
         Else
             For I = Q1 To Q2
-                variabili_public.PanelSlots(I).Image = variabili_public.mag_imm_picturebox(imm(0)).Image
+                variabili_public.pt(I).Image = variabili_public.mag_imm_picturebox(imm(0)).Image
             Next
         End If
 
         For I = Q1 To Q2
             ' Subtracting the final height makes the given y the bottom edge of each box, so this
             ' must follow the height assignment.
-            variabili_public.PanelSlots(I).Top = variabili_public.PanelSlots(I).Top - variabili_public.PanelSlots(I).Height
+            variabili_public.pt(I).Top = variabili_public.pt(I).Top - variabili_public.pt(I).Height
         Next
 
         If UBound(vis) = UBound(x) Then
             For I = Q1 To Q2
-                variabili_public.PanelSlots(I).Visible = vis(I - Q1)
+                variabili_public.pt(I).Visible = vis(I - Q1)
             Next
         Else
             For I = Q1 To Q2
-                variabili_public.PanelSlots(I).Visible = vis(0)
+                variabili_public.pt(I).Visible = vis(0)
             Next
         End If
 
         For I = Q1 To Q2
-            variabili_public.PanelSlots(I).enabled = True
+            variabili_public.pt(I).enabled = True
         Next
         For I = Q1 To Q2
             ' Later slots are brought forward last, so where boxes overlap the highest slot ends
             ' up on top.
-            variabili_public.PanelSlots(I).BringToFront()
+            variabili_public.pt(I).BringToFront()
         Next
         For I = Q1 To Q2
-            variabili_public.PanelSlots(I).backcolor = Color.Transparent
+            variabili_public.pt(I).backcolor = Color.Transparent
         Next
 
     End Sub

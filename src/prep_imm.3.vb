@@ -21,37 +21,37 @@ Partial Module prep_imm
         ' alt(0), which must then exist.
         If UBound(alt) = UBound(x) Then
             For t = n0 To n1
-                FirstPanelSlots(t).Height = alt(t - n0) * RecordHeader
+                FirstPanelSlots(t).Height = alt(t - n0) * FontScale
             Next
         Else
             For t = n0 To n1
-                FirstPanelSlots(t).Height = alt(0) * RecordHeader
+                FirstPanelSlots(t).Height = alt(0) * FontScale
             Next
         End If
 
 
         If UBound(larg) = UBound(x) Then
             For t = n0 To n1
-                FirstPanelSlots(t).Width = larg(t - n0) * RecordSet
+                FirstPanelSlots(t).Width = larg(t - n0) * rs
             Next
         Else
             For t = n0 To n1
-                FirstPanelSlots(t).Width = larg(0) * RecordSet
+                FirstPanelSlots(t).Width = larg(0) * rs
             Next
         End If
 
 
         ' Left has no shared form: x always supplies one value per slot.
         For t = n0 To n1
-            FirstPanelSlots(t).Left = x(t - n0) * RecordSet
+            FirstPanelSlots(t).Left = x(t - n0) * rs
         Next
         If UBound(y) = UBound(x) Then
             For t = n0 To n1
-                FirstPanelSlots(t).Top = y(t - n0) * RecordHeader
+                FirstPanelSlots(t).Top = y(t - n0) * FontScale
             Next
         Else
             For t = n0 To n1
-                FirstPanelSlots(t).Top = y(0) * RecordHeader
+                FirstPanelSlots(t).Top = y(0) * FontScale
             Next
         End If
 

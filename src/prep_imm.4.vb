@@ -35,13 +35,13 @@ Partial Module prep_imm
             For i = firstIndex To lastIndex
                 With FirstPanelSlots(i)
 
-                    .Height = alt(i - firstIndex) * RecordHeader
+                    .Height = alt(i - firstIndex) * FontScale
                 End With
             Next
         Else
             For i = firstIndex To lastIndex
                 With FirstPanelSlots(i)
-                    .Height = alt(0) * RecordHeader
+                    .Height = alt(0) * FontScale
                 End With
             Next
         End If
@@ -50,13 +50,13 @@ Partial Module prep_imm
             For i = firstIndex To lastIndex
                 With FirstPanelSlots(i)
 
-                    .Width = larg(i - firstIndex) * RecordSet
+                    .Width = larg(i - firstIndex) * rs
                 End With
             Next
         Else
             For i = firstIndex To lastIndex
                 With FirstPanelSlots(i)
-                    .Width = larg(0) * RecordSet
+                    .Width = larg(0) * rs
                 End With
             Next
         End If
@@ -66,7 +66,7 @@ Partial Module prep_imm
         For i = firstIndex To lastIndex
             With FirstPanelSlots(i)
 
-                .Left = x(i - firstIndex) * RecordSet
+                .Left = x(i - firstIndex) * rs
             End With
         Next
 
@@ -74,13 +74,13 @@ Partial Module prep_imm
             For i = firstIndex To lastIndex
                 With FirstPanelSlots(i)
 
-                    .Top = y(i - firstIndex) * RecordHeader
+                    .Top = y(i - firstIndex) * FontScale
                 End With
             Next
         Else
             For i = firstIndex To lastIndex
                 With FirstPanelSlots(i)
-                    .Top = y(0) * RecordHeader
+                    .Top = y(0) * FontScale
                 End With
             Next
         End If

@@ -11,7 +11,7 @@ Partial Module prep_imm
         Dim d
         d = 0
         For c = 1 To 40
-            If PanelSlots(c).visible = True Then
+            If pt(c).visible = True Then
                 d = d + 1
             End If
         Next
@@ -22,32 +22,32 @@ Partial Module prep_imm
         b = a + UBound(x)
         For c = a To b
 
-            PanelSlots(c).Left = ((x(c - a)) * RecordSet)
+            pt(c).Left = ((x(c - a)) * rs)
         Next
         ' A y with as many items as x sets each slot's Top on its own. Otherwise every slot uses
         ' y(0). The border, image and scale steps below follow the same rule.
         If Not UBound(y) <> UBound(x) Then
             For c = a To b
 
-                PanelSlots(c).Top = ((y(c - a)) * RecordHeader)
+                pt(c).Top = ((y(c - a)) * FontScale)
             Next
         End If
         If UBound(y) <> UBound(x) Then
             For c = a To b
 
-                PanelSlots(c).Top = ((y(0)) * RecordHeader)
+                pt(c).Top = ((y(0)) * FontScale)
             Next
         End If
         If Not UBound(bordo) <> UBound(x) Then
             For c = a To b
 
-                PanelSlots(c).BorderStyle = bordo(c - a)
+                pt(c).BorderStyle = bordo(c - a)
             Next
         End If
         If UBound(bordo) <> UBound(x) Then
             For c = a To b
 
-                PanelSlots(c).BorderStyle = bordo(0)
+                pt(c).BorderStyle = bordo(0)
             Next
         End If
 
@@ -55,18 +55,18 @@ Partial Module prep_imm
 
             ' AutoSize lets each slot take on its image's own size, which the loops at 72 and 75
             ' then read.
-            PanelSlots(c).SizeMode = PictureBoxSizeMode.AutoSize
+            pt(c).SizeMode = PictureBoxSizeMode.AutoSize
         Next
         If Not UBound(imm) <> UBound(x) Then
             For c = a To b
 
-                PanelSlots(c).image = mag_imm_picturebox(((imm(c - a)))).image
+                pt(c).image = mag_imm_picturebox(((imm(c - a)))).image
             Next
         End If
         If UBound(imm) <> UBound(x) Then
             For c = a To b
 
-                PanelSlots(c).image = mag_imm_picturebox((imm(0))).image
+                pt(c).image = mag_imm_picturebox((imm(0))).image
             Next
         End If
         Dim e()
@@ -76,10 +76,10 @@ Partial Module prep_imm
         ' Stores each slot's Width and Height, so they can be scaled before StretchImage changes
         ' the sizing mode.
         For c = 0 To UBound(x)
-            e(c) = PanelSlots(a + c).Width
+            e(c) = pt(a + c).Width
         Next
         For c = 0 To UBound(x)
-            g(c) = PanelSlots(a + c).Height
+            g(c) = pt(a + c).Height
         Next
         If UBound(coeff) = UBound(x) Then
             For c = 0 To UBound(x)
@@ -103,53 +103,53 @@ Partial Module prep_imm
         End If
         ' StretchImage makes the image fill the scaled size instead of its own size.
         For c = a To b
-            PanelSlots(c).sizemode = PictureBoxSizeMode.StretchImage
+            pt(c).sizemode = PictureBoxSizeMode.StretchImage
 
         Next
         For c = a To b
 
             ' A 50-pixel image with coeff 2 and RecordSet 1.5 gets Width 150.
-            PanelSlots(c).Width = e(c - a) * RecordSet
+            pt(c).Width = e(c - a) * rs
         Next
         For c = a To b
 
-            PanelSlots(c).Height = g(c - a) * RecordHeader
+            pt(c).Height = g(c - a) * FontScale
         Next
         ' Sets the image again after the switch to StretchImage, using the same shared-or-own
         ' rule.
         If UBound(imm) = UBound(x) Then
             For c = a To b
-                PanelSlots(c).image = mag_imm_picturebox(((imm(c - a)))).image
+                pt(c).image = mag_imm_picturebox(((imm(c - a)))).image
             Next
         End If
         If Not (UBound(imm) = UBound(x)) Then
             For c = a To b
-                PanelSlots(c).image = mag_imm_picturebox(((imm(0)))).image
+                pt(c).image = mag_imm_picturebox(((imm(0)))).image
             Next
         End If
         For c = a To b
 
             ' Must come after the height is set: it lifts the slot by its height, so y marks the
             ' bottom edge.
-            PanelSlots(c).Top = PanelSlots(c).Top - PanelSlots(c).Height
+            pt(c).Top = pt(c).Top - pt(c).Height
         Next
         For c = a To b
 
-            PanelSlots(c).Visible = (True)
+            pt(c).Visible = (True)
         Next
         For c = a To b
 
-            PanelSlots(c).Enabled = True
+            pt(c).Enabled = True
         Next
         For c = a To b
 
             ' Slots are brought forward in order, so later pictures end up above earlier ones.
-            PanelSlots(c).BringToFront()
+            pt(c).BringToFront()
         Next
 
         For c = a To b
 
-            PanelSlots(c).backcolor = (Color.Transparent)
+            pt(c).backcolor = (Color.Transparent)
         Next
     End Sub
 

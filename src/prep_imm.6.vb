@@ -13,7 +13,7 @@ Partial Module prep_imm
         ' Only slots 1 to 40 are counted, so the count is at most 40.
         pt_inat = 0
         For i = 1 To 40
-            If PanelSlots(i).tag = "attiva" Then
+            If pt(i).tag = "attiva" Then
                 pt_inat = pt_inat + 1
             End If
         Next
@@ -22,55 +22,55 @@ Partial Module prep_imm
         in1 = LBound(x) + 1 + pt_inat
         in2 = in1 + UBound(x)
         For i = in1 To in2
-            PanelSlots(i).tag = "attiva"
+            pt(i).tag = "attiva"
         Next
         For i = in1 To in2
-            PanelSlots(i).Left = x(i - in1) * RecordSet
+            pt(i).Left = x(i - in1) * rs
         Next
         ' For y, bordo, imm and coeff alike, an array the same length as x gives one value per
         ' slot; any other length gives every slot element 0.
         If UBound(y) = UBound(x) Then
             For i = in1 To in2
-                PanelSlots(i).Top = y(i - in1) * RecordHeader
+                pt(i).Top = y(i - in1) * FontScale
             Next
         End If
         If UBound(y) <> UBound(x) Then
             For i = in1 To in2
-                PanelSlots(i).Top = y(0) * RecordHeader
+                pt(i).Top = y(0) * FontScale
             Next
         End If
         If UBound(bordo) = UBound(x) Then
             For i = in1 To in2
-                PanelSlots(i).BorderStyle = bordo(i - in1)
+                pt(i).BorderStyle = bordo(i - in1)
             Next
         End If
         If UBound(bordo) <> UBound(x) Then
             For i = in1 To in2
-                PanelSlots(i).BorderStyle = bordo(0)
+                pt(i).BorderStyle = bordo(0)
             Next
         End If
         ' AutoSize makes Width and Height take the image's own size, which the loops below read as
         ' the base for scaling.
         For i = in1 To in2
-            PanelSlots(i).SizeMode = PictureBoxSizeMode.AutoSize
+            pt(i).SizeMode = PictureBoxSizeMode.AutoSize
         Next
         If UBound(imm) = UBound(x) Then
             For i = in1 To in2
-                PanelSlots(i).image = mag_imm_picturebox(imm(i - in1)).image
+                pt(i).image = mag_imm_picturebox(imm(i - in1)).image
             Next
         End If
         If UBound(imm) <> UBound(x) Then
             For i = in1 To in2
-                PanelSlots(i).image = mag_imm_picturebox(imm(0)).image
+                pt(i).image = mag_imm_picturebox(imm(0)).image
             Next
         End If
         Dim l1(UBound(x)) As Object
         Dim l2(UBound(x)) As Object
         For i = 0 To UBound(x)
-            l1(i) = PanelSlots(in1 + i).Width
+            l1(i) = pt(in1 + i).Width
         Next
         For i = 0 To UBound(x)
-            l2(i) = PanelSlots(in1 + i).Height
+            l2(i) = pt(in1 + i).Height
         Next
         If UBound(coeff) = UBound(x) Then
             For i = 0 To UBound(x)
@@ -93,41 +93,41 @@ Partial Module prep_imm
             Next
         End If
         For i = in1 To in2
-            PanelSlots(i).sizemode = PictureBoxSizeMode.StretchImage
+            pt(i).sizemode = PictureBoxSizeMode.StretchImage
         Next
         For i = in1 To in2
             ' A 40-pixel-wide image with coeff 0.5 gives l1 of 20, which is then multiplied by
             ' RecordSet as the position was.
-            PanelSlots(i).Width = l1(i - in1) * RecordSet
+            pt(i).Width = l1(i - in1) * rs
         Next
         For i = in1 To in2
-            PanelSlots(i).Height = l2(i - in1) * RecordHeader
+            pt(i).Height = l2(i - in1) * FontScale
         Next
         If UBound(imm) = UBound(x) Then
             For i = in1 To in2
-                PanelSlots(i).image = mag_imm_picturebox(imm(i - in1)).image
+                pt(i).image = mag_imm_picturebox(imm(i - in1)).image
             Next
         End If
         If UBound(imm) <> UBound(x) Then
             For i = in1 To in2
-                PanelSlots(i).image = mag_imm_picturebox(imm(0)).image
+                pt(i).image = mag_imm_picturebox(imm(0)).image
             Next
         End If
         ' Subtracting the height makes y mark each picture's bottom edge rather than its top.
         For i = in1 To in2
-            PanelSlots(i).Top = PanelSlots(i).Top - PanelSlots(i).Height
+            pt(i).Top = pt(i).Top - pt(i).Height
         Next
         For i = in1 To in2
-            PanelSlots(i).Visible = True
+            pt(i).Visible = True
         Next
         For i = in1 To in2
-            PanelSlots(i).Enabled = True
+            pt(i).Enabled = True
         Next
         For i = in1 To in2
-            PanelSlots(i).BringToFront()
+            pt(i).BringToFront()
         Next
         For i = in1 To in2
-            PanelSlots(i).backcolor = Color.Transparent
+            pt(i).backcolor = Color.Transparent
         Next
 
 

@@ -16,44 +16,44 @@ Partial Module prep_imm
         ' never sets that tag.
         ni = 0
         For i = 1 To 90
-            If PanelSlots(i).tag = "attiva" Then ni = ni + 1
+            If pt(i).tag = "attiva" Then ni = ni + 1
         Next i
         ' With a zero-based x of three values and four active slots, il = 0+1+4 = 5 and fl = 5+2 =
         ' 7.
         il = LBound(x) + 1 + ni
         fl = il + UBound(x)
         For i = il To fl
-            PanelSlots(i).Left = x(i - il) * RecordSet
+            pt(i).Left = x(i - il) * rs
         Next i
         If UBound(y) = UBound(x) Then
             For i = il To fl
-                PanelSlots(i).Top = y(i - il) * RecordHeader
+                pt(i).Top = y(i - il) * FontScale
             Next i
         Else
             For i = il To fl
-                PanelSlots(i).Top = y(0) * RecordHeader
+                pt(i).Top = y(0) * FontScale
             Next i
         End If
         If UBound(bordo) = UBound(x) Then
             For i = il To fl
-                PanelSlots(i).BorderStyle = bordo(i - il)
+                pt(i).BorderStyle = bordo(i - il)
             Next i
         Else
             For i = il To fl
-                PanelSlots(i).BorderStyle = bordo(0)
+                pt(i).BorderStyle = bordo(0)
             Next i
         End If
         ' Each image is assigned before the widths and heights are read below.
         For i = il To fl
-            PanelSlots(i).SizeMode = PictureBoxSizeMode.CenterImage
+            pt(i).SizeMode = PictureBoxSizeMode.CenterImage
         Next i
         If UBound(imm) = UBound(x) Then
             For i = il To fl
-                PanelSlots(i).image = mag_imm_picturebox(imm(i - il)).image
+                pt(i).image = mag_imm_picturebox(imm(i - il)).image
             Next i
         Else
             For i = il To fl
-                PanelSlots(i).image = mag_imm_picturebox(imm(0)).image
+                pt(i).image = mag_imm_picturebox(imm(0)).image
             Next i
         End If
         ' The current width and height of each box are copied, then multiplied by its coefficient;
@@ -61,10 +61,10 @@ Partial Module prep_imm
         ReDim mioarr(UBound(x))
         ReDim miolarr(UBound(x))
         For i = 0 To UBound(x)
-            mioarr(i) = PanelSlots(il + i).Width
+            mioarr(i) = pt(il + i).Width
         Next i
         For i = 0 To UBound(x)
-            miolarr(i) = PanelSlots(il + i).Height
+            miolarr(i) = pt(il + i).Height
         Next i
         If UBound(coeff) = UBound(x) Then
             For i = 0 To UBound(x)
@@ -85,49 +85,49 @@ Partial Module prep_imm
             Next i
         End If
         For i = il To fl
-            PanelSlots(i).sizemode = PictureBoxSizeMode.StretchImage
+            pt(i).sizemode = PictureBoxSizeMode.StretchImage
         Next i
         For i = il To fl
             ' The scaled sizes are multiplied by RecordSet and RecordHeader, like the positions.
-            PanelSlots(i).Width = mioarr(i - il) * RecordSet
+            pt(i).Width = mioarr(i - il) * rs
         Next i
         For i = il To fl
-            PanelSlots(i).Height = miolarr(i - il) * RecordHeader
+            pt(i).Height = miolarr(i - il) * FontScale
         Next i
         ' The images are assigned again now that the boxes stretch them to their new size.
         If UBound(imm) = UBound(x) Then
             For i = il To fl
-                PanelSlots(i).image = mag_imm_picturebox(imm(i - il)).image
+                pt(i).image = mag_imm_picturebox(imm(i - il)).image
             Next i
         Else
             For i = il To fl
-                PanelSlots(i).image = mag_imm_picturebox(imm(0)).image
+                pt(i).image = mag_imm_picturebox(imm(0)).image
             Next i
         End If
 
         ' Moving each box up by its height makes y its bottom edge; a Top of 300 and a height of
         ' 60 give 240.
         For i = il To fl
-            PanelSlots(i).Top = PanelSlots(i).Top - PanelSlots(i).Height
+            pt(i).Top = pt(i).Top - pt(i).Height
         Next i
         If UBound(vis) = UBound(x) Then
             For i = il To fl
-                PanelSlots(i).Visible = vis(i - il)
+                pt(i).Visible = vis(i - il)
             Next i
         Else
             For i = il To fl
-                PanelSlots(i).Visible = vis(0)
+                pt(i).Visible = vis(0)
             Next i
         End If
         ' Every placed box is enabled and raised above the other controls, even when vis hides it.
         For i = il To fl
-            PanelSlots(i).Enabled = True
+            pt(i).Enabled = True
         Next i
         For i = il To fl
-            PanelSlots(i).BringToFront()
+            pt(i).BringToFront()
         Next i
         For i = il To fl
-            PanelSlots(i).backcolor = Color.Transparent
+            pt(i).backcolor = Color.Transparent
         Next i
 
     End Sub

@@ -3,7 +3,7 @@ Partial Module prep_imm
         Dim j, k, attive As Object, di
         attive = 0
         For k = 1 To 170
-            If PanelSlots(k).tag = "attiva" Then attive += 1
+            If pt(k).tag = "attiva" Then attive += 1
         Next k
         ' Free slots are assumed to follow the active ones from slot 1, so with a zero-based x the
         ' run starts at attive + 1. Example: 3 active slots and x with UBound 3 give di = 4 and j
@@ -14,57 +14,57 @@ Partial Module prep_imm
         ' Tagging the run marks it as taken, so the next call counts these slots too and starts
         ' after them.
         For k = di To j
-            PanelSlots(k).tag = "attiva"
+            pt(k).tag = "attiva"
         Next k
 
         For k = di To j
-            PanelSlots(k).Left = x(k - di) * RecordSet
+            pt(k).Left = x(k - di) * rs
         Next k
         ' y, bordo, imm, coeff and vis all follow one rule: if the array has as many entries as x,
         ' each picture gets its own value; otherwise element 0 is shared by all of them.
         If UBound(y) = UBound(x) Then
             For k = di To j
-                PanelSlots(k).Top = y(k - di) * RecordHeader
+                pt(k).Top = y(k - di) * FontScale
             Next k
         Else
             For k = di To j
-                PanelSlots(k).Top = y(0) * RecordHeader
+                pt(k).Top = y(0) * FontScale
             Next k
         End If
         If UBound(bordo) = UBound(x) Then
             For k = di To j
-                PanelSlots(k).BorderStyle = bordo(k - di)
+                pt(k).BorderStyle = bordo(k - di)
             Next k
         Else
             For k = di To j
-                PanelSlots(k).BorderStyle = bordo(0)
+                pt(k).BorderStyle = bordo(0)
             Next k
         End If
 
         ' AutoSize makes Width and Height match the image's natural size, which the scaling below
         ' reads back.
         For k = di To j
-            PanelSlots(k).SizeMode = PictureBoxSizeMode.AutoSize
+            pt(k).SizeMode = PictureBoxSizeMode.AutoSize
         Next k
 
         If UBound(imm) = UBound(x) Then
             For k = di To j
-                PanelSlots(k).image = mag_imm_picturebox(imm(k - di)).image
+                pt(k).image = mag_imm_picturebox(imm(k - di)).image
             Next k
         Else
             For k = di To j
-                PanelSlots(k).image = mag_imm_picturebox(imm(0)).image
+                pt(k).image = mag_imm_picturebox(imm(0)).image
             Next k
         End If
         ' lsw and lsh hold each picture's natural size, then multiply it by its coefficient.
         ' Example: width 40 with coeff 1.5 becomes 60, which is then multiplied by RecordSet.
         Dim lsw(UBound(x)), lsh(UBound(x))
         For k = 0 To UBound(x)
-            lsw(k) = PanelSlots(di + k).Width
+            lsw(k) = pt(di + k).Width
         Next k
 
         For k = 0 To UBound(x)
-            lsh(k) = PanelSlots(di + k).Height
+            lsh(k) = pt(di + k).Height
         Next k
 
 
@@ -90,53 +90,53 @@ Partial Module prep_imm
         ' Switching to StretchImage keeps the AutoSize size fixed and stretches the image to fill
         ' the scaled box set next.
         For k = di To j
-            PanelSlots(k).sizemode = PictureBoxSizeMode.StretchImage
+            pt(k).sizemode = PictureBoxSizeMode.StretchImage
         Next k
         For k = di To j
-            PanelSlots(k).Width = lsw(k - di) * RecordSet
+            pt(k).Width = lsw(k - di) * rs
         Next k
         For k = di To j
-            PanelSlots(k).Height = lsh(k - di) * RecordHeader
+            pt(k).Height = lsh(k - di) * FontScale
         Next k
 
         If UBound(imm) = UBound(x) Then
             For k = di To j
-                PanelSlots(k).image = mag_imm_picturebox(imm(k - di)).image
+                pt(k).image = mag_imm_picturebox(imm(k - di)).image
             Next k
         Else
             For k = di To j
-                PanelSlots(k).image = mag_imm_picturebox(imm(0)).image
+                pt(k).image = mag_imm_picturebox(imm(0)).image
             Next k
         End If
         ' The given y becomes the picture's bottom edge, because Top is raised by the scaled
         ' height.
         For k = di To j
-            PanelSlots(k).Top = PanelSlots(k).Top - PanelSlots(k).Height
+            pt(k).Top = pt(k).Top - pt(k).Height
         Next k
 
         If UBound(vis) = UBound(x) Then
             For k = di To j
-                PanelSlots(k).Visible = vis(k - di)
+                pt(k).Visible = vis(k - di)
             Next k
         Else
             For k = di To j
-                PanelSlots(k).Visible = vis(0)
+                pt(k).Visible = vis(0)
             Next k
         End If
 
 
         For k = di To j
-            PanelSlots(k).Enabled = True
+            pt(k).Enabled = True
         Next k
 
 
         ' Bringing the slots to the front draws them over controls they overlap.
         For k = di To j
-            PanelSlots(k).BringToFront()
+            pt(k).BringToFront()
         Next k
 
         For k = di To j
-            PanelSlots(k).backcolor = Color.Transparent
+            pt(k).backcolor = Color.Transparent
         Next
     End Sub
 End Module

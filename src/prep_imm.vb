@@ -16,7 +16,7 @@ Partial Module prep_imm
         ' j ends as the number of visible slots in this range. It is used as an offset, so a
         ' hidden slot between visible ones would let the next layout overwrite a visible slot.
         For i = 1 To 170 Step 1
-            If (variabili_public.PanelSlots(i).visible = True) Then
+            If (variabili_public.pt(i).visible = True) Then
                 j = j + 1
             End If
         Next
@@ -28,75 +28,75 @@ Partial Module prep_imm
         ' example, so alt(0) is used for every height.
         If UBound(alt) = UBound(x) Then
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).Height = alt(i - ic) * variabili_public.RecordHeader
+                variabili_public.pt(i).Height = alt(i - ic) * variabili_public.FontScale
             Next i
         Else
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).Height = alt(0) * variabili_public.RecordHeader
+                variabili_public.pt(i).Height = alt(0) * variabili_public.FontScale
             Next i
         End If
         If UBound(larg) = UBound(x) Then
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).Width = larg(i - ic) * variabili_public.RecordSet
+                variabili_public.pt(i).Width = larg(i - ic) * variabili_public.rs
             Next i
         Else
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).Width = larg(0) * variabili_public.RecordSet
+                variabili_public.pt(i).Width = larg(0) * variabili_public.rs
             Next i
         End If
         ' x has no shared-value branch, because its length decides how many slots are used.
         For i = ic To fi Step 1
-            variabili_public.PanelSlots(i).Left = x(i - ic) * variabili_public.RecordSet
+            variabili_public.pt(i).Left = x(i - ic) * variabili_public.rs
         Next i
         If UBound(y) = UBound(x) Then
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).Top = y(i - ic) * variabili_public.RecordHeader
+                variabili_public.pt(i).Top = y(i - ic) * variabili_public.FontScale
             Next i
         Else
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).Top = y(0) * variabili_public.RecordHeader
+                variabili_public.pt(i).Top = y(0) * variabili_public.FontScale
             Next i
         End If
         If UBound(bordo) = UBound(x) Then
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).BorderStyle = bordo(i - ic)
+                variabili_public.pt(i).BorderStyle = bordo(i - ic)
             Next i
         Else
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).BorderStyle = bordo(0)
+                variabili_public.pt(i).BorderStyle = bordo(0)
             Next i
         End If
         If UBound(adatt) = UBound(x) Then
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).SizeMode = adatt(i - ic)
+                variabili_public.pt(i).SizeMode = adatt(i - ic)
             Next i
         Else
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).SizeMode = adatt(0)
+                variabili_public.pt(i).SizeMode = adatt(0)
             Next i
         End If
         ' Assignments are late bound on Object parameters, so each list element must convert at
         ' run time to the property's type.
         If UBound(imm) = UBound(x) Then
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).image = imm(i - ic)
+                variabili_public.pt(i).image = imm(i - ic)
             Next i
         Else
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).image = imm(0)
+                variabili_public.pt(i).image = imm(0)
             Next i
         End If
         ' Slots are made visible only after they are sized and placed, so the next call's count
         ' includes them.
         For i = ic To fi Step 1
-            variabili_public.PanelSlots(i).Visible = True
+            variabili_public.pt(i).Visible = True
         Next i
         For i = ic To fi Step 1
-            variabili_public.PanelSlots(i).Enabled = True
+            variabili_public.pt(i).Enabled = True
         Next i
         ' Comes last, so any background colour previously left on a reused slot is replaced.
         For i = ic To fi Step 1
-            variabili_public.PanelSlots(i).backcolor = Color.Transparent
+            variabili_public.pt(i).backcolor = Color.Transparent
         Next i
 
     End Sub
@@ -111,7 +111,7 @@ Partial Module prep_imm
         j = 0
         ' The visible-slot count here scans only slots 1 to 50.
         For i = 1 To 50 Step 1
-            If (variabili_public.PanelSlots(i).visible = True) Then
+            If (variabili_public.pt(i).visible = True) Then
                 j = j + 1
             End If
         Next
@@ -119,69 +119,69 @@ Partial Module prep_imm
         fi = ic + UBound(x)
         If UBound(alt) = UBound(x) Then
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).Height = alt(i - ic) * variabili_public.RecordHeader
+                variabili_public.pt(i).Height = alt(i - ic) * variabili_public.FontScale
             Next i
         Else
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).Height = alt(0) * variabili_public.RecordHeader
+                variabili_public.pt(i).Height = alt(0) * variabili_public.FontScale
             Next i
         End If
         If UBound(larg) = UBound(x) Then
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).Width = larg(i - ic) * variabili_public.RecordSet
+                variabili_public.pt(i).Width = larg(i - ic) * variabili_public.rs
             Next i
         Else
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).Width = larg(0) * variabili_public.RecordSet
+                variabili_public.pt(i).Width = larg(0) * variabili_public.rs
             Next i
         End If
         For i = ic To fi Step 1
-            variabili_public.PanelSlots(i).Left = x(i - ic) * variabili_public.RecordSet
+            variabili_public.pt(i).Left = x(i - ic) * variabili_public.rs
         Next i
         If UBound(y) = UBound(x) Then
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).Top = y(i - ic) * variabili_public.RecordHeader
+                variabili_public.pt(i).Top = y(i - ic) * variabili_public.FontScale
             Next i
         Else
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).Top = y(0) * variabili_public.RecordHeader
+                variabili_public.pt(i).Top = y(0) * variabili_public.FontScale
             Next i
         End If
         If UBound(bordo) = UBound(x) Then
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).BorderStyle = bordo(i - ic)
+                variabili_public.pt(i).BorderStyle = bordo(i - ic)
             Next i
         Else
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).BorderStyle = bordo(0)
+                variabili_public.pt(i).BorderStyle = bordo(0)
             Next i
         End If
         If UBound(adatt) = UBound(x) Then
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).SizeMode = adatt(i - ic)
+                variabili_public.pt(i).SizeMode = adatt(i - ic)
             Next i
         Else
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).SizeMode = adatt(0)
+                variabili_public.pt(i).SizeMode = adatt(0)
             Next i
         End If
         ' A single colour in back_color paints every slot. A list as long as x paints slot ic + k
         ' with element k.
         If UBound(back_color) = UBound(x) Then
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).BackColor = back_color(i - ic)
+                variabili_public.pt(i).BackColor = back_color(i - ic)
             Next i
         Else
             For i = ic To fi Step 1
-                variabili_public.PanelSlots(i).BackColor = back_color(0)
+                variabili_public.pt(i).BackColor = back_color(0)
             Next i
         End If
         ' Visible and Enabled are set last, after the colour is assigned.
         For i = ic To fi Step 1
-            variabili_public.PanelSlots(i).Visible = True
+            variabili_public.pt(i).Visible = True
         Next i
         For i = ic To fi Step 1
-            variabili_public.PanelSlots(i).Enabled = True
+            variabili_public.pt(i).Enabled = True
         Next i
     End Sub
 End Module

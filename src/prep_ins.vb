@@ -16,9 +16,9 @@ Module prep_ins
         ArrangeLines(mat_alt, mat_larg, mat_x, mat_y, mat_image, mat_sizeMode, mat_back)
         ' Both slots get a transparent background and slot 2 is raised, so where the two images
         ' overlap the second is drawn over the first.
-        LineSlots(1).backcolor = Color.Transparent
-        LineSlots(2).backcolor = Color.Transparent
-        LineSlots(2).BringToFront()
+        StripLines(1).backcolor = Color.Transparent
+        StripLines(2).backcolor = Color.Transparent
+        StripLines(2).BringToFront()
     End Sub
 
     ''' <summary>
@@ -122,7 +122,7 @@ Module prep_ins
         mat_y = New Object() {y1, y2}
         mat_nome = New String() {"A", "B"}
         ' The font size scales with RecordHeader, so a value of 1.5 gives 27 points.
-        mat_font = New Font() {New Font("arial", 18 * RecordHeader, FontStyle.Bold)}
+        mat_font = New Font() {New Font("arial", 18 * FontScale, FontStyle.Bold)}
         Dim m3, m4 As Object
         m3 = New Integer() {2}
         m4 = New Integer() {1}
@@ -133,7 +133,7 @@ Module prep_ins
         ApplyLabelLayoutWithText(mat_larg, mat_alt, mat_nome, mat_x, mat_y, mat_font, m3, m4, mat_color, mat_Appb)
         ' Raises both label slots above the other controls in their container so the letters stay
         ' visible over the drawing.
-        SecondLabelSlots(1).BringToFront()
-        SecondLabelSlots(2).BringToFront()
+        Line2Cells(1).BringToFront()
+        Line2Cells(2).BringToFront()
     End Sub
 End Module

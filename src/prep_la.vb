@@ -12,110 +12,110 @@ Module prep_la
         ' looks free. LBound of a .NET array is always 0, so istart is temp + 1 and the group
         ' spans as many slots as x has entries: with 3 visible labels and 4 x entries, slots 4 to
         ' 7 are filled.
-        Dim temp = 0 : For SharedIndex = 1 To 70 : If lt(SharedIndex).visible = True Then temp = temp + 1
+        Dim temp = 0 : For SharedIndex = 1 To 70 : If LabelSlots(SharedIndex).visible = True Then temp = temp + 1
         Next : Dim istart = LBound(x) + 1 + temp, iend = istart + UBound(x)
         If UBound(alt) = UBound(x) Then
             For SharedIndex = istart To iend
                 ' Heights and tops scale by FontScale, widths and lefts by rs, so the two axes can
                 ' stretch differently. For example, alt 30 with FontScale 1.2 gives Height 36, and
                 ' larg 100 with rs 1.5 gives Width 150.
-                lt(SharedIndex).Height = alt(SharedIndex - istart) * FontScale
+                LabelSlots(SharedIndex).Height = alt(SharedIndex - istart) * FontScale
             Next
         End If
         If Not UBound(alt) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).Height = alt(0) * FontScale
+                LabelSlots(SharedIndex).Height = alt(0) * FontScale
             Next
         End If
         If UBound(larg) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).Width = larg(SharedIndex - istart) * rs
+                LabelSlots(SharedIndex).Width = larg(SharedIndex - istart) * rs
             Next
         End If
         If Not UBound(larg) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).Width = larg(0) * rs
+                LabelSlots(SharedIndex).Width = larg(0) * rs
             Next
         End If
         For SharedIndex = istart To iend
             ' Left is always taken per slot from x; x is the only list that is never shared.
-            lt(SharedIndex).Left = x(SharedIndex - istart) * rs : Next
+            LabelSlots(SharedIndex).Left = x(SharedIndex - istart) * rs : Next
         If UBound(y) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).Top = y(SharedIndex - istart) * FontScale
+                LabelSlots(SharedIndex).Top = y(SharedIndex - istart) * FontScale
             Next
         End If
         If Not UBound(y) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).Top = y(0) * FontScale
+                LabelSlots(SharedIndex).Top = y(0) * FontScale
             Next
         End If
         If UBound(font) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).font = font(SharedIndex - istart)
+                LabelSlots(SharedIndex).font = font(SharedIndex - istart)
             Next
         End If
         If Not UBound(font) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).font = font(0)
+                LabelSlots(SharedIndex).font = font(0)
             Next
         End If
         ' In this routine the text follows the same rule as the other lists: one string for all
         ' slots unless dati has the same length as x.
         If UBound(dati) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).text = dati(SharedIndex - istart)
+                LabelSlots(SharedIndex).text = dati(SharedIndex - istart)
             Next
         End If
         If Not UBound(dati) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).text = dati(0)
+                LabelSlots(SharedIndex).text = dati(0)
             Next
         End If
         If UBound(fore_c) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).ForeColor = fore_c(SharedIndex - istart)
+                LabelSlots(SharedIndex).ForeColor = fore_c(SharedIndex - istart)
             Next
         End If
         If Not UBound(fore_c) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).ForeColor = fore_c(0)
+                LabelSlots(SharedIndex).ForeColor = fore_c(0)
             Next
         End If
         If UBound(align) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).TextAlign = align(SharedIndex - istart)
+                LabelSlots(SharedIndex).TextAlign = align(SharedIndex - istart)
             Next
         End If
         If Not UBound(align) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).TextAlign = align(0)
+                LabelSlots(SharedIndex).TextAlign = align(0)
             Next
         End If
         If UBound(bordo) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).BorderStyle = bordo(SharedIndex - istart)
+                LabelSlots(SharedIndex).BorderStyle = bordo(SharedIndex - istart)
             Next
         End If
         If Not UBound(bordo) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).BorderStyle = bordo(0)
+                LabelSlots(SharedIndex).BorderStyle = bordo(0)
             Next
         End If
         If UBound(back_color) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).BackColor = back_color(SharedIndex - istart)
+                LabelSlots(SharedIndex).BackColor = back_color(SharedIndex - istart)
             Next
         End If
         If Not UBound(back_color) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).BackColor = back_color(0)
+                LabelSlots(SharedIndex).BackColor = back_color(0)
             Next
         End If
         ' Made visible last. This is what makes the next call on lt start after this group, and a
         ' slot becomes free again only when it is hidden.
         For SharedIndex = istart To iend
-            lt(SharedIndex).Visible = True : Next
+            LabelSlots(SharedIndex).Visible = True : Next
     End Sub
     ''' <summary>
     ''' Same scheme on Line2Cells, counting slots 1 to 90. Font, align and bordo come before
@@ -319,93 +319,93 @@ Module prep_la
     ''' is that of ApplyLabelLayoutWithText.
     ''' </summary>
     Sub p_l_trasp(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal font, ByVal align, ByVal bordo, ByVal back_color, ByVal fore_c)
-        Dim temp = 0 : For SharedIndex = 1 To 70 : If lt(SharedIndex).visible = True Then temp = temp + 1
+        Dim temp = 0 : For SharedIndex = 1 To 70 : If LabelSlots(SharedIndex).visible = True Then temp = temp + 1
         Next : Dim istart = LBound(x) + 1 + temp, iend = istart + UBound(x)
         If UBound(alt) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).Height = alt(SharedIndex - istart) * FontScale
+                LabelSlots(SharedIndex).Height = alt(SharedIndex - istart) * FontScale
             Next
         End If
         If Not UBound(alt) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).Height = alt(0) * FontScale
+                LabelSlots(SharedIndex).Height = alt(0) * FontScale
             Next
         End If
         If UBound(larg) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).Width = larg(SharedIndex - istart) * rs
+                LabelSlots(SharedIndex).Width = larg(SharedIndex - istart) * rs
             Next
         End If
         If Not UBound(larg) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).Width = larg(0) * rs
+                LabelSlots(SharedIndex).Width = larg(0) * rs
             Next
         End If
         For SharedIndex = istart To iend
-            lt(SharedIndex).Left = x(SharedIndex - istart) * rs : Next
+            LabelSlots(SharedIndex).Left = x(SharedIndex - istart) * rs : Next
         If UBound(y) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).Top = y(SharedIndex - istart) * FontScale
+                LabelSlots(SharedIndex).Top = y(SharedIndex - istart) * FontScale
             Next
         End If
         If Not UBound(y) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).Top = y(0) * FontScale
+                LabelSlots(SharedIndex).Top = y(0) * FontScale
             Next
         End If
         If UBound(font) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).font = font(SharedIndex - istart)
+                LabelSlots(SharedIndex).font = font(SharedIndex - istart)
             Next
         End If
         If Not UBound(font) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).font = font(0)
+                LabelSlots(SharedIndex).font = font(0)
             Next
         End If
         For SharedIndex = LBound(dati) To UBound(dati)
-            lt(istart + SharedIndex).text = dati(SharedIndex)
+            LabelSlots(istart + SharedIndex).text = dati(SharedIndex)
         Next
         For SharedIndex = istart To iend
-            lt(SharedIndex).Visible = True : Next
+            LabelSlots(SharedIndex).Visible = True : Next
         If UBound(fore_c) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).ForeColor = fore_c(SharedIndex - istart)
+                LabelSlots(SharedIndex).ForeColor = fore_c(SharedIndex - istart)
             Next
         End If
         If Not UBound(fore_c) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).ForeColor = fore_c(0)
+                LabelSlots(SharedIndex).ForeColor = fore_c(0)
             Next
         End If
         If UBound(back_color) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).BackColor = back_color(SharedIndex - istart)
+                LabelSlots(SharedIndex).BackColor = back_color(SharedIndex - istart)
             Next
         End If
         If Not UBound(back_color) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).BackColor = back_color(0)
+                LabelSlots(SharedIndex).BackColor = back_color(0)
             Next
         End If
         If UBound(align) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).TextAlign = align(SharedIndex - istart)
+                LabelSlots(SharedIndex).TextAlign = align(SharedIndex - istart)
             Next
         End If
         If Not UBound(align) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).TextAlign = align(0)
+                LabelSlots(SharedIndex).TextAlign = align(0)
             Next
         End If
         If UBound(bordo) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).BorderStyle = bordo(SharedIndex - istart)
+                LabelSlots(SharedIndex).BorderStyle = bordo(SharedIndex - istart)
             Next
         End If
         If Not UBound(bordo) = UBound(x) Then
             For SharedIndex = istart To iend
-                lt(SharedIndex).BorderStyle = bordo(0)
+                LabelSlots(SharedIndex).BorderStyle = bordo(0)
             Next
         End If
     End Sub

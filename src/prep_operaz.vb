@@ -10,7 +10,7 @@ Module prep_operaz
 
         Dim posx1 = ExerciseEngine.calc_posx(x, larg - 1, rig, col), posy1 = ExerciseEngine.calc_posy(y, alt - 1, rig, col)
         Dim num_mat = mat
-        Dim f_gr = {New Font("arial", car * RecordHeader, FontStyle.Bold)}
+        Dim f_gr = {New Font("arial", car * FontScale, FontStyle.Bold)}
         Dim all_cen = {2}, bok = {1}, col_let = {Color.Black}, col_fon = {Color.Transparent}
         ApplyOptionLayout(alt1, larg1, num_mat, posx1, posy1, f_gr, all_cen, bok, col_let, col_fon)
 
@@ -20,22 +20,22 @@ Module prep_operaz
         For CurrentIndex = 0 To UBound(pl) : pl(CurrentIndex) = col * (posy_l(CurrentIndex) - 1) + posx_l(CurrentIndex) : Next 'casella inizio
         ' The pixel position is divided by RecordSet horizontally and RecordHeader vertically, the
         ' same factors layout code multiplies by, so ArrangeLines gets grid units.
-        For CurrentIndex = 0 To UBound(pl) : posx_l1(CurrentIndex) = (OptionSlots(pl(CurrentIndex)).Left) / RecordSet : Next 'casella inizio in pixel
-        For CurrentIndex = 0 To UBound(pl) : posy_l1(CurrentIndex) = (OptionSlots(pl(CurrentIndex)).Top) / RecordHeader : Next 'casella inizio in pixel
+        For CurrentIndex = 0 To UBound(pl) : posx_l1(CurrentIndex) = (op_t(pl(CurrentIndex)).Left) / rs : Next 'casella inizio in pixel
+        For CurrentIndex = 0 To UBound(pl) : posy_l1(CurrentIndex) = (op_t(pl(CurrentIndex)).Top) / FontScale : Next 'casella inizio in pixel
         ' Every cell is taken to be as wide as OptionSlots(1); with width 40, RecordSet 2 and
         ' lung_l 3 the length is 60.
-        For CurrentIndex = 0 To UBound(lu) : lu(CurrentIndex) = OptionSlots(1).Width / RecordSet * lung_l(CurrentIndex) : Next 'lunghezze sfondo linee in pixel
+        For CurrentIndex = 0 To UBound(lu) : lu(CurrentIndex) = op_t(1).Width / rs * lung_l(CurrentIndex) : Next 'lunghezze sfondo linee in pixel
         Dim bok1 = {0} : Dim img1 = {mag_imm_picturebox(88).image}, sh_al = {3}
         ArrangeLines(sh_al, lu, posx_l1, posy_l1, img1, {PictureBoxSizeMode.StretchImage}, bok1)
 
         ' LineSlots is 1-based: all line slots are hidden first, then only the first l_v are shown
         ' and raised above the cells.
-        For CurrentIndex = 0 To UBound(posx_l) : LineSlots(CurrentIndex + 1).Visible = False : Next
-        For CurrentIndex = 1 To l_v : LineSlots(CurrentIndex).Visible = True : Next
-        For CurrentIndex = 1 To l_v : LineSlots(CurrentIndex).BringToFront() : Next
+        For CurrentIndex = 0 To UBound(posx_l) : StripLines(CurrentIndex + 1).Visible = False : Next
+        For CurrentIndex = 1 To l_v : StripLines(CurrentIndex).Visible = True : Next
+        For CurrentIndex = 1 To l_v : StripLines(CurrentIndex).BringToFront() : Next
         ' The cursor is sized to one cell, using OptionSlots(1) like the line lengths.
         With My.Forms.MainForm.curs
-            .Width = OptionSlots(1).Width : .Height = OptionSlots(1).Height : .BackColor = Color.Cyan
+            .Width = op_t(1).Width : .Height = op_t(1).Height : .BackColor = Color.Cyan
             .BringToFront()
         End With
     End Sub

@@ -500,7 +500,7 @@ Module prep_recip
                     ' with r=50, rs=1 and quanto=10 each unit is 20 pixels, and a rise of 65
                     ' pixels shows 3. yyy and rr were set back to unscaled values just above
                     ' because this formula applies rs itself.
-                    lt(1).text = Int((yyy * rs - idy) / (((rr * 4 * rs) / quanto_rot)))
+                    LabelSlots(1).text = Int((yyy * rs - idy) / (((rr * 4 * rs) / quanto_rot)))
 
 
                     ' One click fills the whole bottle up to 4*r above the base. There is no
@@ -513,7 +513,7 @@ Module prep_recip
                     If MainForm.timer.Enabled = 0 Then
                         ' Int truncates and the last step can pass the top, so the label is set to
                         ' the exact total once the pour ends.
-                        lt(1).text = quanto_rot
+                        LabelSlots(1).text = quanto_rot
                         p_inizio(4, sscroll)
                     End If
                 End If
@@ -589,7 +589,7 @@ Module prep_recip
                     p_recip1((RECIP_X), (RECIP_Y), (RECIP_RAGGIO), (RECIP_ALT), (RECIP_SPESS), (RECIP_COLOR_A))
                     ' With alt=100, FontScale=1 and quanto=5 each unit is 20 pixels, so a rise of
                     ' 47 pixels shows 2.
-                    lt(1).text = Int((RECIP_Y * FontScale - indy) / ((RECIP_ALT * FontScale) / quanto_rot))
+                    LabelSlots(1).text = Int((RECIP_Y * FontScale - indy) / ((RECIP_ALT * FontScale) / quanto_rot))
                     ' Here one pour raises the level by the whole height alt, in steps of 2
                     ' pixels.
                     If indy <= (RECIP_Y * FontScale) - (RECIP_ALT * FontScale * pien) Then
@@ -598,7 +598,7 @@ Module prep_recip
                     End If
                     If MainForm.timer.Enabled = 0 Then
                         If pien = UBound(Squale) + 1 Then
-                            lt(1).text = quanto_rot
+                            LabelSlots(1).text = quanto_rot
                             p_inizio(4, sscroll)
                         End If
                     End If

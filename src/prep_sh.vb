@@ -12,7 +12,7 @@ Module prep_sh
         ' Slots 1 to 30 are counted here, and the count becomes an offset, so the slots in use
         ' must be exactly the first cont ones, with no gaps.
         For slot = 1 To 30
-            If LineSlots(slot).tag = "attiva" Then cont = cont + 1
+            If StripLines(slot).tag = "attiva" Then cont = cont + 1
 
 
         Next
@@ -26,22 +26,22 @@ Module prep_sh
         For slot = firstSlot To lastSlot
             ' Later calls count this tag, so marking the slot here keeps the next call from
             ' placing over it.
-            LineSlots(slot).tag = "attiva"
+            StripLines(slot).tag = "attiva"
             ' Vertical values (height and top) are scaled by RecordHeader, and horizontal ones
             ' (width and left) by RecordSet.
-            If UBound(alt) = UBound(x) Then LineSlots(slot).Height = alt(slot - firstSlot) * RecordHeader Else LineSlots(slot).Height = alt(0) * RecordHeader
-            If UBound(larg) = UBound(x) Then LineSlots(slot).Width = larg(slot - firstSlot) * RecordSet Else LineSlots(slot).Width = larg(0) * RecordSet
+            If UBound(alt) = UBound(x) Then StripLines(slot).Height = alt(slot - firstSlot) * FontScale Else StripLines(slot).Height = alt(0) * FontScale
+            If UBound(larg) = UBound(x) Then StripLines(slot).Width = larg(slot - firstSlot) * rs Else StripLines(slot).Width = larg(0) * rs
             ' x has no shared fallback, because its bounds set how many slots are filled, so each
             ' slot takes its own left position.
-            LineSlots(slot).Left = x(slot - firstSlot) * RecordSet
-            If UBound(y) = UBound(x) Then LineSlots(slot).Top = y(slot - firstSlot) * RecordHeader Else LineSlots(slot).Top = y(0) * RecordHeader
-            If UBound(bordo) = UBound(x) Then LineSlots(slot).BorderStyle = bordo(slot - firstSlot) Else LineSlots(slot).BorderStyle = bordo(0)
-            If UBound(adatt) = UBound(x) Then LineSlots(slot).SizeMode = adatt(slot - firstSlot) Else LineSlots(slot).SizeMode = adatt(0)
+            StripLines(slot).Left = x(slot - firstSlot) * rs
+            If UBound(y) = UBound(x) Then StripLines(slot).Top = y(slot - firstSlot) * FontScale Else StripLines(slot).Top = y(0) * FontScale
+            If UBound(bordo) = UBound(x) Then StripLines(slot).BorderStyle = bordo(slot - firstSlot) Else StripLines(slot).BorderStyle = bordo(0)
+            If UBound(adatt) = UBound(x) Then StripLines(slot).SizeMode = adatt(slot - firstSlot) Else StripLines(slot).SizeMode = adatt(0)
             'carica il framework vuoto adattabile
-            If UBound(imm) = UBound(x) Then LineSlots(slot).image = imm(slot - firstSlot) Else LineSlots(slot).image = imm(0)
+            If UBound(imm) = UBound(x) Then StripLines(slot).image = imm(slot - firstSlot) Else StripLines(slot).image = imm(0)
 
-            LineSlots(slot).Visible = True
-            LineSlots(slot).Enabled = True
+            StripLines(slot).Visible = True
+            StripLines(slot).Enabled = True
         Next slot
     End Sub
 
@@ -66,10 +66,10 @@ Module prep_sh
 
 
         For slot = firstSlot To lastSlot
-            If UBound(alt) = UBound(x) Then elliss_t(slot).Height = alt(slot - firstSlot) * RecordHeader Else elliss_t(slot).Height = alt(0) * RecordHeader
-            If UBound(larg) = UBound(x) Then elliss_t(slot).Width = larg(slot - firstSlot) * RecordSet Else elliss_t(slot).Width = larg(0) * RecordSet
-            elliss_t(slot).Left = x(slot - firstSlot) * RecordSet
-            If UBound(y) = UBound(x) Then elliss_t(slot).Top = y(slot - firstSlot) * RecordHeader Else elliss_t(slot).Top = y(0) * RecordHeader
+            If UBound(alt) = UBound(x) Then elliss_t(slot).Height = alt(slot - firstSlot) * FontScale Else elliss_t(slot).Height = alt(0) * FontScale
+            If UBound(larg) = UBound(x) Then elliss_t(slot).Width = larg(slot - firstSlot) * rs Else elliss_t(slot).Width = larg(0) * rs
+            elliss_t(slot).Left = x(slot - firstSlot) * rs
+            If UBound(y) = UBound(x) Then elliss_t(slot).Top = y(slot - firstSlot) * FontScale Else elliss_t(slot).Top = y(0) * FontScale
             If UBound(bordo) = UBound(x) Then elliss_t(slot).BorderStyle = bordo(slot - firstSlot) Else elliss_t(slot).BorderStyle = bordo(0)
             If UBound(adatt) = UBound(x) Then elliss_t(slot).SizeMode = adatt(slot - firstSlot) Else elliss_t(slot).SizeMode = adatt(0)
             'carica il framework vuoto adattabile
@@ -99,10 +99,10 @@ Module prep_sh
 
 
         For slot = firstSlot To lastSlot
-            If UBound(alt) = UBound(x) Then ShapeSlots(slot).Height = alt(slot - firstSlot) * RecordHeader Else ShapeSlots(slot).Height = alt(0) * RecordHeader
-            If UBound(larg) = UBound(x) Then ShapeSlots(slot).Width = larg(slot - firstSlot) * RecordSet Else ShapeSlots(slot).Width = larg(0) * RecordSet
-            ShapeSlots(slot).Left = x(slot - firstSlot) * RecordSet
-            If UBound(y) = UBound(x) Then ShapeSlots(slot).Top = y(slot - firstSlot) * RecordHeader Else ShapeSlots(slot).Top = y(0) * RecordHeader
+            If UBound(alt) = UBound(x) Then ShapeSlots(slot).Height = alt(slot - firstSlot) * FontScale Else ShapeSlots(slot).Height = alt(0) * FontScale
+            If UBound(larg) = UBound(x) Then ShapeSlots(slot).Width = larg(slot - firstSlot) * rs Else ShapeSlots(slot).Width = larg(0) * rs
+            ShapeSlots(slot).Left = x(slot - firstSlot) * rs
+            If UBound(y) = UBound(x) Then ShapeSlots(slot).Top = y(slot - firstSlot) * FontScale Else ShapeSlots(slot).Top = y(0) * FontScale
             ' Border and size mode are fixed because this sub takes no bordo or adatt arguments.
             ShapeSlots(slot).BorderStyle = BorderStyle.None
             ShapeSlots(slot).SizeMode = PictureBoxSizeMode.StretchImage
@@ -142,7 +142,7 @@ Module prep_sh
         Dim firstSlot, lastSlot, slot, cont
         cont = 0
         For slot = 1 To 10
-            If SecondPanelSlots(slot).visible = True Then cont = cont + 1
+            If p2_t(slot).visible = True Then cont = cont + 1
 
 
         Next
@@ -151,17 +151,17 @@ Module prep_sh
 
 
         For slot = firstSlot To lastSlot
-            If UBound(alt) = UBound(x) Then SecondPanelSlots(slot).Height = alt(slot - firstSlot) * RecordHeader Else SecondPanelSlots(slot).Height = alt(0) * RecordHeader
-            If UBound(larg) = UBound(x) Then SecondPanelSlots(slot).Width = larg(slot - firstSlot) * RecordSet Else SecondPanelSlots(slot).Width = larg(0) * RecordSet
-            SecondPanelSlots(slot).Left = x(slot - firstSlot) * RecordSet
-            If UBound(y) = UBound(x) Then SecondPanelSlots(slot).Top = y(slot - firstSlot) * RecordHeader Else SecondPanelSlots(slot).Top = y(0) * RecordHeader
-            If UBound(bordo) = UBound(x) Then SecondPanelSlots(slot).BorderStyle = bordo(slot - firstSlot) Else SecondPanelSlots(slot).BorderStyle = bordo(0)
-            If UBound(adatt) = UBound(x) Then SecondPanelSlots(slot).SizeMode = adatt(slot - firstSlot) Else SecondPanelSlots(slot).SizeMode = adatt(0)
+            If UBound(alt) = UBound(x) Then p2_t(slot).Height = alt(slot - firstSlot) * FontScale Else p2_t(slot).Height = alt(0) * FontScale
+            If UBound(larg) = UBound(x) Then p2_t(slot).Width = larg(slot - firstSlot) * rs Else p2_t(slot).Width = larg(0) * rs
+            p2_t(slot).Left = x(slot - firstSlot) * rs
+            If UBound(y) = UBound(x) Then p2_t(slot).Top = y(slot - firstSlot) * FontScale Else p2_t(slot).Top = y(0) * FontScale
+            If UBound(bordo) = UBound(x) Then p2_t(slot).BorderStyle = bordo(slot - firstSlot) Else p2_t(slot).BorderStyle = bordo(0)
+            If UBound(adatt) = UBound(x) Then p2_t(slot).SizeMode = adatt(slot - firstSlot) Else p2_t(slot).SizeMode = adatt(0)
             'carica il framework vuoto adattabile
-            If UBound(imm) = UBound(x) Then SecondPanelSlots(slot).image = imm(slot - firstSlot) Else SecondPanelSlots(slot).image = imm(0)
+            If UBound(imm) = UBound(x) Then p2_t(slot).image = imm(slot - firstSlot) Else p2_t(slot).image = imm(0)
 
-            SecondPanelSlots(slot).Visible = True
-            SecondPanelSlots(slot).Enabled = True
+            p2_t(slot).Visible = True
+            p2_t(slot).Enabled = True
         Next slot
     End Sub
 
@@ -175,7 +175,7 @@ Module prep_sh
         Dim firstSlot, lastSlot, slot, cont
         cont = 0
         For slot = 1 To 10
-            If LineSlots(slot).tag = "attiva" Then cont = cont + 1
+            If StripLines(slot).tag = "attiva" Then cont = cont + 1
 
 
         Next
@@ -184,19 +184,19 @@ Module prep_sh
 
 
         For slot = firstSlot To lastSlot
-            If UBound(alt) = UBound(x) Then LineSlots(slot).Height = alt(slot - firstSlot) * RecordHeader Else LineSlots(slot).Height = alt(0) * RecordHeader
-            If UBound(larg) = UBound(x) Then LineSlots(slot).Width = larg(slot - firstSlot) * RecordSet Else LineSlots(slot).Width = larg(0) * RecordSet
-            LineSlots(slot).Left = x(slot - firstSlot) * RecordSet
-            If UBound(y) = UBound(x) Then LineSlots(slot).Top = y(slot - firstSlot) * RecordHeader Else LineSlots(slot).Top = y(0) * RecordHeader
-            If UBound(bordo) = UBound(x) Then LineSlots(slot).BorderStyle = bordo(slot - firstSlot) Else LineSlots(slot).BorderStyle = bordo(0)
-            If UBound(adatt) = UBound(x) Then LineSlots(slot).SizeMode = adatt(slot - firstSlot) Else LineSlots(slot).SizeMode = adatt(0)
+            If UBound(alt) = UBound(x) Then StripLines(slot).Height = alt(slot - firstSlot) * FontScale Else StripLines(slot).Height = alt(0) * FontScale
+            If UBound(larg) = UBound(x) Then StripLines(slot).Width = larg(slot - firstSlot) * rs Else StripLines(slot).Width = larg(0) * rs
+            StripLines(slot).Left = x(slot - firstSlot) * rs
+            If UBound(y) = UBound(x) Then StripLines(slot).Top = y(slot - firstSlot) * FontScale Else StripLines(slot).Top = y(0) * FontScale
+            If UBound(bordo) = UBound(x) Then StripLines(slot).BorderStyle = bordo(slot - firstSlot) Else StripLines(slot).BorderStyle = bordo(0)
+            If UBound(adatt) = UBound(x) Then StripLines(slot).SizeMode = adatt(slot - firstSlot) Else StripLines(slot).SizeMode = adatt(0)
             'carica il framework vuoto adattabile
-            If UBound(imm) = UBound(x) Then LineSlots(slot).image = imm(slot - firstSlot) Else LineSlots(slot).image = imm(0)
+            If UBound(imm) = UBound(x) Then StripLines(slot).image = imm(slot - firstSlot) Else StripLines(slot).image = imm(0)
 
-            LineSlots(slot).Visible = True
-            LineSlots(slot).Enabled = True
+            StripLines(slot).Visible = True
+            StripLines(slot).Enabled = True
             ' The tag lets the next call to this sub or to ArrangeLines count the slot as in use.
-            LineSlots(slot).tag = "attiva"
+            StripLines(slot).tag = "attiva"
 
         Next slot
     End Sub

@@ -29,7 +29,7 @@ Module prep_tx
             ' Counts visible slots anywhere in 1 to 30. A box made visible by an earlier call, or
             ' shown by other code, counts as occupied whatever its position.
             Do While CurrentIndex <= 30
-                  If TextSlots(CurrentIndex).visible = True Then
+                  If ResultTable(CurrentIndex).visible = True Then
                         s = s + 1
                   End If
 
@@ -50,7 +50,7 @@ Module prep_tx
             If UBound(alt) = UBound(x) Then
 
                   For CurrentIndex = p To u
-                        TextSlots(CurrentIndex).Height = alt(CurrentIndex - p) * RecordHeader
+                        ResultTable(CurrentIndex).Height = alt(CurrentIndex - p) * FontScale
                   Next
             End If
             ' Broadcast case: alt of any other length, shorter or longer, uses only alt(0) for
@@ -60,48 +60,48 @@ Module prep_tx
             ' IndexOutOfRangeException.
             If UBound(alt) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlots(CurrentIndex).Height = alt(0) * RecordHeader
+                        ResultTable(CurrentIndex).Height = alt(0) * FontScale
                   Next
             End If
             ' Widths follow the same per-box or broadcast rule as heights but are scaled by
             ' RecordSet, the factor also used for Left. Vertical values use RecordHeader instead.
             If UBound(larg) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlots(CurrentIndex).Width = larg(CurrentIndex - p) * RecordSet
+                        ResultTable(CurrentIndex).Width = larg(CurrentIndex - p) * rs
                   Next
             End If
             If UBound(larg) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlots(CurrentIndex).Width = larg(0) * RecordSet
+                        ResultTable(CurrentIndex).Width = larg(0) * rs
                   Next
             End If
             ' x is always read per box and has no broadcast branch, because its length defines the
             ' run. Example: x(2) = 70 with RecordSet = 2 puts slot p + 2 at Left 140.
             For CurrentIndex = p To u
-                  TextSlots(CurrentIndex).Left = x(CurrentIndex - p) * RecordSet
+                  ResultTable(CurrentIndex).Left = x(CurrentIndex - p) * rs
             Next
             ' Top uses y with the height factor RecordHeader. A one-entry y places every box on
             ' one row, so y = {12} with RecordHeader = 1.5 puts all tops at 18.
             If UBound(y) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlots(CurrentIndex).Top = y(CurrentIndex - p) * RecordHeader
+                        ResultTable(CurrentIndex).Top = y(CurrentIndex - p) * FontScale
                   Next
             End If
             If UBound(y) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlots(CurrentIndex).Top = y(0) * RecordHeader
+                        ResultTable(CurrentIndex).Top = y(0) * FontScale
                   Next
             End If
             ' back_c entries go straight to BackColor without scaling, and a one-entry back_c
             ' paints every box the same colour.
             If UBound(back_c) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlots(CurrentIndex).BackColor = back_c(CurrentIndex - p)
+                        ResultTable(CurrentIndex).BackColor = back_c(CurrentIndex - p)
                   Next
             End If
             If UBound(back_c) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlots(CurrentIndex).BackColor = back_c(0)
+                        ResultTable(CurrentIndex).BackColor = back_c(0)
                   Next
             End If
             ' fore_c follows the same rule. The wrapper routines always pass a one-entry array
@@ -109,56 +109,56 @@ Module prep_tx
             ' and that gives the same result.
             If UBound(fore_c) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlots(CurrentIndex).ForeColor = fore_c(CurrentIndex - p)
+                        ResultTable(CurrentIndex).ForeColor = fore_c(CurrentIndex - p)
                   Next
             End If
             If UBound(fore_c) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlots(CurrentIndex).ForeColor = fore_c(0)
+                        ResultTable(CurrentIndex).ForeColor = fore_c(0)
                   Next
             End If
             ' Fonts are not scaled here, because the wrapper routines already fold RecordHeader
             ' into the point size when they build each Font.
             If UBound(font) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlots(CurrentIndex).Font = font(CurrentIndex - p)
+                        ResultTable(CurrentIndex).Font = font(CurrentIndex - p)
                   Next
             End If
             If UBound(font) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlots(CurrentIndex).Font = font(0)
+                        ResultTable(CurrentIndex).Font = font(0)
                   Next
             End If
             ' Text is set before the boxes are shown, so they appear already filled. A one-entry
             ' dati repeats its text in every box.
             If UBound(dati) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlots(CurrentIndex).text = dati(CurrentIndex - p)
+                        ResultTable(CurrentIndex).text = dati(CurrentIndex - p)
                   Next
             End If
             If UBound(dati) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlots(CurrentIndex).text = dati(0)
+                        ResultTable(CurrentIndex).text = dati(0)
                   Next
             End If
             ' Showing the run is also the bookkeeping step: these boxes now count as visible, so
             ' the next call on TextSlots starts after them. Boxes hidden by other code free their
             ' slots for that count.
             For CurrentIndex = p To u
-                  TextSlots(CurrentIndex).Visible = True
+                  ResultTable(CurrentIndex).Visible = True
             Next
             For CurrentIndex = p To u
-                  TextSlots(CurrentIndex).Enabled = True
+                  ResultTable(CurrentIndex).Enabled = True
             Next
             ' BringToFront raises each box above overlapping sibling controls. Because it runs in
             ' slot order, a later box in the run ends up above an earlier one wherever they
             ' overlap.
             For CurrentIndex = p To u
-                  TextSlots(CurrentIndex).BringToFront()
+                  ResultTable(CurrentIndex).BringToFront()
             Next
             ' Multiline lets the text wrap across several lines inside the height assigned above.
             For CurrentIndex = p To u
-                  TextSlots(CurrentIndex).multiline = True
+                  ResultTable(CurrentIndex).multiline = True
             Next
 
       End Sub
@@ -190,35 +190,35 @@ Module prep_tx
             If UBound(alt) = UBound(x) Then
 
                   For CurrentIndex = p To u
-                        TextSlotGroup5(CurrentIndex).Height = alt(CurrentIndex - p) * RecordHeader
+                        TextSlotGroup5(CurrentIndex).Height = alt(CurrentIndex - p) * FontScale
                   Next
             End If
             If UBound(alt) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup5(CurrentIndex).Height = alt(0) * RecordHeader
+                        TextSlotGroup5(CurrentIndex).Height = alt(0) * FontScale
                   Next
             End If
             If UBound(larg) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup5(CurrentIndex).Width = larg(CurrentIndex - p) * RecordSet
+                        TextSlotGroup5(CurrentIndex).Width = larg(CurrentIndex - p) * rs
                   Next
             End If
             If UBound(larg) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup5(CurrentIndex).Width = larg(0) * RecordSet
+                        TextSlotGroup5(CurrentIndex).Width = larg(0) * rs
                   Next
             End If
             For CurrentIndex = p To u
-                  TextSlotGroup5(CurrentIndex).Left = x(CurrentIndex - p) * RecordSet
+                  TextSlotGroup5(CurrentIndex).Left = x(CurrentIndex - p) * rs
             Next
             If UBound(y) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup5(CurrentIndex).Top = y(CurrentIndex - p) * RecordHeader
+                        TextSlotGroup5(CurrentIndex).Top = y(CurrentIndex - p) * FontScale
                   Next
             End If
             If UBound(y) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup5(CurrentIndex).Top = y(0) * RecordHeader
+                        TextSlotGroup5(CurrentIndex).Top = y(0) * FontScale
                   Next
             End If
             If UBound(back_c) = UBound(x) Then
@@ -299,35 +299,35 @@ Module prep_tx
             If UBound(alt) = UBound(x) Then
 
                   For CurrentIndex = p To u
-                        TextSlotGroup4(CurrentIndex).Height = alt(CurrentIndex - p) * RecordHeader
+                        TextSlotGroup4(CurrentIndex).Height = alt(CurrentIndex - p) * FontScale
                   Next
             End If
             If UBound(alt) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup4(CurrentIndex).Height = alt(0) * RecordHeader
+                        TextSlotGroup4(CurrentIndex).Height = alt(0) * FontScale
                   Next
             End If
             If UBound(larg) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup4(CurrentIndex).Width = larg(CurrentIndex - p) * RecordSet
+                        TextSlotGroup4(CurrentIndex).Width = larg(CurrentIndex - p) * rs
                   Next
             End If
             If UBound(larg) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup4(CurrentIndex).Width = larg(0) * RecordSet
+                        TextSlotGroup4(CurrentIndex).Width = larg(0) * rs
                   Next
             End If
             For CurrentIndex = p To u
-                  TextSlotGroup4(CurrentIndex).Left = x(CurrentIndex - p) * RecordSet
+                  TextSlotGroup4(CurrentIndex).Left = x(CurrentIndex - p) * rs
             Next
             If UBound(y) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup4(CurrentIndex).Top = y(CurrentIndex - p) * RecordHeader
+                        TextSlotGroup4(CurrentIndex).Top = y(CurrentIndex - p) * FontScale
                   Next
             End If
             If UBound(y) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup4(CurrentIndex).Top = y(0) * RecordHeader
+                        TextSlotGroup4(CurrentIndex).Top = y(0) * FontScale
                   Next
             End If
             If UBound(back_c) = UBound(x) Then
@@ -417,35 +417,35 @@ Module prep_tx
             If UBound(alt) = UBound(x) Then
 
                   For CurrentIndex = p To u
-                        TextSlotGroup2(CurrentIndex).Height = alt(CurrentIndex - p) * RecordHeader
+                        TextSlotGroup2(CurrentIndex).Height = alt(CurrentIndex - p) * FontScale
                   Next
             End If
             If UBound(alt) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup2(CurrentIndex).Height = alt(0) * RecordHeader
+                        TextSlotGroup2(CurrentIndex).Height = alt(0) * FontScale
                   Next
             End If
             If UBound(larg) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup2(CurrentIndex).Width = larg(CurrentIndex - p) * RecordSet
+                        TextSlotGroup2(CurrentIndex).Width = larg(CurrentIndex - p) * rs
                   Next
             End If
             If UBound(larg) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup2(CurrentIndex).Width = larg(0) * RecordSet
+                        TextSlotGroup2(CurrentIndex).Width = larg(0) * rs
                   Next
             End If
             For CurrentIndex = p To u
-                  TextSlotGroup2(CurrentIndex).Left = x(CurrentIndex - p) * RecordSet
+                  TextSlotGroup2(CurrentIndex).Left = x(CurrentIndex - p) * rs
             Next
             If UBound(y) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup2(CurrentIndex).Top = y(CurrentIndex - p) * RecordHeader
+                        TextSlotGroup2(CurrentIndex).Top = y(CurrentIndex - p) * FontScale
                   Next
             End If
             If UBound(y) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup2(CurrentIndex).Top = y(0) * RecordHeader
+                        TextSlotGroup2(CurrentIndex).Top = y(0) * FontScale
                   Next
             End If
             If UBound(back_c) = UBound(x) Then
@@ -528,35 +528,35 @@ Module prep_tx
             If UBound(alt) = UBound(x) Then
 
                   For CurrentIndex = p To u
-                        TextSlotGroup6(CurrentIndex).Height = alt(CurrentIndex - p) * RecordHeader
+                        TextSlotGroup6(CurrentIndex).Height = alt(CurrentIndex - p) * FontScale
                   Next
             End If
             If UBound(alt) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup6(CurrentIndex).Height = alt(0) * RecordHeader
+                        TextSlotGroup6(CurrentIndex).Height = alt(0) * FontScale
                   Next
             End If
             If UBound(larg) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup6(CurrentIndex).Width = larg(CurrentIndex - p) * RecordSet
+                        TextSlotGroup6(CurrentIndex).Width = larg(CurrentIndex - p) * rs
                   Next
             End If
             If UBound(larg) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup6(CurrentIndex).Width = larg(0) * RecordSet
+                        TextSlotGroup6(CurrentIndex).Width = larg(0) * rs
                   Next
             End If
             For CurrentIndex = p To u
-                  TextSlotGroup6(CurrentIndex).Left = x(CurrentIndex - p) * RecordSet
+                  TextSlotGroup6(CurrentIndex).Left = x(CurrentIndex - p) * rs
             Next
             If UBound(y) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup6(CurrentIndex).Top = y(CurrentIndex - p) * RecordHeader
+                        TextSlotGroup6(CurrentIndex).Top = y(CurrentIndex - p) * FontScale
                   Next
             End If
             If UBound(y) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup6(CurrentIndex).Top = y(0) * RecordHeader
+                        TextSlotGroup6(CurrentIndex).Top = y(0) * FontScale
                   Next
             End If
             If UBound(back_c) = UBound(x) Then
@@ -619,7 +619,7 @@ Module prep_tx
 
 
             Do While CurrentIndex <= 40
-                  If TextSlotGroup7(CurrentIndex).visible = True Then
+                  If Table7Cells(CurrentIndex).visible = True Then
                         s = s + 1
                   End If
                   CurrentIndex = CurrentIndex + 1
@@ -633,84 +633,84 @@ Module prep_tx
             If UBound(alt) = UBound(x) Then
 
                   For CurrentIndex = p To u
-                        TextSlotGroup7(CurrentIndex).Height = alt(CurrentIndex - p) * RecordHeader
+                        Table7Cells(CurrentIndex).Height = alt(CurrentIndex - p) * FontScale
                   Next
             End If
             If UBound(alt) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup7(CurrentIndex).Height = alt(0) * RecordHeader
+                        Table7Cells(CurrentIndex).Height = alt(0) * FontScale
                   Next
             End If
             If UBound(larg) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup7(CurrentIndex).Width = larg(CurrentIndex - p) * RecordSet
+                        Table7Cells(CurrentIndex).Width = larg(CurrentIndex - p) * rs
                   Next
             End If
             If UBound(larg) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup7(CurrentIndex).Width = larg(0) * RecordSet
+                        Table7Cells(CurrentIndex).Width = larg(0) * rs
                   Next
             End If
             For CurrentIndex = p To u
-                  TextSlotGroup7(CurrentIndex).Left = x(CurrentIndex - p) * RecordSet
+                  Table7Cells(CurrentIndex).Left = x(CurrentIndex - p) * rs
             Next
             If UBound(y) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup7(CurrentIndex).Top = y(CurrentIndex - p) * RecordHeader
+                        Table7Cells(CurrentIndex).Top = y(CurrentIndex - p) * FontScale
                   Next
             End If
             If UBound(y) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup7(CurrentIndex).Top = y(0) * RecordHeader
+                        Table7Cells(CurrentIndex).Top = y(0) * FontScale
                   Next
             End If
             If UBound(back_c) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup7(CurrentIndex).BackColor = back_c(CurrentIndex - p)
+                        Table7Cells(CurrentIndex).BackColor = back_c(CurrentIndex - p)
                   Next
             End If
             If UBound(back_c) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup7(CurrentIndex).BackColor = back_c(0)
+                        Table7Cells(CurrentIndex).BackColor = back_c(0)
                   Next
             End If
             If UBound(fore_c) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup7(CurrentIndex).ForeColor = fore_c(CurrentIndex - p)
+                        Table7Cells(CurrentIndex).ForeColor = fore_c(CurrentIndex - p)
                   Next
             End If
             If UBound(fore_c) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup7(CurrentIndex).ForeColor = fore_c(0)
+                        Table7Cells(CurrentIndex).ForeColor = fore_c(0)
                   Next
             End If
             If UBound(font) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup7(CurrentIndex).Font = font(CurrentIndex - p)
+                        Table7Cells(CurrentIndex).Font = font(CurrentIndex - p)
                   Next
             End If
             If UBound(font) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup7(CurrentIndex).Font = font(0)
+                        Table7Cells(CurrentIndex).Font = font(0)
                   Next
             End If
             If UBound(dati) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup7(CurrentIndex).text = dati(CurrentIndex - p)
+                        Table7Cells(CurrentIndex).text = dati(CurrentIndex - p)
                   Next
             End If
             If UBound(dati) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup7(CurrentIndex).text = dati(0)
+                        Table7Cells(CurrentIndex).text = dati(0)
                   Next
             End If
             ' Visible makes the run count as occupied next time. Enabled is not set, so boxes
             ' disabled elsewhere stay disabled.
             For CurrentIndex = p To u
-                  TextSlotGroup7(CurrentIndex).Visible = True
+                  Table7Cells(CurrentIndex).Visible = True
             Next
             For CurrentIndex = p To u
-                  TextSlotGroup7(CurrentIndex).multiline = True
+                  Table7Cells(CurrentIndex).multiline = True
             Next
       End Sub
       ''' <summary>
@@ -725,7 +725,7 @@ Module prep_tx
 
 
             Do While CurrentIndex <= 10
-                  If TextSlotGroup8(CurrentIndex).visible = True Then
+                  If t8_t(CurrentIndex).visible = True Then
                         s = s + 1
                   End If
                   CurrentIndex = CurrentIndex + 1
@@ -739,82 +739,82 @@ Module prep_tx
             If UBound(alt) = UBound(x) Then
 
                   For CurrentIndex = p To u
-                        TextSlotGroup8(CurrentIndex).Height = alt(CurrentIndex - p) * RecordHeader
+                        t8_t(CurrentIndex).Height = alt(CurrentIndex - p) * FontScale
                   Next
             End If
             If UBound(alt) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup8(CurrentIndex).Height = alt(0) * RecordHeader
+                        t8_t(CurrentIndex).Height = alt(0) * FontScale
                   Next
             End If
             If UBound(larg) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup8(CurrentIndex).Width = larg(CurrentIndex - p) * RecordSet
+                        t8_t(CurrentIndex).Width = larg(CurrentIndex - p) * rs
                   Next
             End If
             If UBound(larg) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup8(CurrentIndex).Width = larg(0) * RecordSet
+                        t8_t(CurrentIndex).Width = larg(0) * rs
                   Next
             End If
             For CurrentIndex = p To u
-                  TextSlotGroup8(CurrentIndex).Left = x(CurrentIndex - p) * RecordSet
+                  t8_t(CurrentIndex).Left = x(CurrentIndex - p) * rs
             Next
             If UBound(y) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup8(CurrentIndex).Top = y(CurrentIndex - p) * RecordHeader
+                        t8_t(CurrentIndex).Top = y(CurrentIndex - p) * FontScale
                   Next
             End If
             If UBound(y) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup8(CurrentIndex).Top = y(0) * RecordHeader
+                        t8_t(CurrentIndex).Top = y(0) * FontScale
                   Next
             End If
             If UBound(back_c) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup8(CurrentIndex).BackColor = back_c(CurrentIndex - p)
+                        t8_t(CurrentIndex).BackColor = back_c(CurrentIndex - p)
                   Next
             End If
             If UBound(back_c) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup8(CurrentIndex).BackColor = back_c(0)
+                        t8_t(CurrentIndex).BackColor = back_c(0)
                   Next
             End If
             If UBound(fore_c) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup8(CurrentIndex).ForeColor = fore_c(CurrentIndex - p)
+                        t8_t(CurrentIndex).ForeColor = fore_c(CurrentIndex - p)
                   Next
             End If
             If UBound(fore_c) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup8(CurrentIndex).ForeColor = fore_c(0)
+                        t8_t(CurrentIndex).ForeColor = fore_c(0)
                   Next
             End If
             If UBound(font) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup8(CurrentIndex).Font = font(CurrentIndex - p)
+                        t8_t(CurrentIndex).Font = font(CurrentIndex - p)
                   Next
             End If
             If UBound(font) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup8(CurrentIndex).Font = font(0)
+                        t8_t(CurrentIndex).Font = font(0)
                   Next
             End If
             If UBound(dati) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup8(CurrentIndex).text = dati(CurrentIndex - p)
+                        t8_t(CurrentIndex).text = dati(CurrentIndex - p)
                   Next
             End If
             If UBound(dati) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup8(CurrentIndex).text = dati(0)
+                        t8_t(CurrentIndex).text = dati(0)
                   Next
             End If
             For CurrentIndex = p To u
-                  TextSlotGroup8(CurrentIndex).Visible = True
+                  t8_t(CurrentIndex).Visible = True
             Next
             For CurrentIndex = p To u
-                  TextSlotGroup8(CurrentIndex).multiline = True
+                  t8_t(CurrentIndex).multiline = True
             Next
 
       End Sub
@@ -837,7 +837,7 @@ Module prep_tx
             ' Point size is car scaled by RecordHeader, the same factor used for heights, so text
             ' grows with the boxes. Example: car = 12 and RecordHeader = 1.5 give bold Arial at 18
             ' points.
-            fontx(0) = New Font("arial", car * RecordHeader, FontStyle.Bold)
+            fontx(0) = New Font("arial", car * FontScale, FontStyle.Bold)
             ' Text colour is fixed to black, and the one-entry forey array is broadcast to every
             ' box in the run.
             forey(0) = Color.Black
@@ -861,7 +861,7 @@ Module prep_tx
             ' 1 before counting, so the value left here has no effect. Example: car = {10, 14}
             ' with RecordHeader = 2 yields fonts of 20 and 28 points.
             For CurrentIndex = 0 To UBound(car)
-                  fontx(CurrentIndex) = New Font("arial", car(CurrentIndex) * RecordHeader, FontStyle.Bold)
+                  fontx(CurrentIndex) = New Font("arial", car(CurrentIndex) * FontScale, FontStyle.Bold)
             Next
             alty(0) = alt
             largy(0) = larg
@@ -882,7 +882,7 @@ Module prep_tx
       Sub ArrangeTwentyTextBoxesFromFontArray(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal back_c, ByVal car)
             Dim fontx(UBound(car)), forey(0) As Object
             For CurrentIndex = 0 To UBound(car)
-                  fontx(CurrentIndex) = New Font("arial", car(CurrentIndex) * RecordHeader, FontStyle.Bold)
+                  fontx(CurrentIndex) = New Font("arial", car(CurrentIndex) * FontScale, FontStyle.Bold)
             Next
 
             ' A one-entry forey is broadcast, so every box gets black text however many fonts car
@@ -902,7 +902,7 @@ Module prep_tx
             forey(0) = Color.Black
             ' Point size is car times RecordHeader, so car = 9 with RecordHeader = 2 gives
             ' 18-point bold Arial for every box.
-            fontx(0) = New Font("arial", car * RecordHeader, FontStyle.Bold)
+            fontx(0) = New Font("arial", car * FontScale, FontStyle.Bold)
             ArrangeTwentyTextBoxes(alt, larg, dati, x, y, back_c, forey, fontx)
 
       End Sub
@@ -931,39 +931,39 @@ Module prep_tx
             If UBound(alt) = UBound(x) Then
 
                   For CurrentIndex = p To u
-                        TextSlotGroup1(CurrentIndex).Height = alt(CurrentIndex - p) * RecordHeader
+                        TextSlotGroup1(CurrentIndex).Height = alt(CurrentIndex - p) * FontScale
                   Next
             End If
             If UBound(alt) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup1(CurrentIndex).Height = alt(0) * RecordHeader
+                        TextSlotGroup1(CurrentIndex).Height = alt(0) * FontScale
                   Next
             End If
             If UBound(larg) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup1(CurrentIndex).Width = larg(CurrentIndex - p) * RecordSet
+                        TextSlotGroup1(CurrentIndex).Width = larg(CurrentIndex - p) * rs
 
                   Next
             End If
             If UBound(larg) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup1(CurrentIndex).Width = larg(0) * RecordSet
+                        TextSlotGroup1(CurrentIndex).Width = larg(0) * rs
 
                   Next
             End If
             For CurrentIndex = p To u
-                  TextSlotGroup1(CurrentIndex).Left = x(CurrentIndex - p) * RecordSet
+                  TextSlotGroup1(CurrentIndex).Left = x(CurrentIndex - p) * rs
 
             Next
             If UBound(y) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup1(CurrentIndex).Top = y(CurrentIndex - p) * RecordHeader
+                        TextSlotGroup1(CurrentIndex).Top = y(CurrentIndex - p) * FontScale
 
                   Next
             End If
             If UBound(y) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup1(CurrentIndex).Top = y(0) * RecordHeader
+                        TextSlotGroup1(CurrentIndex).Top = y(0) * FontScale
 
                   Next
             End If
@@ -1047,35 +1047,35 @@ Module prep_tx
             If UBound(alt) = UBound(x) Then
 
                   For CurrentIndex = p To u
-                        TextSlotGroup3(CurrentIndex).Height = alt(CurrentIndex - p) * RecordHeader
+                        TextSlotGroup3(CurrentIndex).Height = alt(CurrentIndex - p) * FontScale
                   Next
             End If
             If UBound(alt) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup3(CurrentIndex).Height = alt(0) * RecordHeader
+                        TextSlotGroup3(CurrentIndex).Height = alt(0) * FontScale
                   Next
             End If
             If UBound(larg) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup3(CurrentIndex).Width = larg(CurrentIndex - p) * RecordSet
+                        TextSlotGroup3(CurrentIndex).Width = larg(CurrentIndex - p) * rs
                   Next
             End If
             If UBound(larg) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup3(CurrentIndex).Width = larg(0) * RecordSet
+                        TextSlotGroup3(CurrentIndex).Width = larg(0) * rs
                   Next
             End If
             For CurrentIndex = p To u
-                  TextSlotGroup3(CurrentIndex).Left = x(CurrentIndex - p) * RecordSet
+                  TextSlotGroup3(CurrentIndex).Left = x(CurrentIndex - p) * rs
             Next
             If UBound(y) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup3(CurrentIndex).Top = y(CurrentIndex - p) * RecordHeader
+                        TextSlotGroup3(CurrentIndex).Top = y(CurrentIndex - p) * FontScale
                   Next
             End If
             If UBound(y) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup3(CurrentIndex).Top = y(0) * RecordHeader
+                        TextSlotGroup3(CurrentIndex).Top = y(0) * FontScale
                   Next
             End If
             If UBound(back_c) = UBound(x) Then

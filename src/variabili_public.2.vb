@@ -11,11 +11,16 @@ Module variabili_public
     ''' </summary>
     Public Declare Function GetSystemDirectory Lib "kernel32" Alias "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Long) As Long
     ''' <summary>
+    ''' TextSlotGroup2 and TextSlotGroup3: declared bound 20 gives slots 0 to 20; carica_textbox2 and
+    ''' carica_textbox3 fill only 1 to 20, so slot 0 stays Nothing; typed As Object, so calls like
+    ''' visible are resolved at run time.
+    ''' </summary>
+    ''' <summary>
     ''' Each array is sized by its upper bound, so Cells(80) holds 81 slots, indexed 0 to 80. The As
     ''' Object clause types every array listed before it; the arrays after LabelControls have no As
     ''' clause and default to Object.
     ''' </summary>
-    Public Cells(80), LabelSlots(70), FirstLabelSlots(50), SecondLabelSlots(90), OptionSlots(100) As Object, LabelControls(1000) As Label, PanelSlots(170), FirstPanelSlots(10), SecondPanelSlots(10), ThirdPanelSlots(50), TextSlots(30), TextSlotGroup1(10), TextSlotGroup2(20), TextSlotGroup3(20), TextSlotGroup4(40), TextSlotGroup5(10), TextSlotGroup6(10), TextSlotGroup7(40), TextSlotGroup8(10), PatternSlots(10), LineSlots(30), elliss_t(10)
+    Public Cells(80), LabelSlots(70), l1_t(50), Line2Cells(90), op_t(100) As Object, l3_t(1000) As Label, pt(170), FirstPanelSlots(10), p2_t(10), p3_t(50), ResultTable(30), TextSlotGroup1(10), TextSlotGroup2(20), TextSlotGroup3(20), TextSlotGroup4(40), TextSlotGroup5(10), TextSlotGroup6(10), Table7Cells(40), t8_t(10), PatternSlots(10), StripLines(30), elliss_t(10)
     Public mag_imm_picturebox(400), sch_ar_picturebox(200)
     Public ShapeSlots(20), Shapes(20)
     ''' <summary>
@@ -32,7 +37,7 @@ Module variabili_public
     ''' These shared values link the handlers: each click handler sets sotto_es before calling
     ''' ritorno, and CurrentIndex is also the loop counter in v_mouse_up_mult_im.
     ''' </summary>
-    Public CurrentIndex As Integer, RowIndex As Integer, ColumnIndex As Integer, TempCounter As Integer, RecordSet, RecordHeader, RecordTitle, pigreco As Object, n_intervento As Integer, salva_int, blocca1, blocca2, NEntered, sotto_es, esercx, ult_eserc, modo_reg As Object, salva_voto As Integer, salva_n_int
-    Public LastGuess, LastGuessValue, codice_si, identificativo_si As Object, n_identificativo As Integer, n_identificativo_vero, Cont1, cont2, cont3 As Object, num As Integer, numi As Integer
-    Public sotto_sotto_es, fin_sotto_es, conteggio, graf, N_PUNTI, RECIP_X, RECIP_Y, RECIP_RAGGIO, RECIP_ALT, RECIP_RAPP, RECIP_SPESS, RECIP_COLOR_A, RenderPosValue, nero, ColorBlue, verde, ciano, rosso, magenta, giallo_scuro, grigio_chiaro, grigio_scuro, azzurro, verde_chiaro, ciano_chiaro, rosso_chiaro, magenta_chiaro, giallo_chiaro, bianco, verde1, rosa, rosa1, azzurro1, azzurro2, viola, giallo1, arancio, verde2, viola1
+    Public CurrentIndex As Integer, SharedIndex As Integer, RowIndex As Integer, ColumnIndex As Integer, TempCounter As Integer, rs, FontScale, rst, pigreco As Object, n_intervento As Integer, salva_int, blocca1, blocca2, ActivityStep, sotto_es, esercx, ult_eserc, modo_reg As Object, salva_voto As Integer, salva_n_int
+    Public LastGuess, LastGuessValue, codice_si, identificativo_si As Object, n_identificativo As Integer, n_identificativo_vero, Cont1, cont2, cont3 As Object, num As Integer, AttemptCount As Integer
+    Public sotto_sotto_es, fin_sotto_es, conteggio, graf, N_PUNTI, RECIP_X, RECIP_Y, RECIP_RAGGIO, RECIP_ALT, RECIP_RAPP, RECIP_SPESS, RECIP_COLOR_A, RPV, nero, blu, verde, ciano, rosso, magenta, giallo_scuro, grigio_chiaro, grigio_scuro, azzurro, verde_chiaro, ciano_chiaro, rosso_chiaro, magenta_chiaro, giallo_chiaro, bianco, verde1, rosa, rosa1, azzurro1, azzurro2, viola, giallo1, arancio, verde2, viola1
 End Module

@@ -64,7 +64,7 @@ Module vecchie
                         For CurrentIndex = 0 To UBound(temp_coord2)
                             ' Coordinates and radius are multiplied by RecordSet before the hit
                             ' test, while se_premuto and se_all are passed through unchanged.
-                            temp_coord2(CurrentIndex) = val_p_int_ang3(dati_x1(CurrentIndex) * RecordSet, dati_x2(CurrentIndex) * RecordSet, dati_x3(CurrentIndex) * RecordSet, dati_y1(CurrentIndex) * RecordSet, dati_y2(CurrentIndex) * RecordSet, dati_y3(CurrentIndex) * RecordSet, se_premuto, se_all, dati_raggio * RecordSet)
+                            temp_coord2(CurrentIndex) = val_p_int_ang3(dati_x1(CurrentIndex) * rs, dati_x2(CurrentIndex) * rs, dati_x3(CurrentIndex) * rs, dati_y1(CurrentIndex) * rs, dati_y2(CurrentIndex) * rs, dati_y3(CurrentIndex) * rs, se_premuto, se_all, dati_raggio * rs)
                         Next
 
                         ' If several sectors return True, dove_coll keeps the last matching index.
@@ -78,7 +78,7 @@ Module vecchie
                         If se_qualcuno <> True Then errore()
                         If se_qualcuno = True Then
                             esatto()
-                            p_sett_circ2(dati_x1(dove_coll) * RecordSet, dati_x2(dove_coll) * RecordSet, dati_x3(dove_coll) * RecordSet, dati_y1(dove_coll) * RecordSet, dati_y2(dove_coll) * RecordSet, dati_y3(dove_coll) * RecordSet, dati_raggio, dati_spess, dati_col_a, dati_col_b)
+                            p_sett_circ2(dati_x1(dove_coll) * rs, dati_x2(dove_coll) * rs, dati_x3(dove_coll) * rs, dati_y1(dove_coll) * rs, dati_y2(dove_coll) * rs, dati_y3(dove_coll) * rs, dati_raggio, dati_spess, dati_col_a, dati_col_b)
                         End If
 
                         If se_qualcuno = True Then
@@ -125,7 +125,7 @@ Module vecchie
 
                 MainForm.AcceptButton = MainForm.OkButton
                 ' The button's vertical position is 700 scaled by RecordHeader.
-                MainForm.OkButton.Top = 700 * RecordHeader
+                MainForm.OkButton.Top = 700 * FontScale
                 MainForm.OkButton.Visible = True
                 sotto_es = 2
 

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class ExerciseForm
+Partial Class MainForm
     Inherits System.Windows.Forms.Form
 
     'Form esegue l'override del metodo Dispose per pulire l'elenco dei componenti.
@@ -23,11 +23,11 @@ Partial Class ExerciseForm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         components = New ComponentModel.Container()
-        Dim resources As ComponentModel.ComponentResourceManager = New ComponentModel.ComponentResourceManager(GetType(ExerciseForm))
+        Dim resources As ComponentModel.ComponentResourceManager = New ComponentModel.ComponentResourceManager(GetType(MainForm))
         rtb = New RichTextBox()
         rtbm = New RichTextBox()
         inizio = New Button()
-        rit = New Button()
+        BackButton = New Button()
         t = New TextBox()
         t1 = New TextBox()
         t2 = New TextBox()
@@ -47,7 +47,7 @@ Partial Class ExerciseForm
         temporizz = New System.Windows.Forms.Timer(components)
         temporizz2 = New System.Windows.Forms.Timer(components)
         sfondo = New PictureBox()
-        ok = New Button()
+        OkButton = New Button()
         Timer1 = New System.Windows.Forms.Timer(components)
         Button1 = New Button()
         lin = New PictureBox()
@@ -107,14 +107,14 @@ Partial Class ExerciseForm
         ' 
         ' rit
         ' 
-        rit.Location = New Point(171, 143)
-        rit.Name = "rit"
-        rit.Size = New Size(66, 38)
-        rit.TabIndex = 5
-        rit.TabStop = False
-        rit.Text = "rit"
-        rit.UseVisualStyleBackColor = True
-        rit.Visible = False
+        BackButton.Location = New Point(171, 143)
+        BackButton.Name = "rit"
+        BackButton.Size = New Size(66, 38)
+        BackButton.TabIndex = 5
+        BackButton.TabStop = False
+        BackButton.Text = "rit"
+        BackButton.UseVisualStyleBackColor = True
+        BackButton.Visible = False
         ' 
         ' t
         ' 
@@ -299,13 +299,13 @@ Partial Class ExerciseForm
         ' 
         ' ok
         ' 
-        ok.Location = New Point(29, 140)
-        ok.Name = "ok"
-        ok.Size = New Size(67, 43)
-        ok.TabIndex = 28
-        ok.Text = "ok"
-        ok.UseVisualStyleBackColor = True
-        ok.Visible = False
+        OkButton.Location = New Point(29, 140)
+        OkButton.Name = "ok"
+        OkButton.Size = New Size(67, 43)
+        OkButton.TabIndex = 28
+        OkButton.Text = "ok"
+        OkButton.UseVisualStyleBackColor = True
+        OkButton.Visible = False
         ' 
         ' Timer1
         ' 
@@ -530,7 +530,7 @@ Partial Class ExerciseForm
         Controls.Add(Button1)
         Controls.Add(rtbm)
         Controls.Add(rtb)
-        Controls.Add(ok)
+        Controls.Add(OkButton)
         Controls.Add(sfondo)
         Controls.Add(p)
         Controls.Add(spieg)
@@ -547,7 +547,7 @@ Partial Class ExerciseForm
         Controls.Add(t2)
         Controls.Add(t1)
         Controls.Add(t)
-        Controls.Add(rit)
+        Controls.Add(BackButton)
         Controls.Add(inizio)
         DoubleBuffered = True
         Font = New Font("Segoe UI", 9F, FontStyle.Regular, GraphicsUnit.Point)
@@ -568,7 +568,7 @@ Partial Class ExerciseForm
     Friend WithEvents rtb As RichTextBox
     Friend WithEvents rtbm As RichTextBox
     Friend WithEvents inizio As Button
-    Friend WithEvents rit As Button
+    Friend WithEvents BackButton As Button
     Friend WithEvents t As TextBox
     Friend WithEvents t1 As TextBox
     Friend WithEvents t2 As TextBox
@@ -588,7 +588,7 @@ Partial Class ExerciseForm
     Friend WithEvents temporizz As System.Windows.Forms.Timer
     Friend WithEvents temporizz2 As System.Windows.Forms.Timer
     Friend WithEvents sfondo As PictureBox
-    Friend WithEvents ok As Button
+    Friend WithEvents OkButton As Button
     Friend WithEvents Timer1 As System.Windows.Forms.Timer
     Friend WithEvents Button1 As Button
     Friend WithEvents lin As PictureBox

@@ -1,4 +1,4 @@
-Public Class ExerciseForm
+Public Class MainForm
     ''' <summary>
     ''' Called once when the form loads, so entrata.partenza runs before any of the input handlers
     ''' below can report an event.
@@ -29,7 +29,7 @@ Public Class ExerciseForm
         ' A counter of 0 stores the current eserc entry in NEntered, which temporizz2_Tick later
         ' subtracts from, and relabels inizio as "Fine".
         If conta_es.Text = 0 Then
-            variabili_public.NEntered = variabili_public.eserc(variabili_public.esercx)
+            variabili_public.ActivityStep = variabili_public.eserc(variabili_public.esercx)
             inizio.Text = "Fine"
             ExercisePrep.p_inizio(0, False)
         End If
@@ -73,7 +73,7 @@ Public Class ExerciseForm
     Private Sub rtb_Click(sender As Object, e As EventArgs) Handles rtb.Click
     End Sub
 
-    Private Sub rit_Click(sender As Object, e As EventArgs) Handles rit.Click
+    Private Sub rit_Click(sender As Object, e As EventArgs) Handles BackButton.Click
         BackColor = Color.LightSeaGreen
         ExerciseEngine.chiudi()
     End Sub
@@ -85,7 +85,7 @@ Public Class ExerciseForm
         ExerciseEngine.fine()
     End Sub
 
-    Private Sub ok_Click(sender As Object, e As EventArgs) Handles ok.Click
+    Private Sub ok_Click(sender As Object, e As EventArgs) Handles OkButton.Click
         ExerciseEngine.memorizza(True, Nothing, "ok", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
         entrata.ritorno()
     End Sub
@@ -96,7 +96,7 @@ Public Class ExerciseForm
         ' -96, -94, -92, -90.
         porta_cons.Left = porta_cons.Left + porta_cons.Width / 30
         ' At -90 the test -90 >= -30*3 passes, so the timer stops and porta_cons snaps back to 0.
-        If porta_cons.Left >= -30 * variabili_public.RecordSet Then
+        If porta_cons.Left >= -30 * variabili_public.rs Then
             temporizz.Enabled = False
             porta_cons.Left = 0
         End If
@@ -107,7 +107,7 @@ Public Class ExerciseForm
         temporizz2.Enabled = False
         ' Shows the current eserc entry minus NEntered. Right after conta_es_Click copies the
         ' entry into NEntered, this reads 0 unless either value changes in between.
-        esatt.Text = variabili_public.eserc(variabili_public.esercx) - variabili_public.NEntered
+        esatt.Text = variabili_public.eserc(variabili_public.esercx) - variabili_public.ActivityStep
     End Sub
 
     Private Sub t_KeyPress(sender As Object, e As KeyPressEventArgs) Handles t.KeyPress
@@ -220,7 +220,7 @@ Public Class ExerciseForm
         entrata.ritorno()
     End Sub
 
-    Private Sub ok_KeyDown(sender As Object, e As KeyEventArgs) Handles ok.KeyDown
+    Private Sub ok_KeyDown(sender As Object, e As KeyEventArgs) Handles OkButton.KeyDown
         Dim tasto As Keys = e.KeyCode
         ExerciseEngine.memorizza(True, Nothing, "ok", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "keydown", Nothing, tasto, Nothing, Nothing, Nothing, Nothing)
         entrata.ritorno()
@@ -231,7 +231,7 @@ Public Class ExerciseForm
         ' top-left corner, -2 draws the text of rtb in black, and any other value gives a blank
         ' page. HasMorePages is never set, so one page is printed.
         If variabili_public.n_intervento = -7 Then
-            e.Graphics.DrawImage(variabili_public.PanelSlots(1).Image, 0, 0)
+            e.Graphics.DrawImage(variabili_public.pt(1).Image, 0, 0)
         End If
         If variabili_public.n_intervento = -2 Then e.Graphics.DrawString(rtb.Text, rtb.Font, Brushes.Black, 0, 0)
     End Sub
