@@ -185,7 +185,7 @@ Partial Module AppleFractionExercise
                         If s1 = "inizio" Then
                             ' This method never changes ActivityStep itself. Moving on to the next
                             ' strip happens outside it.
-                            Finish()
+                            fine()
                         End If
                 End Select
             Case 2
@@ -253,7 +253,7 @@ Partial Module AppleFractionExercise
                     Case 3
                         Dim s1 = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If s1 = "inizio" Then
-                            Finish()
+                            fine()
                         End If
                 End Select
             Case 3
@@ -313,7 +313,7 @@ Partial Module AppleFractionExercise
                     Case 3
                         Dim s1 = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If s1 = "inizio" Then
-                            Finish()
+                            fine()
                         End If
                 End Select
             Case 4
@@ -373,7 +373,7 @@ Partial Module AppleFractionExercise
                     Case 3
                         Dim s1 = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If s1 = "inizio" Then
-                            Finish()
+                            fine()
                         End If
                 End Select
             Case 5
@@ -433,7 +433,7 @@ Partial Module AppleFractionExercise
                     Case 3
                         Dim s1 = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If s1 = "inizio" Then
-                            Finish()
+                            fine()
                         End If
                 End Select
             Case 6
@@ -495,7 +495,7 @@ Partial Module AppleFractionExercise
                     Case 3
                         Dim s1 = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If s1 = "inizio" Then
-                            Finish()
+                            fine()
                         End If
                 End Select
             Case 7
@@ -555,7 +555,7 @@ Partial Module AppleFractionExercise
                     Case 3
                         Dim s1 = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If s1 = "inizio" Then
-                            Finish()
+                            fine()
                         End If
                 End Select
             Case 8
@@ -617,7 +617,7 @@ Partial Module AppleFractionExercise
                     Case 3
                         Dim s1 = memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If s1 = "inizio" Then
-                            Finish()
+                            fine()
                         End If
                 End Select
         End Select

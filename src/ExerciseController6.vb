@@ -29,12 +29,12 @@ Module ExerciseController6
                     Dim c_car_le As System.Drawing.Color() = {Color.Yellow}
                     Dim c_bordo_le As System.Drawing.Color() = {Color.Magenta}
                     p_ass_vert_l2_12(x_car, y_car, l_car, a_car, x_num, y_num, l_num, a_num, num0, l_num1, c_car_le, c_bordo_le)
-                    attiva.ActivateAxis({2, 5, 3, 1, 4})
+                    attiva.HandleLevelTwoEvent({2, 5, 3, 1, 4})
                 End If
             ElseIf sotto_es > 1 Then
                 ' The board is not rebuilt on later sub-steps. This order must stay identical to
                 ' the one passed at sub-step 1.
-                attiva.ActivateAxis({2, 5, 3, 1, 4})
+                attiva.HandleLevelTwoEvent({2, 5, 3, 1, 4})
             End If
         End If
     End Sub
@@ -62,10 +62,10 @@ Module ExerciseController6
                     Dim c_car_le As System.Drawing.Color() = {Color.Yellow}
                     Dim c_bordo_le As System.Drawing.Color() = {Color.Magenta}
                     p_ass_vert_l2_12(x_car, y_car, l_car, a_car, x_num, y_num, l_num, a_num, num0, l_num1, c_car_le, c_bordo_le)
-                    attiva.ActivateAxis({3, 1, 2, 5, 4})
+                    attiva.HandleLevelTwoEvent({3, 1, 2, 5, 4})
                 End If
             ElseIf sotto_es > 1 Then
-                attiva.ActivateAxis({3, 1, 2, 5, 4})
+                attiva.HandleLevelTwoEvent({3, 1, 2, 5, 4})
             End If
         End If
     End Sub
@@ -141,10 +141,10 @@ Module ExerciseController6
                     Dim c_car_le As System.Drawing.Color() = {Color.Yellow}
                     Dim c_bordo_le As System.Drawing.Color() = {Color.Magenta}
                     p_ass_vert_l2_12(x_car, y_car, l_car, a_car, x_num, y_num, l_num, a_num, num0, l_num1, c_car_le, c_bordo_le)
-                    attiva.ActivateAxis({4, 1, 3, 5, 2})
+                    attiva.HandleLevelTwoEvent({4, 1, 3, 5, 2})
                 End If
             ElseIf sotto_es > 1 Then
-                attiva.ActivateAxis({4, 1, 3, 5, 2})
+                attiva.HandleLevelTwoEvent({4, 1, 3, 5, 2})
             End If
         End If
     End Sub
@@ -173,10 +173,10 @@ Module ExerciseController6
                     Dim c_car_le As System.Drawing.Color() = {Color.Yellow}
                     Dim c_bordo_le As System.Drawing.Color() = {Color.Magenta}
                     p_ass_vert_l2_12(x_car, y_car, l_car, a_car, x_num, y_num, l_num, a_num, num0, l_num1, c_car_le, c_bordo_le)
-                    attiva.ActivateAxis({4, 1, 3, 5, 2})
+                    attiva.HandleLevelTwoEvent({4, 1, 3, 5, 2})
                 End If
             ElseIf sotto_es > 1 Then
-                attiva.ActivateAxis({4, 1, 3, 5, 2})
+                attiva.HandleLevelTwoEvent({4, 1, 3, 5, 2})
             End If
         End If
     End Sub
@@ -251,10 +251,10 @@ Module ExerciseController6
                     Dim c_car_le As System.Drawing.Color() = {Color.Yellow}
                     Dim c_bordo_le As System.Drawing.Color() = {Color.Magenta}
                     p_ass_vert_l2_12(x_car, y_car, l_car, a_car, x_num, y_num, l_num, a_num, num0, l_num1, c_car_le, c_bordo_le)
-                    attiva.ActivateAxis({5, 4, 3, 2, 1})
+                    attiva.HandleLevelTwoEvent({5, 4, 3, 2, 1})
                 End If
             ElseIf sotto_es > 1 Then
-                attiva.ActivateAxis({5, 4, 3, 2, 1})
+                attiva.HandleLevelTwoEvent({5, 4, 3, 2, 1})
             End If
         End If
     End Sub
@@ -281,10 +281,10 @@ Module ExerciseController6
                     Dim c_car_le As System.Drawing.Color() = {Color.Yellow}
                     Dim c_bordo_le As System.Drawing.Color() = {Color.Magenta}
                     p_ass_vert_l2_12(x_car, y_car, l_car, a_car, x_num, y_num, l_num, a_num, num0, l_num1, c_car_le, c_bordo_le)
-                    attiva.ActivateAxis({4, 1, 3, 5, 2})
+                    attiva.HandleLevelTwoEvent({4, 1, 3, 5, 2})
                 End If
             ElseIf sotto_es > 1 Then
-                attiva.ActivateAxis({4, 1, 3, 5, 2})
+                attiva.HandleLevelTwoEvent({4, 1, 3, 5, 2})
             End If
         End If
     End Sub

@@ -92,7 +92,7 @@ Module ExerciseController8
                                 attiva_scrivi.att_scrivi_tab_t_3(tit, ri, ResultTable, True)
                         End Select
                     Case Is > 1
-                        attiva_scrivi.att_scrivi_tab_t_3()
+                        attiva_scrivi.att_scrivi_tab_t_3(0, 0, 0, 0)
 
                 End Select
             Case 3
@@ -111,7 +111,7 @@ Module ExerciseController8
                                 attiva_scrivi.att_scrivi_etich_mult_t2_2(test, 1)
                         End Select
                     Case Is > 1
-                        attiva_scrivi.att_scrivi_etich_mult_t2_2()
+                        attiva_scrivi.att_scrivi_etich_mult_t2_2(0, 0)
                 End Select
             Case 4
                 Select Case sotto_es
@@ -158,7 +158,7 @@ Module ExerciseController8
                                 attiva.att_operaz_2(ss, ssx, ssy, fx_ris, risposta, ie_ris, a, b, ie)
                         End Select
                     Case Is > 1
-                        attiva.att_operaz_2()
+                        attiva.att_operaz_2(0, 0, 0, 0, 0, 0, 0, 0, 0)
 
                 End Select
             Case 5
@@ -191,7 +191,7 @@ Module ExerciseController8
                         End Select
 
                     Case Is > 1
-                        attiva_scrivi.att_scrivi_etich_mult_t2_3()
+                        attiva_scrivi.att_scrivi_etich_mult_t2_3(0, 0, 0)
                 End Select
             Case 6
                 Select Case sotto_es
@@ -236,7 +236,7 @@ Module ExerciseController8
                                 attiva.att_operaz_2(ss, ssx, ssy, ha, ris_ha, ie_ha, a, b, ie)
                         End Select
                     Case Is > 1
-                        attiva.att_operaz_2()
+                        attiva.att_operaz_2(0, 0, 0, 0, 0, 0, 0, 0, 0)
 
                 End Select
             Case 7
@@ -264,7 +264,7 @@ Module ExerciseController8
                         End Select
 
                     Case Is > 1
-                        attiva_scrivi.att_scrivi_etich_mult_t2_3()
+                        attiva_scrivi.att_scrivi_etich_mult_t2_3(0, 0, 0)
 
                 End Select
             Case 8
@@ -305,7 +305,7 @@ Module ExerciseController8
                                 attiva.att_operaz_2(ss, ssx, ssy, ha, ris_ha, ie_ha, a, b, ie)
                         End Select
                     Case Is > 1
-                        attiva.att_operaz_2()
+                        attiva.att_operaz_2(0, 0, 0, 0, 0, 0, 0, 0, 0)
 
                 End Select
             Case 9
@@ -433,7 +433,7 @@ Module ExerciseController8
                                 attiva_scrivi.att_scrivi_tab_t_3(tit, ri, ResultTable, True)
                         End Select
                     Case Is > 1
-                        attiva_scrivi.att_scrivi_tab_t_3()
+                        attiva_scrivi.att_scrivi_tab_t_3(0, 0, 0, 0)
 
                 End Select
             Case 3
@@ -447,7 +447,7 @@ Module ExerciseController8
                                 attiva_scrivi.att_scrivi_etich_mult_t2_2(test, 1)
                         End Select
                     Case Is > 1
-                        attiva_scrivi.att_scrivi_etich_mult_t2_2()
+                        attiva_scrivi.att_scrivi_etich_mult_t2_2(0, 0)
                 End Select
             Case 4
                 Select Case sotto_es
@@ -487,7 +487,7 @@ Module ExerciseController8
                                 attiva.att_operaz_2(ss, ssx, ssy, ha, ris_ha, ie_ha, a, b, ie)
                         End Select
                     Case Is > 1
-                        attiva.att_operaz_2()
+                        attiva.att_operaz_2(0, 0, 0, 0, 0, 0, 0, 0, 0)
 
                 End Select
             Case 5
@@ -515,7 +515,7 @@ Module ExerciseController8
                         End Select
 
                     Case Is > 1
-                        attiva_scrivi.att_scrivi_etich_mult_t2_3()
+                        attiva_scrivi.att_scrivi_etich_mult_t2_3(0, 0, 0)
                 End Select
             Case 6
                 Select Case sotto_es
@@ -554,7 +554,7 @@ Module ExerciseController8
 
                         End Select
                     Case Is > 1
-                        attiva.att_operaz_2()
+                        attiva.att_operaz_2(0, 0, 0, 0, 0, 0, 0, 0, 0)
 
                 End Select
             Case 7
@@ -583,7 +583,7 @@ Module ExerciseController8
                         End Select
 
                     Case Is > 1
-                        attiva_scrivi.att_scrivi_etich_mult_t2_3()
+                        attiva_scrivi.att_scrivi_etich_mult_t2_3(0, 0, 0)
 
                 End Select
             Case 8
@@ -622,7 +622,7 @@ Module ExerciseController8
                                 attiva.att_operaz_2(ss, ssx, ssy, ha, ris_ha, ie_ha, a, b, ie)
                         End Select
                     Case Is > 1
-                        attiva.att_operaz_2()
+                        attiva.att_operaz_2(0, 0, 0, 0, 0, 0, 0, 0, 0)
 
                 End Select
             Case 9
@@ -726,7 +726,7 @@ Module ExerciseController8
 
                         End Select
                     Case Is > 1
-                        attiva_scrivi_tab.att_scrivi_tab_t_3b()
+                        attiva_scrivi_tab.att_scrivi_tab_t_3b(0, 0, 0, 0)
 
                 End Select
         End Select
@@ -782,7 +782,7 @@ Module ExerciseController8
 
                         End Select
                     Case Is > 1
-                        attiva_scrivi_tab.att_scrivi_tab_t_3b()
+                        attiva_scrivi_tab.att_scrivi_tab_t_3b(0, 0, 0, 0)
 
                 End Select
         End Select

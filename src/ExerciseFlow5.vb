@@ -1,4 +1,4 @@
-Module ExerciseFlow5
+Module int_ri_vis
 
     ''' <summary>
     ''' re keeps a cell's score text while a press makes the cell show its own index, so the release
@@ -142,7 +142,7 @@ Module ExerciseFlow5
         xx2 = {99} : yy2 = {28} : xb = {700} : yb = {571}
         ' This single button is labelled "Ritorno" and placed at 700, 571.
         bencol = {Color.DarkGray} : bentst = {"Ritorno"}
-        ApplyControlLayout(yy2, xx2, bentst, xb, yb, bencol, benfo)
+        p_c(yy2, xx2, bentst, xb, yb, bencol, benfo)
         xx2 = {750} : yy2 = {70} : bentst = {""} : xb = {25} : yb = {520}
         benfo = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
         stili2 = {1}

@@ -10,13 +10,12 @@ Module ExerciseHandler
         'associo ad ogni parola scritta nei cartellini gialli il suo valore scritto nei cartellini verdi
 
         'variabili generali usate nell'esercizio
-        With variabili_public
             ' Only ActivityStep 1 is handled, so any other value does nothing. This agrees with
             ' eserc(1) = 1 in prep_int.
-            Select Case .ActivityStep
+            Select Case ActivityStep
                 Case = 1 'sottoesercizio
                     ' When sotto_es is zero or negative, neither case matches and nothing runs.
-                    Select Case .sotto_es
+                    Select Case sotto_es
                         Case = 1
 
                             ' The setup below runs only when memorizza returns "inizio". Any other
@@ -72,7 +71,6 @@ Module ExerciseHandler
 
                     End Select
             End Select
-        End With
 
     End Sub
 
@@ -80,10 +78,9 @@ Module ExerciseHandler
         'Rispondo alle domande riguardanti le equivalenze tra metri centimetri, millimetri
 
         'variabili generali usate nell'esercizio
-        With variabili_public
-            Select Case .ActivityStep
+            Select Case ActivityStep
                 Case = 1 'sottoesercizio
-                    Select Case .sotto_es
+                    Select Case sotto_es
                         Case = 1
 
                             If ExerciseEngine.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
@@ -153,7 +150,6 @@ Module ExerciseHandler
 
                     End Select
             End Select
-        End With
 
     End Sub
 
@@ -161,10 +157,9 @@ Module ExerciseHandler
         'Associo ad od ogni parola scritta nei cartellini gialli il suo simbolo matematico
 
         'variabili generali usate nell'esercizio
-        With variabili_public
-            Select Case .ActivityStep
+            Select Case ActivityStep
                 Case = 1 'sottoesercizio
-                    Select Case .sotto_es
+                    Select Case sotto_es
                         Case = 1
 
                             If ExerciseEngine.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
@@ -209,7 +204,6 @@ Module ExerciseHandler
                             attiva.HandleLevelTwoEvent(New Integer() {2, 1, 3})
                     End Select
             End Select
-        End With
 
     End Sub
 
@@ -217,10 +211,9 @@ Module ExerciseHandler
         'associo ad ogni simbolo scritto nei cartellini gialli il suo valore scritto nei cartellini verdi
 
         'variabili generali usate nell'esercizio
-        With variabili_public
-            Select Case .ActivityStep
+            Select Case ActivityStep
                 Case = 1 'sottoesercizio
-                    Select Case .sotto_es
+                    Select Case sotto_es
                         Case = 1
 
                             If ExerciseEngine.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
@@ -265,17 +258,15 @@ Module ExerciseHandler
                             attiva.HandleLevelTwoEvent(New Integer() {2, 1, 3})
                     End Select
             End Select
-        End With
 
     End Sub
     Private Sub esercizio05()
         'associo ad ogni oggetto scritto nei cartellini gialli la lunghezza scritta nel cartellino verde che più si adatta
 
         'variabili generali usate nell'esercizio
-        With variabili_public
-            Select Case .ActivityStep
+            Select Case ActivityStep
                 Case = 1 'sottoesercizio
-                    Select Case .sotto_es
+                    Select Case sotto_es
                         Case = 1
 
                             If ExerciseEngine.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
@@ -325,17 +316,15 @@ Module ExerciseHandler
                             attiva.HandleLevelTwoEvent(New Integer() {4, 2, 1, 3})
                     End Select
             End Select
-        End With
     End Sub
 
     Private Sub esercizio06()
         'metto in ordine crescente le misure scritte nei cartellini gialli
 
         'variabili generali usate nell'esercizio
-        With variabili_public
-            Select Case .ActivityStep
+            Select Case ActivityStep
                 Case = 1 'sottoesercizio
-                    Select Case .sotto_es
+                    Select Case sotto_es
                         Case = 1
 
                             If ExerciseEngine.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
@@ -392,16 +381,14 @@ Module ExerciseHandler
                             attiva.HandleLevelTwoEvent(New Integer() {4, 2, 1, 5, 3})
                     End Select
             End Select
-        End With
     End Sub
     Private Sub esercizio07()
         'metto in ordine di grandezza le misure scritte nei cartellini gialli, partendo dalla più piccola
 
         'variabili generali usate nell'esercizio
-        With variabili_public
-            Select Case .ActivityStep
+            Select Case ActivityStep
                 Case = 1 'sottoesercizio
-                    Select Case .sotto_es
+                    Select Case sotto_es
                         Case = 1
 
                             If ExerciseEngine.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
@@ -453,17 +440,15 @@ Module ExerciseHandler
                             attiva.HandleLevelTwoEvent(New Integer() {4, 2, 1, 5, 3})
                     End Select
             End Select
-        End With
 
     End Sub
     Private Sub esercizio08()
         'metto in ordine crescente le misure scritte nei cartellini gialli
 
         'variabili generali usate nell'esercizio
-        With variabili_public
-            Select Case .ActivityStep
+            Select Case ActivityStep
                 Case = 1 'sottoesercizio
-                    Select Case .sotto_es
+                    Select Case sotto_es
                         Case = 1
 
                             If ExerciseEngine.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
@@ -515,17 +500,15 @@ Module ExerciseHandler
                             attiva.HandleLevelTwoEvent(New Integer() {4, 2, 1, 5, 3})
                     End Select
             End Select
-        End With
 
     End Sub
     Private Sub esercizio09()
         'metto in ordine crescente le misure scritte nei cartellini gialli
 
         'variabili generali usate nell'esercizio
-        With variabili_public
-            Select Case .ActivityStep
+            Select Case ActivityStep
                 Case = 1 'sottoesercizio
-                    Select Case .sotto_es
+                    Select Case sotto_es
                         Case = 1
 
                             If ExerciseEngine.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
@@ -576,16 +559,14 @@ Module ExerciseHandler
                             attiva.HandleLevelTwoEvent(New Integer() {4, 2, 1, 3})
                     End Select
             End Select
-        End With
     End Sub
     Private Sub esercizio10()
         'completa queste equivalenze da metri a decimetri, centimetri e millimetri (un metro è uguale a dieci decimetri)
 
         'variabili generali usate nell'esercizio
-        With variabili_public
-            Select Case .ActivityStep
+            Select Case ActivityStep
                 Case = 1 'sottoesercizio
-                    Select Case .sotto_es
+                    Select Case sotto_es
                         Case = 1
 
                             If ExerciseEngine.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
@@ -661,7 +642,7 @@ Module ExerciseHandler
                 ' Sub-steps 2 to 4 are multiple-choice questions. eserc(10) = 4 in prep_int must
                 ' stay equal to the number of ActivityStep cases here.
                 Case = 2 'sottoesercizio
-                    Select Case .sotto_es
+                    Select Case sotto_es
                         Case = 1
 
                             If ExerciseEngine.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
@@ -693,7 +674,7 @@ Module ExerciseHandler
                     End Select
 
                 Case = 3 'sottoesercizio
-                    Select Case .sotto_es
+                    Select Case sotto_es
                         Case = 1
 
                             If ExerciseEngine.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
@@ -730,7 +711,7 @@ Module ExerciseHandler
                     End Select
 
                 Case = 4 'sottoesercizio
-                    Select Case .sotto_es
+                    Select Case sotto_es
                         Case = 1
 
                             If ExerciseEngine.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
@@ -765,17 +746,15 @@ Module ExerciseHandler
                             att_risp.att_risposte_c(0, 0)
                     End Select
             End Select
-        End With
 
     End Sub
     Private Sub esercizio11()
         'completa queste equivalenze da decimetri a centimetri e millimetri e da centimetri a millimetri
 
         'variabili generali usate nell'esercizio
-        With variabili_public
-            Select Case .ActivityStep
+            Select Case ActivityStep
                 Case = 1 'sottoesercizio
-                    Select Case .sotto_es
+                    Select Case sotto_es
                         Case = 1
 
                             If ExerciseEngine.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
@@ -847,7 +826,7 @@ Module ExerciseHandler
                 ' eserc(11) = 4 in prep_int must stay equal to the number of ActivityStep cases in
                 ' this exercise.
                 Case = 2 'sottoesercizio
-                    Select Case .sotto_es
+                    Select Case sotto_es
                         Case = 1
 
                             If ExerciseEngine.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
@@ -877,7 +856,7 @@ Module ExerciseHandler
                     End Select
 
                 Case = 3 'sottoesercizio
-                    Select Case .sotto_es
+                    Select Case sotto_es
                         Case = 1
 
                             If ExerciseEngine.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
@@ -913,7 +892,7 @@ Module ExerciseHandler
                     End Select
 
                 Case = 4 'sottoesercizio
-                    Select Case .sotto_es
+                    Select Case sotto_es
                         Case = 1
 
                             If ExerciseEngine.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
@@ -946,7 +925,6 @@ Module ExerciseHandler
                             att_risp.att_risposte_c(0, 0)
                     End Select
             End Select
-        End With
     End Sub
     Private Sub esercizio12()
 
@@ -1036,13 +1014,12 @@ Module ExerciseHandler
     ''' </summary>
     Private Sub ritorno()
         '############## ATTIVAZIONE CON VARI SOTTO_ESERCIZI DA VARI PUNTI DEL PROGRAMMA 
-        With variabili_public
             ' Shows the remaining count, ult_eserc - esercx. With ult_eserc = 11, exercise 1 shows
             ' 10 and exercise 11 shows 0. The Integer result goes into a String property by
             ' implicit conversion. Like the late binding on the Object locals throughout this
             ' module, this depends on Option Strict being off.
-            MainForm.conta_es.Text = .ult_eserc - .esercx
-            Select Case .esercx
+            MainForm.conta_es.Text = ult_eserc - esercx
+            Select Case esercx
                 Case = 1
                     Call esercizio01()
 
@@ -1078,7 +1055,6 @@ Module ExerciseHandler
             End Select
             'FINE ATTIVAZIONE CON VARI SOTTO_ESERCIZI DA VARI PUNTI DEL PROGRAMMA 
 
-        End With
 
     End Sub
 #End Region

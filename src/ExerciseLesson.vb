@@ -285,7 +285,7 @@ Module ExerciseLesson
                     col_car = New Int32(0) {}
                     col_scr = New Color() {Color.Black}
                     Dim col_font As Object = New Color() {Color.Transparent}
-                    PrepareLines1To11(font_la, lx, tx, t_r, lar, font, str, col_car, col_scr, col_font)
+                    ApplyCompactLabelLayout(font_la, lx, tx, t_r, lar, font, str, col_car, col_scr, col_font)
                     ' Step 1 only draws the chart and the data list. att_niente handles this step,
                     ' and later sub-steps call it again.
                     att_niente()
@@ -415,7 +415,7 @@ Module ExerciseLesson
                     col_car = New Int32(0) {}
                     col_scr = New Color() {Color.Black}
                     Dim col_font As Object = New Color() {Color.Transparent}
-                    PrepareLines1To11(font_la, lx, tx, t_r, lar, font, str, col_car, col_scr, col_font)
+                    ApplyCompactLabelLayout(font_la, lx, tx, t_r, lar, font, str, col_car, col_scr, col_font)
 
                     att_niente()
 
@@ -533,7 +533,7 @@ Module ExerciseLesson
                     col_car = New Int32(0) {}
                     col_scr = New Color() {Color.Black}
                     Dim col_font As Object = New Color() {Color.Transparent}
-                    PrepareLines1To11(font_la, lx, tx, t_r, lar, font, str, col_car, col_scr, col_font)
+                    ApplyCompactLabelLayout(font_la, lx, tx, t_r, lar, font, str, col_car, col_scr, col_font)
 
                     att_niente()
 
@@ -648,7 +648,7 @@ Module ExerciseLesson
                     col_car = New Int32(0) {}
                     col_scr = New Color() {Color.Black}
                     Dim col_font As Object = New Color() {Color.Transparent}
-                    PrepareLines1To11(font_la, lx, tx, t_r, lar, font, str, col_car, col_scr, col_font)
+                    ApplyCompactLabelLayout(font_la, lx, tx, t_r, lar, font, str, col_car, col_scr, col_font)
 
                     att_niente()
 
@@ -763,7 +763,7 @@ Module ExerciseLesson
                     col_car = New Int32(0) {}
                     col_scr = New Color() {Color.Black}
                     Dim col_font As Object = New Color() {Color.Transparent}
-                    PrepareLines1To11(font_la, lx, tx, t_r, lar, font, str, col_car, col_scr, col_font)
+                    ApplyCompactLabelLayout(font_la, lx, tx, t_r, lar, font, str, col_car, col_scr, col_font)
 
                     att_niente()
 

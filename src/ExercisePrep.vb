@@ -21,7 +21,7 @@ Module ExercisePrep
         Pos_x = ExerciseEngine.calc_posx(300, 68, 10, 1)
         Pos_y = ExerciseEngine.calc_posy(100, 45, 10, 1)
         colore_testo = {Color.Yellow}
-        prep_tx.ArrangeThirtyTextBoxes(alt_small, larg_small, dati, Pos_x, Pos_y, colore_testo, col_sfondo, font_intestaz)
+        prep_tx.PrepareTable(alt_small, larg_small, dati, Pos_x, Pos_y, colore_testo, col_sfondo, font_intestaz)
 
         ' The label arrays line up by index: the timer readout is entry 2 (40 high at 70,170 on a
         ' white background), above the caption at 70,150.
@@ -46,7 +46,7 @@ Module ExercisePrep
         Pos_y = ExerciseEngine.calc_posy(120, 42, 10, 1)
         col_sfondo = {Color.DarkGray}
         dati = {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"}
-        prep_cb.ApplyControlLayout(alt_small, larg_small, dati, Pos_x, Pos_y, col_sfondo, font_piccolo)
+        prep_cb.p_c(alt_small, larg_small, dati, Pos_x, Pos_y, col_sfondo, font_piccolo)
 
     End Sub
 
@@ -68,7 +68,7 @@ Module ExercisePrep
         col_sfondo = {Color.DarkGray}
 
         dati = dati
-        prep_cb.ApplyControlLayout(alt_small, larg_small, dati, Pos_x, Pos_y, col_sfondo, font_piccolo)
+        prep_cb.p_c(alt_small, larg_small, dati, Pos_x, Pos_y, col_sfondo, font_piccolo)
 
     End Sub
 

@@ -17,8 +17,8 @@ Module ExerciseRunner10
                     Dim punta = 1
                     Dim t = 115
                     Dim mancoliX = 6
-                    Dim alt = 40
-                    Dim larg = 550
+                    Dim alt As Object = 40
+                    Dim larg As Object = 550
                     Dim som = 80
                     ' parti is the number of equal parts of each strip and fraz how many of them
                     ' are coloured. Strip 3 here is 2 of 4 parts, read as "due quarti".
@@ -64,8 +64,8 @@ Module ExerciseRunner10
                     Dim punta = 1
                     Dim t = 115
                     Dim mancoliX = 6
-                    Dim alt = 40
-                    Dim larg = 550
+                    Dim alt As Object = 40
+                    Dim larg As Object = 550
                     Dim som = 80
                     Dim parti() As Integer = {5, 4, 3, 5, 7, 5}
                     Dim fraz() As Integer = {2, 1, 2, 3, 2, 4}
@@ -123,8 +123,8 @@ Module ExerciseRunner10
                     Dim punta = 1
                     Dim t = 115
                     Dim mancoliX = 6
-                    Dim alt = 40
-                    Dim larg = 400
+                    Dim alt As Object = 40
+                    Dim larg As Object = 400
                     Dim som = 80
                     Dim parti() As Integer = {3, 4, 5, 6, 3, 4}
                     Dim fraz() As Integer = {2, 3, 2, 4, 1, 4}
@@ -177,8 +177,8 @@ Module ExerciseRunner10
                     Dim punta = 1
                     Dim t = 115
                     Dim mancoliX = 6
-                    Dim alt = 40
-                    Dim larg = 400
+                    Dim alt As Object = 40
+                    Dim larg As Object = 400
                     Dim som = 80
                     Dim parti() As Integer = {10, 8, 10, 7, 10, 4}
                     Dim fraz() As Integer = {3, 7, 4, 4, 6, 3}
@@ -235,7 +235,7 @@ Module ExerciseRunner10
                     Dim px = 150
                     Dim acapoY = 60
                     Dim mancoliY = 170
-                    Dim localizz = 50
+                    Dim localizz As Object = 50
                     Dim largg = 300
                     Dim alt = 70
                     Dim fontSize = 24
@@ -388,8 +388,8 @@ Module ExerciseRunner10
                     Dim punta = 1
                     Dim t = 110
                     Dim mancoliX = 8
-                    Dim alt = 30
-                    Dim larg = 500
+                    Dim alt As Object = 30
+                    Dim larg As Object = 500
                     Dim som = 60
                     Dim parti() As Integer = {3, 4, 2, 7, 10, 5, 6, 10}
                     Dim fraz() As Integer = {2, 3, 1, 2, 6, 2, 1, 3}
@@ -479,8 +479,8 @@ Module ExerciseRunner10
                     Dim punta = 1
                     Dim t = 110
                     Dim mancoliX = 6
-                    Dim alt = 30
-                    Dim larg = 400
+                    Dim alt As Object = 30
+                    Dim larg As Object = 400
                     Dim som = 80
                     Dim parti() As Integer = {3, 4, 2, 7, 10, 5}
                     Dim fraz() As Integer = {2, 3, 1, 2, 6, 2}
@@ -597,7 +597,7 @@ Module ExerciseRunner10
             ElseIf sotto_es = 3 Then
                 ' In state 3 only the "inizio" event is handled; it ends this step.
                 If memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
-                    Finish()
+                    fine()
                 End If
             End If
         End If
@@ -619,8 +619,8 @@ Module ExerciseRunner10
                     Dim punta = 1
                     Dim t = 110
                     Dim mancoliX = 6
-                    Dim alt = 30
-                    Dim larg = 400
+                    Dim alt As Object = 30
+                    Dim larg As Object = 400
                     Dim som = 80
                     Dim parti() As Integer = {4, 5, 9, 6, 7, 8}
                     Dim fraz() As Integer = {3, 5, 2, 5, 7, 3}
@@ -715,7 +715,7 @@ Module ExerciseRunner10
                 End If
             ElseIf sotto_es = 3 Then
                 If memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
-                    Finish()
+                    fine()
                 End If
             End If
         End If

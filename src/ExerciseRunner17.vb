@@ -3,6 +3,11 @@
 ''' selects the step, and sotto_es chooses between building the screen (1) and checking (above 1).
 ''' </summary>
 Module ExerciseRunner17
+    ' Screen data shared by the exercises below: each one sets them before handing them to the
+    ' layout routines, so they hold texts, arrays, fonts or colours as each call needs.
+    Private testo_7, tab_t_3, cart_par_txt0, cart_par_gruppo, h_b, v_b, listanumscelte, posxlista, posylista,
+        attribtestolista, ll, iniziotempo, coloremax, colorex, colori_b, col_txt, lista_fnt_t, h_t, v_t, l_m, h_m,
+        colori_gr, tab_t As Object
     ' INT 1.3
     Private Sub esercizio01()
         ' Multiplication check: eight operations in pairs, each item beside its swapped twin on

@@ -131,7 +131,7 @@ Module ExerciseRunner5
                     Case 3
                         Dim origine As Object = ExerciseEngine.memorizza(, , , , , , , , , , , True)
                         If origine = "inizio" Then
-                            Finish()
+                            fine()
                         End If
                 End Select
 
@@ -229,7 +229,7 @@ Module ExerciseRunner5
                     Case 3
                         Dim origine As Object = ExerciseEngine.memorizza(, , , , , , , , , , , True)
                         If origine = "inizio" Then
-                            Finish()
+                            fine()
                         End If
                 End Select
 

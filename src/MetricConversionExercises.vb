@@ -171,7 +171,7 @@ Module MetricConversionExercises
                             ' labels, so the entry is also the number of the yellow label that
                             ' card belongs with. Reordering the green cards means rewriting this
                             ' array.
-                            ActivateAxis({2, 1, 3, 5, 4, 6})
+                            HandleLevelTwoEvent({2, 1, 3, 5, 4, 6})
                         End If
                     Case Is > 1
                         HandleLevelTwoEvent(0)
@@ -194,7 +194,7 @@ Module MetricConversionExercises
                             ' This follows the same rule as in esercizio04. The green cards are
                             ' t_ass_l(3), (0), (2), (4), (1) and (5), which gives 4, 1, 3, 5, 2,
                             ' 6.
-                            ActivateAxis({4, 1, 3, 5, 2, 6})
+                            HandleLevelTwoEvent({4, 1, 3, 5, 2, 6})
                         End If
                     Case Is > 1
                         HandleLevelTwoEvent(0)
@@ -277,7 +277,7 @@ Module MetricConversionExercises
                             ' The yellow labels are ranks, and t_ass_l runs from smallest to
                             ' largest, so each entry is the rank of the green card shown there.
                             ' For example, "m" is shown first and has rank 4.
-                            ActivateAxis({4, 1, 7, 3, 5, 2, 6})
+                            HandleLevelTwoEvent({4, 1, 7, 3, 5, 2, 6})
                         End If
                     Case Is > 1
                         HandleLevelTwoEvent(0)

@@ -1,4 +1,4 @@
-Module ObjectivesPanel
+Module int_ob
     ''' <summary>
     ''' Same check as esercizio01 in int_istr, but without the "mouseup" test. When memorizza
     ''' returns "c" and 2, everything is released, n_intervento becomes -1 and entrata.comincia

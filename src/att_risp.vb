@@ -31,7 +31,7 @@ Module att_risp
     ''' states 2 to 5 pass through the mouse-up check, the start-button prompt, the start-button
     ''' check and fine() in that order.
     ''' </summary>
-    Sub att_risposta_c(g, scroll)
+    Sub att_risposta_c(g, Optional scroll = True)
         ' Each call runs only the branch for the current sotto_es. The value changes here only in
         ' state 1, so the other branches depend on the called routines to move it on.
         Select Case sotto_es
@@ -298,6 +298,14 @@ Module att_risp
             Case 5
                 fine()
         End Select
+    End Sub
+
+    ''' <summary>
+    ''' Marks picture slot n as picked by painting its back colour, which shows around the image
+    ''' and through its transparent parts: GreenYellow for a right pick, Red for a wrong one.
+    ''' </summary>
+    Sub evid_im(n, colore)
+        pt(n).BackColor = colore
     End Sub
 
 End Module

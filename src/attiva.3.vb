@@ -176,9 +176,9 @@ Partial Module attiva
                     End If
                 End If
             Case 3
-                ViewController.v_mouse_up_inizio(4)
+                ClickHandlers.v_mouse_up_inizio(4)
             Case 4
-                Finish()
+                fine()
         End Select
     End Sub
 #End Region

@@ -1,6 +1,6 @@
 Partial Module attiva
 
-    Sub att_calc_vel2(tempo As Object, dati As Object) 'finale, velocità
+    Sub att_calc_vel2(Optional tempo As Object = Nothing, Optional dati As Object = Nothing) 'finale, velocità
         Select Case sotto_es
             Case 1
                 CachedState = dati
@@ -111,7 +111,7 @@ Partial Module attiva
 
                 End If
             Case 3
-                ViewController.v_mouse_up_inizio(4)
+                ClickHandlers.v_mouse_up_inizio(4)
             Case 4
                 ExerciseEngine.fine()
         End Select

@@ -122,7 +122,7 @@ Partial Module attiva
                 Dim azione = memorizza(, , , , , , , , , , , True)
                 ' once the text is done, only the "inizio" action ends the exercise. Other events
                 ' are ignored.
-                If azione = "inizio" Then Finish()
+                If azione = "inizio" Then fine()
         End Select
     End Sub
 
@@ -228,7 +228,7 @@ Partial Module attiva
             Case 3
 
                 Dim azione = memorizza(, , , , , , , , , , , True)
-                If azione = "inizio" Then Finish()
+                If azione = "inizio" Then fine()
         End Select
     End Sub
 End Module

@@ -36,15 +36,15 @@ Partial Module attiva
                 My.Forms.MainForm.inizio.Text = ""
                 variabili_public.sotto_es = 2
             Case 2
-                Dim sourceName As Object = ExerciseGenerator.memorizza(, , , , , , , , , , , True)
-                Dim eventName As Object = ExerciseGenerator.memorizza(, , , , , , , , , , , , , True)
-                Dim keyCode As Object = ExerciseGenerator.memorizza(, , , , , , , , , , , , , , , , , True)
+                Dim sourceName As Object = ExerciseEngine.memorizza(, , , , , , , , , , , True)
+                Dim eventName As Object = ExerciseEngine.memorizza(, , , , , , , , , , , , , True)
+                Dim keyCode As Object = ExerciseEngine.memorizza(, , , , , , , , , , , , , , , , , True)
                 If sourceName = "t" And eventName = "keypress" Then
                     ' Keys pressed after the last character are ignored.
                     If CurrentObject <= UBound(LastTimer) Then
                         ' A wrong key only reports the error. The position does not advance,
                         ' so the pupil retries the same character.
-                        If ChrW(keyCode) <> LastTimer(CurrentObject) Then ExerciseGenerator.errore()
+                        If ChrW(keyCode) <> LastTimer(CurrentObject) Then ExerciseEngine.errore()
                         If ChrW(keyCode) = LastTimer(CurrentObject) Then
                             My.Forms.MainForm.curs.Visible = True
                             If CurrentObject < UBound(LastTimer) Then
@@ -84,13 +84,13 @@ Partial Module attiva
                         End If
                         If CurrentObject > UBound(LastTimer) Then
                             My.Forms.MainForm.curs.Visible = False
-                            ScreenPreparer.p_inizio(3, True)
+                            ExercisePrep.p_inizio(3, True)
                         End If
                     End If
                 End If
             Case 3
-                Dim sourceName As Object = ExerciseGenerator.memorizza(, , , , , , , , , , , True)
-                If sourceName = "inizio" Then ExerciseGenerator.Finish()
+                Dim sourceName As Object = ExerciseEngine.memorizza(, , , , , , , , , , , True)
+                If sourceName = "inizio" Then ExerciseEngine.fine()
         End Select
     End Sub
 
@@ -113,11 +113,11 @@ Partial Module attiva
             Case 2
                 Dim sourceName, eventName, imageIndex, pointX, pointY, foci, totalDistance, distance1, distance2 As Object
                 Dim insideCount As Integer
-                sourceName = ExerciseGenerator.memorizza(, , , , , , , , , , , True)
-                eventName = ExerciseGenerator.memorizza(, , , , , , , , , , , , , True)
-                imageIndex = ExerciseGenerator.memorizza(, , , , , , , , True)
-                pointX = ExerciseGenerator.memorizza(, , , , , , , , , True)
-                pointY = ExerciseGenerator.memorizza(, , , , , , , , , , True)
+                sourceName = ExerciseEngine.memorizza(, , , , , , , , , , , True)
+                eventName = ExerciseEngine.memorizza(, , , , , , , , , , , , , True)
+                imageIndex = ExerciseEngine.memorizza(, , , , , , , , True)
+                pointX = ExerciseEngine.memorizza(, , , , , , , , , True)
+                pointY = ExerciseEngine.memorizza(, , , , , , , , , , True)
                 If sourceName = "im" Then
                     If eventName = "mousedown" Then
                         ' Keeps the distance between the pointer and the image corner, so the
@@ -131,7 +131,7 @@ Partial Module attiva
                 End If
                 If sourceName = "ok" Then
                     insideCount = 0
-                    foci = ExerciseGenerator.calc_fuochi(CurrentState)
+                    foci = ExerciseEngine.calc_fuochi(CurrentState)
                     ' Images are indexed from 1 to totale_blocc_logici, and only their centres
                     ' are tested.
                     For variabili_public.SharedIndex = 1 To totale_blocc_logici
@@ -157,19 +157,19 @@ Partial Module attiva
                     Next
                     ' The answer passes only when every image listed in quali lies inside. A
                     ' listed image left outside is not counted, so the total falls short.
-                    If Not insideCount = UBound(CurrentCount) + 1 Then ExerciseGenerator.errore()
+                    If Not insideCount = UBound(CurrentCount) + 1 Then ExerciseEngine.errore()
                     If insideCount = UBound(CurrentCount) + 1 Then
-                        ExerciseGenerator.esatto()
-                        ScreenPreparer.p_inizio(4, False)
+                        ExerciseEngine.esatto()
+                        ExercisePrep.p_inizio(4, False)
                     End If
                 End If
             Case 3
                 Dim previousLeft, previousTop As Object
-                Dim sourceName As Object = ExerciseGenerator.memorizza(, , , , , , , , , , , True)
-                Dim eventName As Object = ExerciseGenerator.memorizza(, , , , , , , , , , , , , True)
-                Dim imageIndex As Object = ExerciseGenerator.memorizza(, , , , , , , , True)
-                Dim pointX As Object = ExerciseGenerator.memorizza(, , , , , , , , , True)
-                Dim pointY As Object = ExerciseGenerator.memorizza(, , , , , , , , , , True)
+                Dim sourceName As Object = ExerciseEngine.memorizza(, , , , , , , , , , , True)
+                Dim eventName As Object = ExerciseEngine.memorizza(, , , , , , , , , , , , , True)
+                Dim imageIndex As Object = ExerciseEngine.memorizza(, , , , , , , , True)
+                Dim pointX As Object = ExerciseEngine.memorizza(, , , , , , , , , True)
+                Dim pointY As Object = ExerciseEngine.memorizza(, , , , , , , , , , True)
                 If sourceName = "im" Then
                     If eventName = "mousemove" Then
                         previousLeft = CurrentColumn(CurrentText).Left
@@ -184,8 +184,8 @@ Partial Module attiva
                     If eventName = "mouseup" Then variabili_public.sotto_es = 2
                 End If
             Case 4
-                Dim sourceName As Object = ExerciseGenerator.memorizza(, , , , , , , , , , , True)
-                If sourceName = "inizio" Then ExerciseGenerator.Finish()
+                Dim sourceName As Object = ExerciseEngine.memorizza(, , , , , , , , , , , True)
+                If sourceName = "inizio" Then ExerciseEngine.fine()
         End Select
     End Sub
 

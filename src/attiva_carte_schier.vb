@@ -22,11 +22,11 @@ Module attiva_carte_schier
                 sotto_es = 2
             Case 2
 
-                Dim mossa As Object = ExerciseGenerator.memorizza(, , , , , , , , , , , True)
-                Dim ogge As Object = ExerciseGenerator.memorizza(, , , , , , , True)
-                Dim butto As Object = ExerciseGenerator.memorizza(, , , , , , , , , , , , , True)
-                Dim ci_x As Object = ExerciseGenerator.memorizza(, , , , , , , , , True)
-                Dim ci_y As Object = ExerciseGenerator.memorizza(, , , , , , , , , , True)
+                Dim mossa As Object = ExerciseEngine.memorizza(, , , , , , , , , , , True)
+                Dim ogge As Object = ExerciseEngine.memorizza(, , , , , , , True)
+                Dim butto As Object = ExerciseEngine.memorizza(, , , , , , , , , , , , , True)
+                Dim ci_x As Object = ExerciseEngine.memorizza(, , , , , , , , , True)
+                Dim ci_y As Object = ExerciseEngine.memorizza(, , , , , , , , , , True)
                 If mossa = "form" Then
                     If butto = "mouseup" Then
                         ' With x_p = 10, rs = 1, larg_c_p = 20 and ci_x = 55: Int(45 / 20) + 1 =
@@ -69,11 +69,11 @@ Module attiva_carte_schier
 
                     ' contr stays empty unless a size matched, so every other answer counts as an
                     ' error.
-                    If contr <> 2 Then ExerciseGenerator.errore()
-                    If contr = 2 Then ExerciseGenerator.esatto() : ScreenPreparer.p_inizio(3, scroll_p)
+                    If contr <> 2 Then ExerciseEngine.errore()
+                    If contr = 2 Then ExerciseEngine.esatto() : ExercisePrep.p_inizio(3, scroll_p)
                 End If
             Case 3
-                If ExerciseGenerator.memorizza(, , , , , , , , , , , True) = "inizio" Then ExerciseGenerator.Finish()
+                If ExerciseEngine.memorizza(, , , , , , , , , , , True) = "inizio" Then ExerciseEngine.fine()
 
 
         End Select
@@ -102,11 +102,11 @@ Module attiva_carte_schier
             Case 2
 
 
-                Dim mossa As Object = ExerciseGenerator.memorizza(, , , , , , , , , , , True)
-                Dim ogge As Object = ExerciseGenerator.memorizza(, , , , , , , True)
-                Dim butto As Object = ExerciseGenerator.memorizza(, , , , , , , , , , , , , True)
-                Dim ci_x As Object = ExerciseGenerator.memorizza(, , , , , , , , , True)
-                Dim ci_y As Object = ExerciseGenerator.memorizza(, , , , , , , , , , True)
+                Dim mossa As Object = ExerciseEngine.memorizza(, , , , , , , , , , , True)
+                Dim ogge As Object = ExerciseEngine.memorizza(, , , , , , , True)
+                Dim butto As Object = ExerciseEngine.memorizza(, , , , , , , , , , , , , True)
+                Dim ci_x As Object = ExerciseEngine.memorizza(, , , , , , , , , True)
+                Dim ci_y As Object = ExerciseEngine.memorizza(, , , , , , , , , , True)
                 If mossa = "form" Then
 
                     If butto = "mouseup" Then
@@ -140,11 +140,11 @@ Module attiva_carte_schier
                         End If
                     End If
 
-                    If contr <> 2 Then ExerciseGenerator.errore()
-                    If contr = 2 Then ExerciseGenerator.esatto() : ScreenPreparer.p_inizio(3, scroll_p)
+                    If contr <> 2 Then ExerciseEngine.errore()
+                    If contr = 2 Then ExerciseEngine.esatto() : ExercisePrep.p_inizio(3, scroll_p)
                 End If
             Case 3
-                If ExerciseGenerator.memorizza(, , , , , , , , , , , True) = "inizio" Then ExerciseGenerator.Finish()
+                If ExerciseEngine.memorizza(, , , , , , , , , , , True) = "inizio" Then ExerciseEngine.fine()
 
 
         End Select

@@ -36,6 +36,7 @@ Module attiva_scrivi
     ''' close the exercise. Only the panels listed in quali can be dragged.
     ''' </summary>
     Public Sub att_scrivi_etich_mezzo_t_att_sposta_im(dato, Contr, dato_succ, n_punt, quali, scroll)
+        Dim m1, m2, m3, m4, m5, m6, n3, n4, x, y
         'utilizzato Per es. 28) 
 
         Select Case sotto_es
@@ -210,6 +211,7 @@ Module attiva_scrivi
     ''' inizio event before calling fine.
     ''' </summary>
     Public Sub att_scrivi_etich_mult_t2_2(ByVal dati, ByVal n)
+        Dim m1 As Object, q1 As Boolean
         'utilizzato Per es. 23)
         Select Case sotto_es
 
@@ -267,6 +269,7 @@ Module attiva_scrivi
     ''' to p_inizio when the answer is right.
     ''' </summary>
     Public Sub att_scrivi_etich_mult_t2_3(ByVal dati, ByVal n, ByVal scroll)
+        Dim m1 As Object, q1 As Boolean
         'utilizzato Per es. 79) 
 
         Select Case sotto_es
@@ -321,6 +324,7 @@ Module attiva_scrivi
     ''' togli_spazi does not cause an error.
     ''' </summary>
     Public Sub att_scrivi_etich_mult_spazio_t2_3(ByVal dati, ByVal n, ByVal scroll)
+        Dim m1, t1, t2 As Object, q1 As Boolean
         'utilizzato Per es. 79b) 
 
         Select Case sotto_es
@@ -377,6 +381,7 @@ Module attiva_scrivi
     ''' every call and becomes -1 on a match.
     ''' </summary>
     Public Sub att_scrivi_etich_mult_t3_2(ByVal dati, ByVal n)
+        Dim m1
         'utilizzato Per es. 23b) 
         Select Case sotto_es
 
@@ -431,6 +436,7 @@ Module attiva_scrivi
     ''' keystroke branch bounds the position by one and the OK branch by the other.
     ''' </summary>
     Public Sub att_scrivi_tab_t_3(ByVal dati, ByVal indici, ByVal Contr, ByVal scroll)
+        Dim m1, m2, m3, m4, t51, t52, s1
         'utilizzato per es. 22) , 26)
         Select Case sotto_es
 
@@ -572,7 +578,8 @@ Module attiva_scrivi
     ''' to case and only "t" events are accepted. The character written is always taken from dati,
     ''' so the cell shows the expected case whatever case was typed.
     ''' </summary>
-    Public Sub att_scrivi_tab_ucase_t_3(ByVal dati, ByVal indici, ByVal Contr, ByVal scroll)
+    Public Sub att_scrivi_tab_ucase_t_3(Optional ByVal dati = Nothing, Optional ByVal indici = Nothing, Optional ByVal Contr = Nothing, Optional ByVal scroll = Nothing)
+        Dim m1, m2, m3, m4, t61, t62, s1
         'utilizzato per es. 22b) , 26b)
         Select Case sotto_es
 
@@ -681,6 +688,7 @@ Module attiva_scrivi
     ''' and a typed space is never counted as an error.
     ''' </summary>
     Public Sub att_scrivi_tab_mezzo_t_6(ByVal dati, ByVal indici, ByVal Contr, ByVal dati_succ, ByVal n_punt, ByVal scroll) 'sempre per es 26b)
+        Dim m1, m2, m3, m4, t61, t62, s1
         'n_punt è un array parallelo a dati_succ
         Select Case sotto_es
 
@@ -850,6 +858,7 @@ Module attiva_scrivi
     ''' att_scrivi_tab_t_3 but never colours a cell green.
     ''' </summary>
     Public Sub att_scrivi_tab_t4_3(dati, indici, scroll) 'uno a monte
+        Dim m1, m2, m3, m4, t51, t52, s1
         Select Case sotto_es
 
             Case 1
@@ -953,6 +962,7 @@ Module attiva_scrivi
     ''' events, with its own fields so the two can keep separate state.
     ''' </summary>
     Public Sub att_scrivi_tab_t5_3(dati, indici, scroll) 'due a monte
+        Dim m1, m2, m3, m4, t51, t52, s1
         Select Case sotto_es
 
             Case 1
@@ -1044,5 +1054,12 @@ Module attiva_scrivi
         End Select
 
     End Sub
+
+    ''' <summary>
+    ''' Returns the string with all its spaces removed.
+    ''' </summary>
+    Public Function togli_spazi(ByVal s)
+        togli_spazi = Replace(s, " ", "")
+    End Function
 
 End Module

@@ -152,7 +152,7 @@ Module int_istr
 
         scr(0) = "stampa"
         scr(1) = "Ritorno"
-        prep_cb.ApplyControlLayout(lar, alt, scr, left, top, col, fo)
+        prep_cb.p_c(lar, alt, scr, left, top, col, fo)
         ' After the buttons are laid out, Cells(1) is hidden.
         Cells(1).visible = False
 

@@ -64,7 +64,7 @@ Module prep_ass
         ' Adding num_vert_3(0), the row height alt, starts the pictures one row lower than the
         ' label columns.
         y1 = ExerciseEngine.calc_posy(y + num_vert_3(0), dist_vert, UBound(imm) + 1, 1)
-        prep_imm.ArrangePictures(x1, y1, imm, New Object() {coeff}, sf)
+        prep_imm.p_im2(x1, y1, imm, New Object() {coeff}, sf)
 
         ' Tags panel slots 1 to n, with n taken from dati1, not from imm.
         For CurrentIndex = 1 To UBound(dati1) + 1

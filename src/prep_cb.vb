@@ -6,7 +6,7 @@
 ''' </summary>
 Module prep_cb
     'prepara la combinazione A-B e D, E-C con le relative caselline o comandi
-    Sub ApplyControlLayout(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal colorito, ByVal font)
+    Sub p_c(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal colorito, ByVal font)
         'esegue solo con un numero di caselline>0, quindi 80 e modificare dove necessario
         Dim alfa = 0
         For CurrentIndex = 1 To 80
@@ -89,12 +89,12 @@ Module prep_cb
         Next CurrentIndex
     End Sub
 
-    Sub ApplyLayoutDefaults(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal car, ByVal dati)
+    Sub PrepareChoices(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal car, ByVal dati)
         'per sottoprogramma trovaprimosuf e variante (create per raccoglitore)
         Dim caratt(0) As Font, colorito(0) As Color
         ' For example, car 2 with RecordHeader 10 gives 20-point text.
         caratt(0) = New Font("arial", car * FontScale, FontStyle.Bold)
         colorito(0) = Color.DarkGray
-        ApplyControlLayout(alt, larg, dati, x, y, colorito, caratt)
+        p_c(alt, larg, dati, x, y, colorito, caratt)
     End Sub
 End Module

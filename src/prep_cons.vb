@@ -32,9 +32,9 @@ Module prep_cons
         ' Unlike p_cons1 and p_cons2, this leaves sfondo.Tag unchanged.
         MainForm.temporizz.Enabled = True : MainForm.val.Text = sba
     End Sub
-    Sub p_cons8(ByVal cons, ByVal alt, ByVal car1, ByVal car2, ByVal sf, ByVal scr, ByVal spieg, ByVal sba)
+    Sub p_cons8(ByVal cons, ByVal alt, ByVal car1, ByVal car2, ByVal sf, ByVal scr, ByVal spieg, Optional ByVal sba = 0)
         'anche il parametro sf per lo sfondo e scr per scorrimento
-        Dim porta = MainForm.porta_cons
+        Dim porta As Object = MainForm.porta_cons
         porta.Height = alt * FontScale : porta.font = New Font("arial", car1 * FontScale)
         porta.text = cons
         If scr = True Then porta.Left = -porta.Width

@@ -6,7 +6,7 @@ Module prep_disegno
     End Sub
 
     Sub p_foglio_dis_6_prova(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal back_c, ByVal bordo)
-        Call p_p_prova(alt, larg, x, y, back_c, bordo)
+        Call p_p(alt, larg, x, y, back_c, bordo)
     End Sub
 
     Sub p_punti_5(ByVal x, ByVal y, ByVal spess, ByVal fore_c)
@@ -1482,5 +1482,21 @@ Module prep_disegno
 
 
     End Function
+
+    ''' <summary>
+    ''' Sizes and shows the drawing surface p: height and top scale by FontScale, width and left by
+    ''' rs. bordo True gives a single-line border, False none.
+    ''' </summary>
+    Sub p_p(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal back_c, ByVal bordo)
+        With MainForm.p
+            .Height = alt * FontScale
+            .Width = larg * rs
+            .Left = x * rs
+            .Top = y * FontScale
+            .BackColor = back_c
+            If bordo = True Then .BorderStyle = BorderStyle.FixedSingle Else .BorderStyle = BorderStyle.None
+            .Visible = True
+        End With
+    End Sub
 
 End Module

@@ -321,7 +321,7 @@ Module prep_fraz
             ' Only the start button ends the exercise from here.
             Case 3
                 Dim ep As Object = ExerciseEngine.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-                If ep = "inizio" Then ExerciseEngine.Finish()
+                If ep = "inizio" Then ExerciseEngine.fine()
         End Select
     End Sub
 
@@ -395,7 +395,7 @@ Module prep_fraz
                 End If
             Case 3
                 Dim ep As Object = ExerciseEngine.memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing)
-                If ep = "inizio" Then ExerciseEngine.Finish()
+                If ep = "inizio" Then ExerciseEngine.fine()
         End Select
     End Sub
 

@@ -1,6 +1,6 @@
 Partial Module prep_imm
     'visualizza e posiziona una griglia
-    Sub ArrangePictureBoxes2(ByVal x, y, imm, coeff, bordo, vis)
+    Sub p_im2_6_bis(ByVal x, y, imm, coeff, bordo, vis)
         ' Counts how many of slots 1 to 90 are already visible, so the new group goes into the
         ' slots that come right after them.
         Dim cont = 0

@@ -4,7 +4,7 @@ Partial Module prep_imm
     ''' bordo, imm, coeff and vis either has the same upper bound as x, giving one value per box, or
     ''' otherwise only its element 0 is used for every box.
     ''' </summary>
-    Public Sub LayoutPictureBoxes2(x, y, imm, coeff, bordo, vis)
+    Public Sub p_im3_6_bis(x, y, imm, coeff, bordo, vis)
 
         Dim contatore As Object
         Dim attive As Object = 0

@@ -5,7 +5,7 @@ Partial Module prep_imm
     ''' one shared value. It then shows and enables the block. Every other array is checked against
     ''' x to choose between per-slot and shared values.
     ''' </summary>
-    Public Sub ApplyLayout(alt, larg, x, y, adatt, bordo, back_color)
+    Public Sub p_p1_t(alt, larg, x, y, adatt, bordo, back_color)
         ' Only slots 1 to 10 are counted, so qnt is at most 10.
         Dim qnt = 0
         For t = 1 To 10

@@ -6,7 +6,7 @@ Partial Module prep_imm
     ''' either a per-slot array with the same upper bound as x, or a single value in element 0 that
     ''' is applied to the whole run.
     ''' </summary>
-    Public Sub ApplyPictureLayout(alt, larg, x, y, size_mode, bordo, back_color, imm)
+    Public Sub p_p1_t_2(alt, larg, x, y, size_mode, bordo, back_color, imm)
 
         Dim firstIndex, lastIndex, i As Object
 

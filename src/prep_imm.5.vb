@@ -3,7 +3,7 @@ Partial Module prep_imm
     '==============================================
     '       PREPARAZIONE AMBIENTE
     '==============================================
-    Public Sub ArrangePictures(ByVal x, ByVal y, ByVal imm, ByVal coeff, ByVal bordo)
+    Public Sub p_im2(ByVal x, ByVal y, ByVal imm, ByVal coeff, ByVal bordo)
         ' Counts the visible slots among 1 to 40, so the new pictures go into the slots right
         ' after them.
         Dim a, b

@@ -8,7 +8,7 @@ Partial Module prep_imm
     ''' vis each give one value per box when their upper bound equals that of x, otherwise their
     ''' element 0 is used for every box.
     ''' </summary>
-    Public Sub LayoutPictureBoxes(ByVal x, ByVal y, ByVal imm, ByVal coeff, ByVal bordo, ByVal vis)
+    Public Sub p_im3_6(ByVal x, ByVal y, ByVal imm, ByVal coeff, ByVal bordo, ByVal vis)
 
         Dim il, fl, i, ni As Object, mioarr(), miolarr()
 

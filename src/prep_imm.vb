@@ -9,7 +9,7 @@ Partial Module prep_imm
     ''' RecordHeader, and widths and lefts by RecordSet. Finally it shows and enables the slots and
     ''' makes their backgrounds transparent.
     ''' </summary>
-    Public Sub ApplyImageLayout(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal imm, ByVal adatt, ByVal bordo)
+    Public Sub p_im(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal imm, ByVal adatt, ByVal bordo)
         Dim ic, fi, i As Object
         Dim j As Object
         j = 0
@@ -105,7 +105,7 @@ Partial Module prep_imm
     ''' Same layout as ApplyImageLayout, but sets no image and assigns BackColor from back_color
     ''' with the same one-per-slot or shared rule. BackColor is not reset to transparent.
     ''' </summary>
-    Public Sub ApplyImageLayoutWithBackColor(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal adatt, ByVal bordo, ByVal back_color)
+    Public Sub p_im_bis(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal adatt, ByVal bordo, ByVal back_color)
         Dim ic, fi, i As Object
         Dim j As Object
         j = 0

@@ -106,7 +106,7 @@ Module prep_ins
 
 
         ' Only the shifted coordinates, the images, grand and m1 are passed on.
-        ArrangePictures(mat_x, mat_y, mat_imm, grand, m1)
+        p_im2(mat_x, mat_y, mat_imm, grand, m1)
 
     End Sub
 

@@ -1,5 +1,5 @@
 Module prep_rtbox
-    Public Sub HighlightTextInPreview(alt, larg, x, y, back_color, testo, fine_testo)
+    Public Sub p_rtb(alt, larg, x, y, back_color, testo, fine_testo)
         With MainForm.rtb
             .Enabled = True
             ' Height and Top are scaled by RecordHeader, while Width and Left are scaled by
@@ -57,7 +57,7 @@ Module prep_rtbox
             .Enabled = True
         End With
     End Sub
-    Public Sub HighlightTextInSecondPreview(alt, larg, x, y, back_color, testo, fine_testo)
+    Public Sub p_rtb2(alt, larg, x, y, back_color, testo, fine_testo)
         With MainForm.rtb
             .Enabled = True
             .Height = alt * FontScale

@@ -169,7 +169,7 @@ Module prep_sh
     ''' Places lines the same way as ArrangeLines, but counts only slots 1 to 10 to find where to
     ''' start, and sets the tag after the slot is shown rather than first.
     ''' </summary>
-    Public Sub ArrangeLinesAlternate(alt, larg, x, y, imm, adatt, bordo)
+    Public Sub PrepareImage(alt, larg, x, y, imm, adatt, bordo)
         'locazione collegamento ad array di forms.. posizioni obbligata
 
         Dim firstSlot, lastSlot, slot, cont

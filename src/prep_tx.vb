@@ -17,7 +17,7 @@ Module prep_tx
       ''' sibling routines, this one also enables the boxes, brings them to the front and makes them
       ''' multiline.
       ''' </summary>
-      Sub ArrangeThirtyTextBoxes(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal back_c, ByVal fore_c, ByVal font)
+      Sub PrepareTable(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal back_c, ByVal fore_c, ByVal font)
 
             ' p and u are the first and last slot indices of the run to fill, and s counts the
             ' slots that are already visible.
@@ -168,7 +168,7 @@ Module prep_tx
       ''' the run visible and multiline but never sets Enabled or calls BringToFront, so the boxes
       ''' keep whatever enabled state and stacking order they already had.
       ''' </summary>
-      Sub ArrangeTenTextBoxesVariantFive(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal back_c, ByVal fore_c, ByVal font)
+      Sub PrepareLabels5To10(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal back_c, ByVal fore_c, ByVal font)
 
             Dim p, u As Object
             Dim s As Object = 0
@@ -278,7 +278,7 @@ Module prep_tx
       ''' the run, it turns AutoSize off and Multiline on. It is the only routine here that touches
       ''' AutoSize.
       ''' </summary>
-      Sub ArrangeFortyTextBoxesAutoSize(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal back_c, ByVal fore_c, ByVal font)
+      Sub p_t4(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal back_c, ByVal fore_c, ByVal font)
 
             Dim p, u As Object
             Dim s As Object = 0
@@ -611,7 +611,7 @@ Module prep_tx
       ''' Variant for TextSlotGroup7, scanning 40 slots. Unlike the group 4 routine, it leaves
       ''' AutoSize and Enabled alone and only shows the run and makes it multiline.
       ''' </summary>
-      Sub ArrangeFortyTextBoxes(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal back_c, ByVal fore_c, ByVal font)
+      Sub PrepareLabels7(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal back_c, ByVal fore_c, ByVal font)
 
             Dim p, u As Object
             Dim s As Object = 0
@@ -717,7 +717,7 @@ Module prep_tx
       ''' Variant for TextSlotGroup8 with ten slots. It has the same finishing steps as the group 5
       ''' and group 6 routines: the run becomes visible and multiline, and Enabled is untouched.
       ''' </summary>
-      Sub ArrangeTenTextBoxesVariantEight(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal back_c, ByVal fore_c, ByVal font)
+      Sub p_t8(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal back_c, ByVal fore_c, ByVal font)
 
             Dim p, u As Object
             Dim s As Object = 0
@@ -825,7 +825,7 @@ Module prep_tx
       ''' dati and back_c are passed through as received, so they must already be arrays as the
       ''' target expects, while car is a single number.
       ''' </summary>
-      Sub ArrangeThirtyTextBoxesFromSingleFont(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal dati, ByVal car, ByVal back_c)
+      Sub p_t_7(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal dati, ByVal car, ByVal back_c)
 
             Dim alty(0), largy(0), xx(0), yy(0), datix(0), fontx(0), forey(0), back_cc(0) As Object
             alty(0) = alt
@@ -843,7 +843,7 @@ Module prep_tx
             forey(0) = Color.Black
             ' Arguments go in the target's order: alt, larg, dati, x, y, back_c, fore_c, font. The
             ' font array has one entry, so every box in the run gets the same bold font.
-            ArrangeThirtyTextBoxes(alt, larg, dati, x, y, back_c, forey, fontx)
+            PrepareTable(alt, larg, dati, x, y, back_c, forey, fontx)
 
       End Sub
       ''' <summary>
@@ -851,7 +851,7 @@ Module prep_tx
       ''' built per entry. If car has as many entries as x, each box gets its own size; otherwise
       ''' every box uses the font built from car(0).
       ''' </summary>
-      Sub ArrangeThirtyTextBoxesFromFontArray(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal dati, ByVal car, ByVal back_c)
+      Sub PrepareLabels7Bis(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal dati, ByVal car, ByVal back_c)
 
             ' fontx is dimensioned to UBound(car), giving exactly one element per size in car. Its
             ' upper bound therefore matches x's in the callee whenever car and x have the same
@@ -870,7 +870,7 @@ Module prep_tx
             datix(0) = dati
             back_cc(0) = back_c
             forey(0) = Color.Black
-            ArrangeThirtyTextBoxes(alt, larg, dati, x, y, back_c, forey, fontx)
+            PrepareTable(alt, larg, dati, x, y, back_c, forey, fontx)
 
       End Sub
       ''' <summary>
@@ -897,7 +897,7 @@ Module prep_tx
       ''' signature the width array larg comes before the height array alt, and the call puts them
       ''' back into the target's alt, larg order, so callers must pass widths first.
       ''' </summary>
-      Sub ArrangeTwentyTextBoxesFromSingleFont(ByVal larg, ByVal alt, ByVal x, ByVal y, ByVal back_c, ByVal dati, ByVal car)
+      Sub p_t2_7(ByVal larg, ByVal alt, ByVal x, ByVal y, ByVal back_c, ByVal dati, ByVal car)
             Dim forey(0), fontx(0) As Object
             forey(0) = Color.Black
             ' Point size is car times RecordHeader, so car = 9 with RecordHeader = 2 gives
@@ -911,7 +911,7 @@ Module prep_tx
       ''' Variant for TextSlotGroup1 with ten slots. It shows and enables the run but sets neither
       ''' Multiline nor stacking order, matching the group 2 and group 3 routines.
       ''' </summary>
-      Sub ArrangeTenTextBoxesVariantOne(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal back_c, ByVal fore_c, ByVal font)
+      Sub p_t1_10(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal back_c, ByVal fore_c, ByVal font)
 
             Dim p, u As Object
             Dim s As Object = 0

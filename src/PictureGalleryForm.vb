@@ -1,6 +1,0 @@
-''' <summary>
-''' All 84 picture boxes come from InitializeComponent; PictureBox84 gets no image.
-''' </summary>
-Public Class PictureGalleryForm
-
-End Class

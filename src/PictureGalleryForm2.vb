@@ -1,7 +1,0 @@
-''' <summary>
-''' Empty user half of the form; its default constructor runs InitializeComponent, which builds
-''' every tile.
-''' </summary>
-Public Class PictureGalleryForm2
-
-End Class

@@ -1,7 +1,0 @@
-''' <summary>
-''' Holds no code of its own; InitializeComponent builds every picture box from the form's embedded
-''' resources.
-''' </summary>
-Public Class PictureGalleryForm3
-
-End Class

@@ -1,6 +1,0 @@
-''' <summary>
-''' Display only; all 82 pictures are created in InitializeComponent.
-''' </summary>
-Public Class PictureGridForm
-
-End Class
