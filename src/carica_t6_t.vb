@@ -1,0 +1,27 @@
+''' <summary>
+''' Builds the ten hidden boxes of TextSlotGroup6. Each key typed in them goes to ExerciseEngine
+''' with the tag "t6" and the box's slot number; the character itself is not inserted, the
+''' exercise writes the right ones.
+''' </summary>
+Module carica_t6_t
+    ''' <summary>
+    ''' Each call adds ten new boxes to MainForm and overwrites TextSlotGroup6(1) to (10). Index 0 is
+    ''' never set here.
+    ''' </summary>
+    Public Sub carica_textbox6()
+        For slot As Integer = 1 To 10
+            Dim casella As New TextBox
+            MainForm.Controls.Add(casella)
+            TextSlotGroup6(slot) = casella
+            casella.Visible = False
+            AddHandler casella.KeyPress, AddressOf t6_keypress
+        Next
+    End Sub
+
+    Private Sub t6_keypress(sender As Object, e As KeyPressEventArgs)
+        ' The last argument is the UTF-16 code of the typed key, read before KeyChar is cleared.
+        ExerciseEngine.memorizza(True, , "t6", Array.IndexOf(TextSlotGroup6, sender), , , , , , , , , "keypress", , , , AscW(e.KeyChar))
+        e.KeyChar = ""
+        entrata.ritorno()
+    End Sub
+End Module
