@@ -23,7 +23,7 @@ Module ExerciseFlow4
                         Dim annotazioni = ""
                         p_cons8(testo1, 90, 14, 10, 1, True,
                                 annotazioni, 1)
-                        Dim nr As Object = 360, nc As Object = 560, ri = 0, ci = 91
+                        Dim nr As Object = 360, nc As Object = 560, ri As Object = 0, ci As Object = 91
                         p_foglio_dis_6(nr, nc, ri, ci, Color.LightSeaGreen, True)
                         MainForm.p.Refresh()
 
@@ -76,7 +76,7 @@ Module ExerciseFlow4
                         Dim annotazioni = ""
                         p_cons8(testo1, 90, 14, 10, 1, True,
                                 annotazioni, 1)
-                        Dim nr As Object = 360, nc As Object = 560, ri = 0, ci = 91
+                        Dim nr As Object = 360, nc As Object = 560, ri As Object = 0, ci As Object = 91
                         p_foglio_dis_6(nr, nc, ri, ci, Color.LightSeaGreen, True)
                         MainForm.p.Refresh()
                         ri = 200 : ci = 100

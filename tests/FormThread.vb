@@ -50,7 +50,21 @@ Module FormThread
     ''' program's own handler reports it to the engine.
     ''' </summary>
     Sub Premi(ctl As Control, Optional tasto As MouseButtons = MouseButtons.Left, Optional evento As String = "OnMouseDown")
-        GetType(Control).GetMethod(evento, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {New MouseEventArgs(tasto, 1, 2, 2, 0)})
+        Solleva(ctl, evento, New MouseEventArgs(tasto, 1, 2, 2, 0))
+    End Sub
+
+    Sub Solleva(ctl As Control, evento As String, e As EventArgs)
+        GetType(Control).GetMethod(evento, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {e})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Opens screen n as the program does: everything cleared, n_intervento set, entrata.comincia.
+    ''' </summary>
+    Sub Apri(n As Integer)
+        ExerciseEngine.scarica_tutto()
+        n_intervento = n
+        entrata.comincia()
         Application.DoEvents()
     End Sub
 End Module
