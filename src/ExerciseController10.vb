@@ -120,14 +120,14 @@ Module ExerciseController10
                     If Cont1 Mod 2 = 0 Then
                         MainForm.rtb.Visible = True
                         LabelSlots(3).visible = True
-                        LabelSlots(3).text = "Press the 'Explanations' button again to hide the text."
+                        LabelSlots(3).text = "Premere di nuovo il pulsante 'Spiegazioni' per nascondere il testo."
                         LabelSlots(3).Left = -200
                         MainForm.timer.Enabled = True
                         MainForm.timer.Interval = 100
                     Else
                         MainForm.rtb.Visible = False
                         LabelSlots(3).visible = True
-                        LabelSlots(3).text = "Press the 'Explanations' button to learn how the program works"
+                        LabelSlots(3).text = "Premere  il pulsante 'Spiegazioni'per conoscere il funzionamento del programma"
                         LabelSlots(3).ForeColor = Color.Black
 
                     End If

@@ -149,14 +149,18 @@ Module ExerciseEngine
             .temporizz.Enabled = False : .temporizz2.Enabled = False : .Timer1.Enabled = False
             .BackgroundImage = Nothing
         End With
+        ' Cont1 counts the menu's Spiegazioni presses and the worksheet page: each screen starts it
+        ' again from 0.
+        Cont1 = 0
     End Sub
 
     ''' <summary>
-    ''' The Ritorno button: back to the exercise's start screen.
+    ''' The Ritorno button: back to the exercise's start screen, or to the menu from the objectives
+    ''' (-2), which the menu opened.
     ''' </summary>
     Sub chiudi()
         scarica_tutto()
-        n_intervento = 0
+        n_intervento = If(n_intervento = -2, -1, 0)
         entrata.comincia()
     End Sub
 

@@ -121,6 +121,10 @@ Module int_ob
         My.Forms.MainForm.BackButton.Text = "Ritorno"
         My.Forms.MainForm.BackButton.Visible = True
         My.Forms.MainForm.BackButton.Enabled = True
+        ' stampa prints the objectives (PrintDocument1's page for -2).
+        My.Forms.MainForm.stampa.Bounds = New Rectangle(720 * rs, 535 * FontScale, 80 * rs, 28 * FontScale)
+        My.Forms.MainForm.stampa.Font = My.Forms.MainForm.BackButton.Font
+        My.Forms.MainForm.stampa.Visible = True
 
     End Sub
     Public Sub ritorno_int()

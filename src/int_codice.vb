@@ -42,9 +42,9 @@ Module int_codice
                     Dim code As Integer
                     code = trova_codice(cod)
 
-                    ' CInt throws if the last two characters of the typed text are not a number,
-                    ' including when the box is empty.
-                    cp = CInt(Right(TextSlotGroup1(1).Text, 2))
+                    ' Val reads an empty box or a non-number as 0, which no table entry gives, so
+                    ' it counts as a wrong code.
+                    cp = Val(Right(TextSlotGroup1(1).Text, 2))
                     ' Only the last two characters of each side are compared, so anything typed
                     ' before them does not affect the match.
                     If code = cp Then
@@ -442,7 +442,7 @@ Module int_codice
         lft_cb = {70, 100}
         top_cb = {30, 30}
         bglf_cb = {729, 699}
-        bgtp_cb = {569, 700}
+        bgtp_cb = {569, 530}
 
 
 

@@ -133,6 +133,10 @@ Module int_schede
         MainForm.c.Visible = True
         MainForm.c.Enabled = True
         MainForm.c.BringToFront()
+        ' anteprima shows the page PrintDocument1 prints for -7.
+        MainForm.anteprima.Bounds = New Rectangle(580 * rs, 515 * FontScale, 215 * rs, 30 * FontScale)
+        MainForm.anteprima.Font = MainForm.c.Font
+        MainForm.anteprima.Visible = True
         ApplyLabelLayout({30}, {50}, {"2", "4"}, {620, 700}, {390}, {Color.GreenYellow, Color.Yellow}, {New Font("arial", 18 * FontScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
         ' pt(1) must exist before pag_succ sets its bounds and image.
         p_im({600}, {400}, {0}, {0}, {sch_ar_picturebox(1).image}, {PictureBoxSizeMode.StretchImage}, {0})
@@ -140,8 +144,10 @@ Module int_schede
         pt(1).Enabled = True
         pt(1).borderstyle = 2
 
-        ' Called last so the page counters and the first image are set once the layout is built.
-        pag_succ(True)
+        ' Called last so the page counters and the first image are set once the layout is built:
+        ' Cont1 1 is the first page, which pag_succ(False) shows without moving.
+        Cont1 = 1
+        pag_succ(False)
 
     End Sub
 

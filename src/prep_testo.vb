@@ -15,12 +15,14 @@ Module prep_testo
         Const invio = " premi il tasto 'Invio' (o il pulsante 'ok')"
         spieg_iniz = "Premi il pulsante 'Inizio' e leggi la consegna che compare in alto. Qui a fianco troverai " &
             "le spiegazioni per rispondere. Ogni errore toglie punti dal punteggio scritto in basso. Quando " &
-            "una parte è finita premi 'Continua', alla fine dell'esercizio premi 'Procedi'. Con 'Ritorno' torni al menu."
+            "una parte è finita premi 'Continua', alla fine dell'esercizio premi 'Procedi'. Con 'Ritorno' torni alla pagina dell'esercitazione."
         spieg_stampa = "Queste sono le schede dell'esercitazione. Sfoglia le pagine con i pulsanti 'precedente' e " &
-            "'successiva'; premi 'stampa' per stampare la pagina che vedi e 'Ritorno' per tornare indietro."
+            "'successiva'; premi 'stampa' per stampare la pagina che vedi, 'anteprima' per vederla come sarà " &
+            "stampata e 'Ritorno' per tornare indietro."
         spieg_ri_vis2 = "Ogni casella è un'esercitazione, da 1 a 60, e mostra l'ultimo punteggio ottenuto. Giallo: più " &
             "di 95 punti; arancione: da 86 a 95; verde chiaro: da 66 a 85; verde acqua: da 31 a 65; rosso: 30 o meno. " &
-            "Le caselle bianche sono le esercitazioni non ancora svolte. Premi 'Ritorno' per tornare al menu."
+            "Le caselle bianche sono le esercitazioni non ancora svolte. Tieni premuta una casella per leggere " &
+            "l'argomento dell'esercitazione (con il tasto destro del mouse, il suo numero). Premi 'Ritorno' per tornare al menu."
         spieg_scrivi = "Scrivi con la tastiera nel cartellino dove si trova il cursore. Il carattere giusto compare " &
             "nel cartellino, quello sbagliato non viene scritto e toglie punti. Finito un cartellino" & invio &
             " per passare al successivo; dopo l'ultimo" & invio & " e poi 'Continua' o 'Procedi'."
