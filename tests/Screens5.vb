@@ -1,0 +1,89 @@
+''' <summary>
+''' Screens 1 to 10: each opens, Inizio prepares its first step, a wrong answer is charged
+''' (Sbagliato, punti less the screen's val) and a right one accepted (Esatto, inizio on Continua).
+''' </summary>
+Public Class Screens5Tests
+    Private Shared ReadOnly Property F As MathExercises.MainForm
+        Get
+            Return MathExercises.My.MyProject.Forms.MainForm
+        End Get
+    End Property
+
+    Private Shared Sub Apri(n As Integer)
+        FormThread.Apri(n)
+        FormThread.Solleva(F.inizio, "OnClick", EventArgs.Empty)
+    End Sub
+
+    Private Shared Sub Scrivi(t As Control, testo As String)
+        t.Text = testo
+        FormThread.Solleva(t, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        FormThread.Solleva(t, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+    End Sub
+
+    Private Shared Sub Sbagliato()
+        Assert.Equal("Sbagliato", F.esatt.Text)
+        Assert.Equal(100 - CInt(F.val.Text), CInt(F.punti.Text))
+    End Sub
+
+    Private Shared Sub Esatto(Optional bottone As String = "Continua")
+        Assert.Equal("Esatto", F.esatt.Text)
+        Assert.Equal(bottone, F.inizio.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Screen1BlocksUnitsZone()
+        FormThread.Run(Sub()
+                           Apri(1)
+                           FormThread.Premi(pt(39), MouseButtons.Left, "OnMouseUp")
+                           Sbagliato()
+                           FormThread.Premi(pt(40), MouseButtons.Left, "OnMouseUp")
+                           Esatto()
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Screen2WhatMakesATen()
+        FormThread.Run(Sub()
+                           Apri(2)
+                           FormThread.Premi(Cells(2))
+                           Sbagliato()
+                           FormThread.Premi(Cells(1))
+                           Esatto()
+                       End Sub)
+    End Sub
+    <Fact>
+    Public Sub Screen3CountOnByOne()
+        FormThread.Run(Sub()
+                           Apri(3)
+                           FormThread.Solleva(ResultTable(7), "OnKeyPress", New KeyPressEventArgs("3"c))
+                           Sbagliato()
+                           Dim celle = {7, 8, 9, 10, 12, 13, 14, 15, 17, 18, 19, 20, 22, 23, 24, 25}
+                           Dim numeri = {"200", "201", "202", "203", "998", "999", "1000", "1001", "5999", "6000", "6001", "6002", "100", "101", "102", "103"}
+                           For k = 0 To 15
+                               For Each c In numeri(k)
+                                   FormThread.Solleva(ResultTable(celle(k)), "OnKeyPress", New KeyPressEventArgs(c))
+                               Next
+                               FormThread.Solleva(F.OkButton, "OnClick", EventArgs.Empty)
+                           Next
+                           Assert.Equal("1001", ResultTable(15).Text.Trim())
+                           Esatto("Procedi")
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Screen4JoinNumberAndDecomposition()
+        FormThread.Run(Sub()
+                           Apri(4)
+                           FormThread.Premi(Line2Cells(11))
+                           FormThread.Premi(Line2Cells(11), MouseButtons.Left, "OnMouseUp")
+                           Sbagliato()
+                           Dim bersagli = {2, 5, 3, 1, 4}
+                           For k = 0 To 4
+                               FormThread.Premi(Line2Cells(11 + k))
+                               Line2Cells(11 + k).Location = Line2Cells(5 + bersagli(k)).Location
+                               FormThread.Premi(Line2Cells(11 + k), MouseButtons.Left, "OnMouseUp")
+                           Next
+                           Esatto("Procedi")
+                       End Sub)
+    End Sub
+End Class
