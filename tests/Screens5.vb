@@ -86,4 +86,22 @@ Public Class Screens5Tests
                            Esatto("Procedi")
                        End Sub)
     End Sub
+    <Fact>
+    Public Sub Screen5VennDiagramTwoSets()
+        FormThread.Run(Sub()
+                           Apri(5)
+                           FormThread.Solleva(F.OkButton, "OnClick", EventArgs.Empty)
+                           Sbagliato()
+                           Dim a = StripLines(1), b = StripLines(2)
+                           Dim y = a.Top + a.Height \ 2
+                           For k = 1 To 16
+                               Dim x = If(k < 8, (a.Left + b.Left) \ 2, If(k < 12, (b.Left + a.Right) \ 2, (a.Right + b.Right) \ 2))
+                               FormThread.Premi(l1_t(k))
+                               l1_t(k).Location = New Point(x - l1_t(k).Width \ 2, y - l1_t(k).Height \ 2)
+                               FormThread.Premi(l1_t(k), MouseButtons.Left, "OnMouseUp")
+                           Next
+                           FormThread.Solleva(F.OkButton, "OnClick", EventArgs.Empty)
+                           Esatto()
+                       End Sub)
+    End Sub
 End Class
