@@ -104,4 +104,37 @@ Public Class Screens5Tests
                            Esatto()
                        End Sub)
     End Sub
+    Private Shared Sub Digita(t As Control, testo As String)
+        For Each c In testo
+            FormThread.Solleva(t, "OnKeyPress", New KeyPressEventArgs(c))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' A problem screen: step 1 only shows the text (Continua), step 2 asks for the data.
+    ''' </summary>
+    Private Shared Sub ProblemData(n As Integer, dati As String())
+        Apri(n)
+        Esatto()
+        FormThread.Solleva(F.inizio, "OnClick", EventArgs.Empty)
+        Assert.Equal(2, ActivityStep)
+        Digita(ResultTable(1), "9")
+        Sbagliato()
+        For k = 0 To 2
+            Digita(ResultTable(k + 1), dati(k))
+            FormThread.Solleva(F.OkButton, "OnClick", EventArgs.Empty)
+        Next
+        Assert.EndsWith(dati(2), ResultTable(3).Text)
+        Esatto()
+    End Sub
+
+    <Fact>
+    Public Sub Screen6ProblemArmchairsData()
+        FormThread.Run(Sub() ProblemData(6, {"500€", "4", "5000€"}))
+    End Sub
+
+    <Fact>
+    Public Sub Screen7ProblemParkData()
+        FormThread.Run(Sub() ProblemData(7, {"531", "235", "1245"}))
+    End Sub
 End Class
