@@ -107,6 +107,7 @@ Module attiva_scrivi
                                 nc.SelectionStart = n3
                                 nc.SelectionLength = ni
                                 nc.SelectedText = ""
+                                nc.SelectionLength = 0 ' under Mono the deleted length stays selected
                                 ni = 0
                             End If
                             ' The accepted character is written from nb rather than taken from the
@@ -786,6 +787,7 @@ Module attiva_scrivi
                                         ov(ow(ox)).SelectionStart = t61
                                         ov(ow(ox)).SelectionLength = pd(ox)
                                         ov(ow(ox)).SelectedText = ""
+                                        ov(ow(ox)).SelectionLength = 0 ' under Mono the deleted length stays selected
                                         pd(ox) = 0
                                     End If
                                     ov(ow(ox)).SelectionStart = t61

@@ -137,4 +137,60 @@ Public Class Screens5Tests
     Public Sub Screen7ProblemParkData()
         FormThread.Run(Sub() ProblemData(7, {"531", "235", "1245"}))
     End Sub
+
+    ''' <summary>
+    ''' The timed column: a wrong digit shows Sbagliato without a charge (only running out of time
+    ''' costs points); the keypad buttons and the keyboard both fill the column.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen8AddTenAgainstTheClock()
+        FormThread.Run(Sub()
+                           Apri(8)
+                           Digita(ResultTable(2), "9")
+                           Assert.Equal("Sbagliato", F.esatt.Text)
+                           Assert.Equal("100", F.punti.Text)
+                           FormThread.Premi(Cells(4), MouseButtons.Left, "OnMouseUp")
+                           FormThread.Premi(Cells(8), MouseButtons.Left, "OnMouseUp")
+                           Assert.Equal("37", ResultTable(2).Text)
+                           Dim colonna = {"47", "57", "67", "77", "87", "97", "107", "117"}
+                           For k = 0 To 7
+                               Digita(ResultTable(k + 3), colonna(k))
+                           Next
+                           Esatto("Procedi")
+                           Assert.False(F.timer.Enabled)
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Screen9MultiplesOfTheMetreCards()
+        FormThread.Run(Sub()
+                           Apri(9)
+                           FormThread.Premi(Line2Cells(7))
+                           FormThread.Premi(Line2Cells(7), MouseButtons.Left, "OnMouseUp")
+                           Sbagliato()
+                           Dim bersagli = {2, 1, 3}
+                           For k = 0 To 2
+                               FormThread.Premi(Line2Cells(7 + k))
+                               Line2Cells(7 + k).Location = Line2Cells(3 + bersagli(k)).Location
+                               FormThread.Premi(Line2Cells(7 + k), MouseButtons.Left, "OnMouseUp")
+                           Next
+                           Esatto("Procedi")
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Screen10MetreEquivalences()
+        FormThread.Run(Sub()
+                           Apri(10)
+                           Digita(ResultTable(1), "5")
+                           Sbagliato()
+                           Dim metri = {"30", "120", "1230", "600", "1200", "1000", "6000", "16000", "30000", "123000"}
+                           For k = 0 To 9
+                               Digita(ResultTable(k + 1), metri(k))
+                               FormThread.Solleva(F.OkButton, "OnClick", EventArgs.Empty)
+                           Next
+                           Assert.Equal("3 dam = 30 m", ResultTable(1).Text.Trim())
+                           Esatto()
+                       End Sub)
+    End Sub
 End Class
