@@ -275,8 +275,8 @@ Module ExerciseModule2
                             Dim nome As Object = Choose(variabili_public.ActivityStep, "f.i.n.e.13", "f.i.n.e.14", "f.i.n.e.17", "f.i.n.e.18")
                             p_rtb(120, 560, 0, 100, Color.Yellow, nomid, nome)
                             Dim ogg(0) As Integer
-                            Dim x() As Integer = calc_posx(10, 310, 1, 2)
-                            Dim y() As Integer = calc_posy(450, 38, 1, 2)
+                            Dim x As Object = calc_posx(10, 310, 1, 2)
+                            Dim y As Object = calc_posy(450, 38, 1, 2)
                             Dim quantita() As Integer = {1}
                             Dim pos() As Integer
                             ' pos is only assigned for steps 1 to 4. The Case 1, 2, 3, 4 guard

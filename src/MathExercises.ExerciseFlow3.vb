@@ -90,7 +90,7 @@ Module ExerciseFlow3
                             ' num_tab1 holds the expected answer as text, without the unit. The
                             ' unit " cm" is kept separately in c_text. r_c_tab1 chooses which tag
                             ' takes the answer, counting from 1 in testo_tab order.
-                            Dim num_tab1() As String = {"11"}, r_c_tab1() As Integer = {1}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"11"}, r_c_tab1() As Integer = {1}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -106,7 +106,7 @@ Module ExerciseFlow3
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
-                            Dim num_tab1() As String = {"11"}, r_c_tab1() As Integer = {2}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"11"}, r_c_tab1() As Integer = {2}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -120,7 +120,7 @@ Module ExerciseFlow3
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
-                            Dim num_tab1() As String = {"10"}, r_c_tab1() As Integer = {3}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"10"}, r_c_tab1() As Integer = {3}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -136,7 +136,7 @@ Module ExerciseFlow3
 
                             ' The perimeter answer is 11 + 11 + 10 = 32. It must stay the sum of
                             ' the three side answers given in steps 2 to 4.
-                            Dim num_tab1() As String = {"32"}, r_c_tab1() As Integer = {4}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"32"}, r_c_tab1() As Integer = {4}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -214,7 +214,7 @@ Module ExerciseFlow3
                             Dim testo As String = "Ora completa il primo cartellino giallo con la misura del segmento AB ."
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
-                            Dim num_tab1() As String = {"10"}, r_c_tab1() As Integer = {1}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"10"}, r_c_tab1() As Integer = {1}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
 
@@ -230,7 +230,7 @@ Module ExerciseFlow3
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
-                            Dim num_tab1() As String = {"12"}, r_c_tab1() As Integer = {2}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"12"}, r_c_tab1() As Integer = {2}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -244,7 +244,7 @@ Module ExerciseFlow3
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
-                            Dim num_tab1() As String = {"10"}, r_c_tab1() As Integer = {3}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"10"}, r_c_tab1() As Integer = {3}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -258,7 +258,7 @@ Module ExerciseFlow3
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
-                            Dim num_tab1() As String = {"12"}, r_c_tab1() As Integer = {4}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"12"}, r_c_tab1() As Integer = {4}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -274,7 +274,7 @@ Module ExerciseFlow3
 
                             ' The perimeter is 10 + 12 + 10 + 12 = 44. It goes into tag 5, the
                             ' last of the five tags.
-                            Dim num_tab1() As String = {"44"}, r_c_tab1() As Integer = {5}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"44"}, r_c_tab1() As Integer = {5}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -345,7 +345,7 @@ Module ExerciseFlow3
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
-                            Dim num_tab1() As String = {"15"}, r_c_tab1() As Integer = {1}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"15"}, r_c_tab1() As Integer = {1}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -359,7 +359,7 @@ Module ExerciseFlow3
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
-                            Dim num_tab1() As String = {"15"}, r_c_tab1() As Integer = {2}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"15"}, r_c_tab1() As Integer = {2}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -373,7 +373,7 @@ Module ExerciseFlow3
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
-                            Dim num_tab1() As String = {"8"}, r_c_tab1() As Integer = {3}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"8"}, r_c_tab1() As Integer = {3}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -388,7 +388,7 @@ Module ExerciseFlow3
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
                             ' The perimeter is 15 + 15 + 8 = 38, in tag 4.
-                            Dim num_tab1() As String = {"38"}, r_c_tab1() As Integer = {4}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"38"}, r_c_tab1() As Integer = {4}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -457,7 +457,7 @@ Module ExerciseFlow3
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
-                            Dim num_tab1() As String = {"8"}, r_c_tab1() As Integer = {1}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"8"}, r_c_tab1() As Integer = {1}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -471,7 +471,7 @@ Module ExerciseFlow3
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
-                            Dim num_tab1() As String = {"8"}, r_c_tab1() As Integer = {2}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"8"}, r_c_tab1() As Integer = {2}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -485,7 +485,7 @@ Module ExerciseFlow3
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
-                            Dim num_tab1() As String = {"8"}, r_c_tab1() As Integer = {3}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"8"}, r_c_tab1() As Integer = {3}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -499,7 +499,7 @@ Module ExerciseFlow3
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
-                            Dim num_tab1() As String = {"8"}, r_c_tab1() As Integer = {4}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"8"}, r_c_tab1() As Integer = {4}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -514,7 +514,7 @@ Module ExerciseFlow3
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
                             ' The perimeter is 4 × 8 = 32, in tag 5.
-                            Dim num_tab1() As String = {"32"}, r_c_tab1() As Integer = {5}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"32"}, r_c_tab1() As Integer = {5}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -583,7 +583,7 @@ Module ExerciseFlow3
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
-                            Dim num_tab1() As String = {"5"}, r_c_tab1() As Integer = {1}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"5"}, r_c_tab1() As Integer = {1}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -597,7 +597,7 @@ Module ExerciseFlow3
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
-                            Dim num_tab1() As String = {"20"}, r_c_tab1() As Integer = {2}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"20"}, r_c_tab1() As Integer = {2}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -611,7 +611,7 @@ Module ExerciseFlow3
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
-                            Dim num_tab1() As String = {"5"}, r_c_tab1() As Integer = {3}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"5"}, r_c_tab1() As Integer = {3}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -625,7 +625,7 @@ Module ExerciseFlow3
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
-                            Dim num_tab1() As String = {"20"}, r_c_tab1() As Integer = {4}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"20"}, r_c_tab1() As Integer = {4}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -640,7 +640,7 @@ Module ExerciseFlow3
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
                             ' The perimeter is 5 + 20 + 5 + 20 = 50, in tag 5.
-                            Dim num_tab1() As String = {"50"}, r_c_tab1() As Integer = {5}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"50"}, r_c_tab1() As Integer = {5}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -711,7 +711,7 @@ Module ExerciseFlow3
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
-                            Dim num_tab1() As String = {"12"}, r_c_tab1() As Integer = {1}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"12"}, r_c_tab1() As Integer = {1}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -725,7 +725,7 @@ Module ExerciseFlow3
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
-                            Dim num_tab1() As String = {"12"}, r_c_tab1() As Integer = {2}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"12"}, r_c_tab1() As Integer = {2}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -739,7 +739,7 @@ Module ExerciseFlow3
                             prep_cons.p_cons2(testo, True)
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
-                            Dim num_tab1() As String = {"12"}, r_c_tab1() As Integer = {3}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"12"}, r_c_tab1() As Integer = {3}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
@@ -754,7 +754,7 @@ Module ExerciseFlow3
                             MainForm.t_spieg.Text = spieg_scrivi_tab_mezzo_t_6
 
                             ' The perimeter is 3 × 12 = 36, in tag 4.
-                            Dim num_tab1() As String = {"36"}, r_c_tab1() As Integer = {4}, test() As String = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
+                            Dim num_tab1() As String = {"36"}, r_c_tab1() As Integer = {4}, test() As Object = t8_t, c_text() As String = {" cm"}, testpos() As Integer = {2}
                             attiva_scrivi.att_scrivi_tab_mezzo_t_6(num_tab1, r_c_tab1, test, c_text, testpos, True)
                         End If
                     Case Is > 1
