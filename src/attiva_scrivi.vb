@@ -788,7 +788,9 @@ Module attiva_scrivi
                                         ov(ow(ox)).SelectedText = ""
                                         pd(ox) = 0
                                     End If
-                                    ov(ow(ox)).SelectionStart = t61
+                                    ' Select with length 0: under Mono, SelectionStart alone would bring back the length of
+                                    ' the placeholder selection above and overwrite the unit.
+                                    ov(ow(ox)).Select(t61, 0)
                                     ov(ow(ox)).SelectedText = ov(ow(ox)).SelectedText + s1
                                 End If
                                 ' No error is raised when the typed key is a space. Because a

@@ -106,4 +106,87 @@ Public Class Screens7Tests
                            FormThread.Apri(-1)
                        End Sub)
     End Sub
+    <Fact>
+    Public Sub Screen24StripFractionsTypedOnTheCards()
+        FormThread.Run(Sub()
+                           FormThread.Apri(24)
+                           Inizio()
+                           Scrivi(Table7Cells(2), "9")
+                           Sbagliato(100)
+                           Dim celle = {2, 10, 3, 11, 4, 12, 5, 13, 6, 14, 7, 15, 8, 16}
+                           Dim cifre = {"1", "3", "2", "4", "4", "5", "2", "2", "2", "3", "3", "4", "3", "9"}
+                           For k = 0 To 13
+                               Scrivi(Table7Cells(celle(k)), cifre(k))
+                               Ok()
+                           Next
+                           Assert.Equal("Procedi", F.inizio.Text)
+                           FormThread.Apri(-1)
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Screen26DiagramDataTyped()
+        FormThread.Run(Sub()
+                           FormThread.Apri(26)
+                           Inizio()
+                           Scrivi(Table7Cells(2), "5")
+                           Sbagliato(100)
+                           Scrivi(Table7Cells(2), "x")
+                           Ok()
+                           Scrivi(Table7Cells(3), "7")
+                           Ok()
+                           Assert.Equal("Continua", F.inizio.Text)
+                           FormThread.Apri(-1)
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Screen28CountingByNineAgainstTheClock()
+        FormThread.Run(Sub()
+                           FormThread.Apri(28)
+                           Inizio()
+                           Scrivi(ResultTable(2), "5")
+                           Assert.Equal("Sbagliato", F.esatt.Text)
+                           Dim serie = {"169", "178", "187", "196", "205", "214", "223", "232", "241"}
+                           For k = 0 To 8
+                               Scrivi(ResultTable(k + 2), serie(k))
+                           Next
+                           Assert.Equal("Esatto", F.esatt.Text)
+                           Assert.Equal("Procedi", F.inizio.Text)
+                           FormThread.Apri(-1)
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Screen30SideOfTheTriangleMeasured()
+        FormThread.Run(Sub()
+                           FormThread.Apri(30)
+                           Inizio()
+                           Assert.Equal("Continua", F.inizio.Text)
+                           Inizio()
+                           Scrivi(t8_t(1), "5")
+                           Sbagliato(100)
+                           Scrivi(t8_t(1), "11")
+                           Ok()
+                           Assert.Equal("AB = 11 cm", t8_t(1).Text)
+                           Assert.Equal("Continua", F.inizio.Text)
+                           FormThread.Apri(-1)
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Screen34InvariantSubtractionsRewritten()
+        FormThread.Run(Sub()
+                           FormThread.Apri(34)
+                           Inizio()
+                           Scrivi(ResultTable(4), "5")
+                           Sbagliato(100)
+                           For Each r In {"8-7=", "6-5=", "16-10="}
+                               Scrivi(ResultTable(4 + 2 * Array.IndexOf({"8-7=", "6-5=", "16-10="}, r)), r)
+                               Ok()
+                           Next
+                           Assert.Equal("Continua", F.inizio.Text)
+                           FormThread.Apri(-1)
+                       End Sub)
+    End Sub
 End Class
