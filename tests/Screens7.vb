@@ -189,4 +189,19 @@ Public Class Screens7Tests
                            FormThread.Apri(-1)
                        End Sub)
     End Sub
+    <Fact>
+    Public Sub Screen32DecimalAdditionColumnedAndAdded()
+        FormThread.Run(Sub()
+                           FormThread.Apri(32)
+                           Inizio()
+                           Assert.Equal("Continua", F.inizio.Text)
+                           Inizio()
+                           Scrivi(F.t, "7")
+                           Sbagliato(100)
+                           Scrivi(F.t, "4,595=233,6")
+                           Assert.Equal("Esatto", F.esatt.Text)
+                           Assert.Equal("Procedi", F.inizio.Text)
+                           FormThread.Apri(-1)
+                       End Sub)
+    End Sub
 End Class
