@@ -62,7 +62,8 @@ Partial Module attiva
                 End If
 
                 If azio = "c" Then 'click
-                    If pos = "mouseup" Then
+                    ' Cells report only "mousedown" (carica_ct).
+                    If pos = "mousedown" Then
                         ' A click has no field check; it always writes into the current answer's
                         ' field. Here latch picks the clicked cell in the cell grid.
                         If PendingIndex <= UBound(CachedState) Then

@@ -1,0 +1,115 @@
+''' <summary>
+''' Screens 35 to 46 (not 40), behind the licence: each opened with FormThread.Apri, its first
+''' step answered once wrong and once right through the real controls.
+''' </summary>
+Public Class Screens8Tests
+    Private Shared ReadOnly Property F As MathExercises.MainForm
+        Get
+            Return MathExercises.My.MyProject.Forms.MainForm
+        End Get
+    End Property
+
+    Private Shared Sub Inizio()
+        FormThread.Solleva(F.inizio, "OnClick", EventArgs.Empty)
+    End Sub
+
+    Private Shared Sub Ok()
+        FormThread.Solleva(F.OkButton, "OnClick", EventArgs.Empty)
+    End Sub
+
+    Private Shared Sub Scrivi(ctl As Control, testo As String)
+        For Each ch In testo
+            FormThread.Solleva(ctl, "OnKeyPress", New KeyPressEventArgs(ch))
+        Next
+    End Sub
+
+    Private Shared Sub Sbagliato(punti As Integer)
+        Assert.Equal("Sbagliato", F.esatt.Text)
+        Assert.Equal(CStr(punti), F.punti.Text)
+    End Sub
+
+    ''' <summary>
+    ''' 35: the first column of the bar chart is raised by holding its label pressed while the
+    ''' timer ticks; OK checks its height (classe I, 50 / 5 = 10 rows).
+    ''' </summary>
+    <Fact>
+    Public Sub BarChartColumnIsCheckedOnOk()
+        FormThread.Run(Sub()
+                           FormThread.Apri(35)
+                           Inizio()
+                           Inizio()
+                           Ok()
+                           Sbagliato(100 - CInt(F.val.Text))
+                           FormThread.Premi(l1_t(16))
+                           Dim obiettivo = 10 * 20 * FontScale
+                           For k = 1 To 1000
+                               If pt(1).Height >= obiettivo - 2 Then Exit For
+                               FormThread.Solleva(F.esercit, "OnClick", EventArgs.Empty)
+                           Next
+                           FormThread.Premi(l1_t(16), , "OnMouseUp")
+                           Ok()
+                           Assert.Equal("Esatto", F.esatt.Text)
+                           Assert.Equal("Continua", F.inizio.Text)
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 36: the data of the first problem are typed into the four cells, each closed with OK.
+    ''' </summary>
+    <Fact>
+    Public Sub ThreeOperationProblemDataAreTyped()
+        FormThread.Run(Sub()
+                           FormThread.Apri(36)
+                           Inizio()
+                           Inizio()
+                           Scrivi(ResultTable(1), "9")
+                           Sbagliato(100 - CInt(F.val.Text))
+                           For Each r In {"7", "12", "1600€", "1200€"}
+                               Scrivi(ResultTable(Array.IndexOf({"7", "12", "1600€", "1200€"}, r) + 1), r)
+                               Ok()
+                           Next
+                           Assert.Equal("Esatto", F.esatt.Text)
+                           Assert.Equal("Continua", F.inizio.Text)
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 37: the first problem's answer is picked among four buttons ("6 kg", the third).
+    ''' </summary>
+    <Fact>
+    Public Sub WeighingAnswerIsPicked()
+        FormThread.Run(Sub()
+                           FormThread.Apri(37)
+                           Inizio()
+                           FormThread.Premi(Cells(1))
+                           Sbagliato(97)
+                           FormThread.Premi(Cells(3))
+                           Assert.Equal("Esatto", F.esatt.Text)
+                           Assert.Equal("Procedi", F.inizio.Text)
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 38: counting by 35, each number is typed into its cell or clicked on the on-screen keypad;
+    ''' a wrong digit is refused and the tenth number ends the exercise.
+    ''' </summary>
+    <Fact>
+    Public Sub CountingBy35IsTypedAndClicked()
+        FormThread.Run(Sub()
+                           FormThread.Apri(38)
+                           Inizio()
+                           Scrivi(ResultTable(2), "8")
+                           Assert.Equal("Sbagliato", F.esatt.Text)
+                           Assert.Equal("", ResultTable(2).Text)
+                           FormThread.Premi(Cells(8))
+                           FormThread.Premi(Cells(1))
+                           Assert.Equal("70", ResultTable(2).Text)
+                           Dim risposte = {"105", "140", "175", "210", "245", "280", "315", "350"}
+                           For i = 0 To 7
+                               Scrivi(ResultTable(i + 3), risposte(i))
+                           Next
+                           Assert.Equal("Esatto", F.esatt.Text)
+                           Assert.Equal("Procedi", F.inizio.Text)
+                       End Sub)
+    End Sub
+End Class
