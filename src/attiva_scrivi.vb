@@ -785,7 +785,7 @@ Module attiva_scrivi
                                     If t62 = 0 Then
                                         ov(ow(ox)).SelectionStart = t61
                                         ov(ow(ox)).SelectionLength = pd(ox)
-                                        ov(ow(ox)).SelectedText = ""
+                                        ov(ow(ox)).SelectedText = "" : ov(ow(ox)).SelectionLength = 0
                                         pd(ox) = 0
                                     End If
                                     ov(ow(ox)).SelectionStart = t61

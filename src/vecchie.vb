@@ -212,7 +212,7 @@ Module vecchie
                             If indice = 0 Then
                                 Contr.SelectionStart = CInt(lunghezza)
                                 Contr.SelectionLength = n_punt1
-                                Contr.SelectedText = ""
+                                Contr.SelectedText = "" : Contr.SelectionLength = 0
                                 n_punt1 = 0
                             End If
 

@@ -112,4 +112,74 @@ Public Class Screens8Tests
                            Assert.Equal("Procedi", F.inizio.Text)
                        End Sub)
     End Sub
+
+    ''' <summary>
+    ''' 39: the rectangle's perimeter is typed into the gap of "P = .. cm" and confirmed with OK.
+    ''' </summary>
+    <Fact>
+    Public Sub PerimeterIsTypedIntoTheGap()
+        FormThread.Run(Sub()
+                           FormThread.Apri(39)
+                           Inizio()
+                           Scrivi(ResultTable(1), "4")
+                           Sbagliato(97)
+                           Scrivi(ResultTable(1), "36")
+                           Ok()
+                           Assert.Equal("P = 36 cm", ResultTable(1).Text)
+                           Assert.Equal("Esatto", F.esatt.Text)
+                           Assert.Equal("Procedi", F.inizio.Text)
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 43: the fraction left to colour (3/5) is picked among three buttons.
+    ''' </summary>
+    <Fact>
+    Public Sub ComplementaryFractionIsPicked()
+        FormThread.Run(Sub()
+                           FormThread.Apri(43)
+                           Inizio()
+                           FormThread.Premi(Cells(2))
+                           Sbagliato(99)
+                           FormThread.Premi(Cells(1))
+                           Assert.Equal("Esatto", F.esatt.Text)
+                           Assert.Equal("Continua", F.inizio.Text)
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 45: after the first diagram is shown, the block that comes first is picked among the labels.
+    ''' </summary>
+    <Fact>
+    Public Sub FlowchartBlockIsPicked()
+        FormThread.Run(Sub()
+                           FormThread.Apri(45)
+                           Inizio()
+                           Inizio()
+                           FormThread.Premi(l1_t(1), , "OnMouseUp")
+                           Sbagliato(98)
+                           FormThread.Premi(l1_t(3), , "OnMouseUp")
+                           Assert.Equal("Esatto", F.esatt.Text)
+                           Assert.Equal("Continua", F.inizio.Text)
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 46: the first operation of the problem (an equivalence) is written in the first label.
+    ''' </summary>
+    <Fact>
+    Public Sub NetWeightFirstOperationIsWritten()
+        FormThread.Run(Sub()
+                           FormThread.Apri(46)
+                           Inizio()
+                           Inizio()
+                           TextSlotGroup2(1).Text = "30hg=30kg"
+                           Ok()
+                           Sbagliato(97)
+                           TextSlotGroup2(1).Text = "30hg=3kg"
+                           Ok()
+                           Assert.Equal("Esatto", F.esatt.Text)
+                           Assert.Equal("Continua", F.inizio.Text)
+                       End Sub)
+    End Sub
 End Class
