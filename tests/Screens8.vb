@@ -182,4 +182,42 @@ Public Class Screens8Tests
                            Assert.Equal("Continua", F.inizio.Text)
                        End Sub)
     End Sub
+
+    ''' <summary>
+    ''' 42: after the subtraction is shown, its result is typed digit by digit from the units.
+    ''' </summary>
+    <Fact>
+    Public Sub DoubleBorrowSubtractionIsTyped()
+        FormThread.Run(Sub()
+                           FormThread.Apri(42)
+                           Inizio()
+                           Inizio()
+                           Scrivi(F.t, "7")
+                           Sbagliato(99)
+                           Scrivi(F.t, "851")
+                           Assert.Equal("8", op_t(22).Text)
+                           Assert.Equal("Esatto", F.esatt.Text)
+                           Assert.Equal("Procedi", F.inizio.Text)
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 44: 5/4 of a four-part circle cannot be coloured, so OK is taken whatever is coloured; the
+    ''' next step asks whether it was possible.
+    ''' </summary>
+    <Fact>
+    Public Sub ImproperFractionIsNotPossibleOnOneCircle()
+        FormThread.Run(Sub()
+                           FormThread.Apri(44)
+                           Inizio()
+                           Ok()
+                           Assert.Equal("Continua", F.inizio.Text)
+                           Inizio()
+                           FormThread.Premi(Cells(1))
+                           Sbagliato(99)
+                           FormThread.Premi(Cells(2))
+                           Assert.Equal("Esatto", F.esatt.Text)
+                           Assert.Equal("Procedi", F.inizio.Text)
+                       End Sub)
+    End Sub
 End Class
