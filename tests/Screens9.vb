@@ -1,0 +1,147 @@
+''' <summary>
+''' Screens 47 to 60 (not 51): each opens behind the licence as the program opens it, Inizio
+''' prepares its first step, and a wrong and a right answer given through the real controls come
+''' back as the screen's own routines judge them.
+''' </summary>
+Public Class Screens9Tests
+    Private Shared ReadOnly Property F As MathExercises.MainForm
+        Get
+            Return MathExercises.My.MyProject.Forms.MainForm
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Raises an event on a real control without pumping messages, so the 200 ms temporizz2
+    ''' timer cannot overwrite esatt before it is read.
+    ''' </summary>
+    Private Shared Sub Alza(ctl As Control, evento As String, e As EventArgs)
+        GetType(Control).GetMethod(evento, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {e})
+    End Sub
+
+    Private Shared Sub Inizio()
+        Alza(F.inizio, "OnClick", EventArgs.Empty)
+    End Sub
+
+    Private Shared Sub Clic(ctl As Control, Optional evento As String = "OnMouseDown")
+        Alza(ctl, evento, New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+    End Sub
+
+    Private Shared Sub Scrivi(ctl As Control, testo As String)
+        For Each c In testo
+            Alza(ctl, "OnKeyPress", New KeyPressEventArgs(c))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Asserts a wrong answer: Sbagliato, and punti lowered by the screen's penalty val.
+    ''' </summary>
+    Private Shared Sub Sbagliata(puntiPrima As Integer)
+        Assert.Equal("Sbagliato", F.esatt.Text)
+        Assert.Equal(puntiPrima - CInt(F.val.Text), CInt(F.punti.Text))
+    End Sub
+
+    Private Shared Sub Esatta(pulsante As String)
+        Assert.Equal("Esatto", F.esatt.Text)
+        Assert.Equal(pulsante, F.inizio.Text)
+    End Sub
+
+    ''' <summary>
+    ''' 47: step 1 shows problem 77 and waits for Continua; step 2 wants the four data typed into
+    ''' the table's cells, each closed with OK.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen47ProblemDataAreTyped()
+        FormThread.Run(Sub()
+                           FormThread.Apri(47)
+                           Inizio()
+                           Assert.Equal("Continua", F.inizio.Text)
+                           Inizio()
+                           Dim p = CInt(F.punti.Text)
+                           Scrivi(ResultTable(1), "9")
+                           Sbagliata(p)
+                           Dim dati = {"8", "20L", "3", "30l"}
+                           For k = 0 To 3
+                               Scrivi(ResultTable(k + 1), dati(k))
+                               Alza(F.OkButton, "OnClick", EventArgs.Empty)
+                           Next
+                           Esatta("Continua")
+                           Assert.EndsWith("20l", ResultTable(2).Text)
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 48: the 8 times table typed against the clock; a wrong key only beeps, running out of
+    ''' time costs the penalty and asks to start again.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen48TimesTableAgainstTheClock()
+        FormThread.Run(Sub()
+                           FormThread.Apri(48)
+                           Inizio()
+                           Dim p = CInt(F.punti.Text)
+                           Scrivi(ResultTable(1), "9")
+                           Assert.Equal("Sbagliato", F.esatt.Text)
+                           Assert.Equal(p, CInt(F.punti.Text))
+                           Scrivi(ResultTable(1), "8")
+                           Assert.EndsWith("8", ResultTable(1).Text)
+                           For k = 1 To 21
+                               Alza(F.esercit, "OnClick", EventArgs.Empty)
+                           Next
+                           Sbagliata(p)
+                           Assert.Equal("Continua", F.inizio.Text)
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 48 run through: all ten products typed in time end the exercise with Procedi.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen48AllProductsInTimeEndTheExercise()
+        FormThread.Run(Sub()
+                           FormThread.Apri(48)
+                           Inizio()
+                           For k = 1 To 10
+                               Scrivi(ResultTable(k), CStr(8 * k))
+                           Next
+                           Esatta("Procedi")
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 49: the angle of 90 degrees is picked among the grey buttons (15 degrees each).
+    ''' </summary>
+    <Fact>
+    Public Sub Screen49AngleWidthIsPicked()
+        FormThread.Run(Sub()
+                           FormThread.Apri(49)
+                           Inizio()
+                           Dim p = CInt(F.punti.Text)
+                           Clic(Cells(1))
+                           Sbagliata(p)
+                           Assert.Equal("90°", Cells(6).Text)
+                           Clic(Cells(6))
+                           Esatta("Continua")
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 50: each green card is dragged onto the place beside the yellow word it names.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen50CardsAreDraggedToTheirWords()
+        FormThread.Run(Sub()
+                           FormThread.Apri(50)
+                           Inizio()
+                           Dim p = CInt(F.punti.Text)
+                           Clic(Line2Cells(7))
+                           Clic(Line2Cells(7), "OnMouseUp")
+                           Sbagliata(p)
+                           For Each coppia In {({7, 5}), ({8, 4}), ({9, 6})}
+                               Clic(Line2Cells(coppia(0)))
+                               Line2Cells(coppia(0)).Location = Line2Cells(coppia(1)).Location
+                               Clic(Line2Cells(coppia(0)), "OnMouseUp")
+                           Next
+                           Esatta("Procedi")
+                       End Sub)
+    End Sub
+End Class
