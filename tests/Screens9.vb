@@ -144,4 +144,173 @@ Public Class Screens9Tests
                            Esatta("Procedi")
                        End Sub)
     End Sub
+
+    ''' <summary>
+    ''' 52: swapping the factors of a multiplication does not change the result: "No".
+    ''' </summary>
+    <Fact>
+    Public Sub Screen52CommutativeAnswerIsChosen()
+        FormThread.Run(Sub()
+                           FormThread.Apri(52)
+                           Inizio()
+                           Dim p = CInt(F.punti.Text)
+                           Assert.Equal("Sì", Cells(1).Text)
+                           Clic(Cells(1))
+                           Sbagliata(p)
+                           Clic(Cells(2))
+                           Esatta("Procedi")
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 53: 43,2 x 12 is typed digit by digit into the grid, units first.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen53DecimalMultiplicationIsTyped()
+        FormThread.Run(Sub()
+                           FormThread.Apri(53)
+                           Inizio()
+                           Dim p = CInt(F.punti.Text)
+                           Scrivi(F.t, "9")
+                           Sbagliata(p)
+                           Scrivi(F.t, "468-23448151,")
+                           Esatta("Procedi")
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 54: 45,2 x 0,5 is typed as 452 x 5 and the comma put in the result.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen54CommaProductIsTyped()
+        FormThread.Run(Sub()
+                           FormThread.Apri(54)
+                           Inizio()
+                           Dim p = CInt(F.punti.Text)
+                           Scrivi(F.t, "5")
+                           Sbagliata(p)
+                           Scrivi(F.t, "0622,")
+                           Esatta("Procedi")
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 55: the cards are dealt with OK; then finding the ace of spades with one card is possible
+    ''' and unlikely.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen55ProbabilityOfTheAceOfSpades()
+        FormThread.Run(Sub()
+                           FormThread.Apri(55)
+                           Inizio()
+                           Alza(F.OkButton, "OnClick", EventArgs.Empty)
+                           Assert.Equal("Continua", F.inizio.Text)
+                           Inizio()
+                           Dim p = CInt(F.punti.Text)
+                           Clic(Cells(2), "OnMouseUp")
+                           Sbagliata(p)
+                           Clic(Cells(1), "OnMouseUp")
+                           Clic(Cells(4), "OnMouseUp")
+                           Esatta("Continua")
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 56: after reading problem 80, its four data are typed into the table, each closed with OK.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen56ProblemDataAreTyped()
+        FormThread.Run(Sub()
+                           FormThread.Apri(56)
+                           Inizio()
+                           Inizio()
+                           Dim p = CInt(F.punti.Text)
+                           Scrivi(ResultTable(1), "7")
+                           Sbagliata(p)
+                           Dim dati = {"16", "120", "12", "90"}
+                           For k = 0 To 3
+                               Scrivi(ResultTable(k + 1), dati(k))
+                               Alza(F.OkButton, "OnClick", EventArgs.Empty)
+                           Next
+                           Esatta("Continua")
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 57: after reading problem 83, selling milk bought at 0,5 euro for 0,7 euro gains 0,2 euro.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen57GainIsChosen()
+        FormThread.Run(Sub()
+                           FormThread.Apri(57)
+                           Inizio()
+                           Inizio()
+                           Dim p = CInt(F.punti.Text)
+                           Assert.Equal("0,2€", Cells(1).Text)
+                           Clic(Cells(2), "OnMouseUp")
+                           Sbagliata(p)
+                           Clic(Cells(1), "OnMouseUp")
+                           Esatta("Continua")
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 58: the 6 times table out of order, 6x4 first.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen58SkippedTimesTableIsTyped()
+        FormThread.Run(Sub()
+                           FormThread.Apri(58)
+                           Inizio()
+                           Scrivi(ResultTable(1), "3")
+                           Assert.Equal("Sbagliato", F.esatt.Text)
+                           Dim prodotti = {"24", "12", "30", "54", "48", "36", "42", "18", "6", "60"}
+                           For k = 1 To 10
+                               Scrivi(ResultTable(k), prodotti(k - 1))
+                           Next
+                           Esatta("Procedi")
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 59: the equivalences are completed in the middle of each cell, each closed with OK.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen59EquivalencesAreCompleted()
+        FormThread.Run(Sub()
+                           FormThread.Apri(59)
+                           Inizio()
+                           Dim p = CInt(F.punti.Text)
+                           Scrivi(ResultTable(1), "5")
+                           Sbagliata(p)
+                           Dim dati = {"2", "4", "40", "35", "2", "4", "75", "2", "25", "325"}
+                           For k = 0 To 9
+                               Scrivi(ResultTable(k + 1), dati(k))
+                               Alza(F.OkButton, "OnClick", EventArgs.Empty)
+                           Next
+                           Esatta("Continua")
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 60: each green card naming a weight is dragged beside its unit.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen60WeightCardsAreDragged()
+        FormThread.Run(Sub()
+                           FormThread.Apri(60)
+                           Inizio()
+                           Dim p = CInt(F.punti.Text)
+                           Clic(Line2Cells(19))
+                           Clic(Line2Cells(19), "OnMouseUp")
+                           Sbagliata(p)
+                           Dim posti = {4, 1, 3, 5, 2, 6, 9, 8, 7}
+                           For k = 0 To 8
+                               Clic(Line2Cells(19 + k))
+                               Line2Cells(19 + k).Location = Line2Cells(posti(k) + 9).Location
+                               Clic(Line2Cells(19 + k), "OnMouseUp")
+                           Next
+                           Esatta("Procedi")
+                       End Sub)
+    End Sub
 End Class
