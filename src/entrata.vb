@@ -129,8 +129,8 @@ Module entrata
                 TimesTableExercises.prep_int()
             Case 19
                 Exercises.prep_int()
-            'Case 20
-                'ExerciseRunner9.prep_int()
+            Case 20
+                ExerciseRunner9.prep_int()
             Case 21
                 ExerciseModule.prep_int()
             Case 22
@@ -147,8 +147,8 @@ Module entrata
                 ExerciseRunner11.prep_int()
             Case 28
                 ExerciseRunner12.prep_int()
-            'Case 29
-                'ExerciseRunner13.prep_int()
+            Case 29
+                ExerciseRunner13.prep_int()
             Case 30
                 ExerciseFlow3.prep_int()
             Case 31
@@ -169,8 +169,8 @@ Module entrata
                 ExerciseRunner14.prep_int()
             Case 39
                 PerimeterExercises.prep_int()
-            'Case 40
-                'AngleLesson.prep_int()
+            Case 40
+                AngleLesson.prep_int()
             Case 41
                 ColoringExercises.prep_int()
             Case 42
@@ -191,8 +191,8 @@ Module entrata
                 ExerciseFlow4.prep_int()
             Case 50
                 ExerciseHandler.prep_int()
-            'Case 51
-                'MathExerciseRunner.prep_int()
+            Case 51
+                MathExerciseRunner.prep_int()
             Case 52
                 ExerciseRunner17.prep_int()
             Case 53
@@ -369,8 +369,8 @@ Module entrata
                 TimesTableExercises.ritorno_int()
             Case 19
                 Exercises.ritorno_int()
-            'Case 20
-                'ExerciseRunner9.ritorno_int()
+            Case 20
+                ExerciseRunner9.ritorno_int()
             Case 21
                 ExerciseModule.ritorno_int()
             Case 22
@@ -387,8 +387,8 @@ Module entrata
                 ExerciseRunner11.ritorno_int()
             Case 28
                 ExerciseRunner12.ritorno_int()
-            'Case 29
-                'ExerciseRunner13.ritorno_int()
+            Case 29
+                ExerciseRunner13.ritorno_int()
             Case 30
                 ExerciseFlow3.ritorno_int()
             Case 31
@@ -409,8 +409,8 @@ Module entrata
                 ExerciseRunner14.ritorno_int()
             Case 39
                 PerimeterExercises.ritorno_int()
-            'Case 40
-                'AngleLesson.ritorno_int()
+            Case 40
+                AngleLesson.ritorno_int()
             Case 41
                 ColoringExercises.ritorno_int()
             Case 42
@@ -431,8 +431,8 @@ Module entrata
                 ExerciseFlow4.ritorno_int()
             Case 50
                 ExerciseHandler.ritorno_int()
-            'Case 51
-                'MathExerciseRunner.ritorno_int()
+            Case 51
+                MathExerciseRunner.ritorno_int()
             Case 52
                 ExerciseRunner17.ritorno_int()
             Case 53

@@ -9,7 +9,7 @@ Public Class ScreenTests
                            Dim falliti As New List(Of String)
                            Dim f = MathExercises.My.MyProject.Forms.MainForm
                            For n = -7 To 60
-                               If {-4, 20, 29, 40, 51}.Contains(n) Then Continue For
+                               If {-4}.Contains(n) Then Continue For
                                Try
                                    FormThread.Apri(n)
                                    If n > 0 Then
