@@ -47,7 +47,8 @@ Module FormThread
 
     ''' <summary>
     ''' A press of the mouse button on a control, raised on the control itself so that the
-    ''' program's own handler reports it to the engine.
+    ''' program's own handler reports it to the engine. No messages are pumped here, so a timer
+    ''' (temporizz2 rewrites esatt 200 ms after an answer) cannot change the screen mid-test.
     ''' </summary>
     Sub Premi(ctl As Control, Optional tasto As MouseButtons = MouseButtons.Left, Optional evento As String = "OnMouseDown")
         Solleva(ctl, evento, New MouseEventArgs(tasto, 1, 2, 2, 0))
@@ -55,7 +56,6 @@ Module FormThread
 
     Sub Solleva(ctl As Control, evento As String, e As EventArgs)
         GetType(Control).GetMethod(evento, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {e})
-        Application.DoEvents()
     End Sub
 
     ''' <summary>
@@ -65,6 +65,5 @@ Module FormThread
         ExerciseEngine.scarica_tutto()
         n_intervento = n
         entrata.comincia()
-        Application.DoEvents()
     End Sub
 End Module

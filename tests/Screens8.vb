@@ -101,8 +101,8 @@ Public Class Screens8Tests
                            Scrivi(ResultTable(2), "8")
                            Assert.Equal("Sbagliato", F.esatt.Text)
                            Assert.Equal("", ResultTable(2).Text)
-                           FormThread.Premi(Cells(8))
-                           FormThread.Premi(Cells(1))
+                           FormThread.Premi(Cells(8), , "OnMouseUp")
+                           FormThread.Premi(Cells(1), , "OnMouseUp")
                            Assert.Equal("70", ResultTable(2).Text)
                            Dim risposte = {"105", "140", "175", "210", "245", "280", "315", "350"}
                            For i = 0 To 7
