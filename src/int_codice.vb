@@ -26,7 +26,9 @@ Module int_codice
         End If
         Select Case sotto_es
             Case 1
-                If tipo_int = "c" And n_int = 2 Then
+                ' Istruzioni opens on the release: the instructions' Ritorno, the same button,
+                ' goes back on a release, so opening on the press would come straight back.
+                If tipo_int = "c" And n_int = 2 And d = "mouseup" Then
                     n_intervento = -6
                     ExerciseEngine.scarica_tutto()
                     entrata.comincia()

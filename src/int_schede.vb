@@ -9,11 +9,12 @@ Module int_schede
                 Select Case sotto_es
                     Case 1
                         ' Button 2 is "successiva" and button 1 is "precedente", following the
-                        ' order given to p_c.
-                        If inizint = "c" And inizint_tipo_oggetto = "mouseup" And inizint_tipo_cb = 2 Then
+                        ' order given to p_c. They turn the page on the press: the release of the
+                        ' start screen's Schede, the same button 2, reaches this screen too.
+                        If inizint = "c" And inizint_tipo_oggetto = "mousedown" And inizint_tipo_cb = 2 Then
                             pag_succ(True)
                         End If
-                        If inizint = "c" And inizint_tipo_oggetto = "mouseup" And inizint_tipo_cb = 1 Then
+                        If inizint = "c" And inizint_tipo_oggetto = "mousedown" And inizint_tipo_cb = 1 Then
                             pag_succ(False)
                         End If
                 End Select

@@ -35,6 +35,15 @@ Public Class FrameTests
         Return b
     End Function
 
+    ''' <summary>
+    ''' A click: press and release on the same control, which keeps the mouse until the release
+    ''' even when the press has opened another screen.
+    ''' </summary>
+    Private Sub Clic(ctl As Control)
+        FormThread.Premi(ctl)
+        FormThread.Premi(ctl, , "OnMouseUp")
+    End Sub
+
     Private Function Scritto(b As Bitmap) As Boolean
         For x = 0 To 400 Step 2
             For y = 0 To 100
@@ -111,11 +120,10 @@ Public Class FrameTests
         FormThread.Run(Sub()
                            FormThread.Apri(-5)
                            Assert.True(Cells(2).Visible And Cells(2).Bottom <= Screen.PrimaryScreen.Bounds.Height, "Istruzioni on screen")
-                           FormThread.Premi(Cells(2))
+                           Clic(Cells(2))
                            Assert.Equal(-6, CInt(n_intervento))
                            Assert.Contains("COME OTTENERE IL CODICE DI ACCESSO", f.rtb.Text)
-                           Assert.True(Cells(2).Visible)
-                           FormThread.Premi(Cells(2), , "OnMouseUp")
+                           Clic(Cells(2))
                            Assert.Equal(-5, CInt(n_intervento))
                        End Sub)
     End Sub
@@ -175,16 +183,16 @@ Public Class FrameTests
         FormThread.Run(Sub()
                            FormThread.Apri(-1)
                            FormThread.Premi(Cells(61))
-                           FormThread.Premi(Cells(2))
-                           FormThread.Premi(Cells(2))
+                           Clic(Cells(2))
+                           Clic(Cells(2))
                            Assert.Equal(-7, CInt(n_intervento))
                            Assert.Equal("1", LabelSlots(1).Text)
                            Assert.Equal("6", LabelSlots(2).Text)
                            Assert.Same(sch_ar_picturebox(6).Image, pt(1).Image)
-                           FormThread.Premi(Cells(2), , "OnMouseUp")
+                           Clic(Cells(2))
                            Assert.Equal("2", LabelSlots(1).Text)
                            Assert.Same(sch_ar_picturebox(7).Image, pt(1).Image)
-                           FormThread.Premi(Cells(1), , "OnMouseUp")
+                           Clic(Cells(1))
                            Assert.Equal("1", LabelSlots(1).Text)
                            Assert.True(f.c.Visible And f.anteprima.Visible, "stampa and anteprima")
                            FormThread.Solleva(f.BackButton, "OnClick", EventArgs.Empty)
