@@ -87,7 +87,7 @@ Module ExerciseController10
                         FileOpen(1, "codice.dll", OpenMode.Binary)
                         FileGet(1, cont)
                         FileClose(1)
-                        Dim k As New IO.FileInfo(IO.Path.Combine(Environment.SystemDirectory, "."))
+                        Dim k As New IO.FileInfo(Environment.SystemDirectory & IO.Path.DirectorySeparatorChar)
                         Dim m As Object
                         ' This must be derived exactly as in prep_intervento, or a licence saved
                         ' on this machine will never match.
@@ -295,9 +295,9 @@ Module ExerciseController10
         MainForm.rtb.Enabled = True
         codice_si = IO.File.Exists("codice.dll")
         If codice_si = False Then
-            ' The system folder ends in "." so that the path stays legal where the platform gives an
-            ' empty SystemDirectory (Mono on Linux): there it is the program's working folder.
-            Dim k As New IO.FileInfo(IO.Path.Combine(Environment.SystemDirectory, "."))
+            ' The system folder is taken as a folder path, ending in a separator, so that it stays
+            ' legal where the platform gives an empty SystemDirectory (Mono on Linux: the root).
+            Dim k As New IO.FileInfo(Environment.SystemDirectory & IO.Path.DirectorySeparatorChar)
             ' The last two characters of the date text must convert to a number.
             Dim m As Integer = Right(k.CreationTime, 2) + 10
             Dim n_identif_p As Integer = (m + 23) * 1000000
