@@ -23,13 +23,17 @@ Public Class NewScreensTests
     End Sub
 
     ''' <summary>
-    ''' Clicks the vertices on the sheet p, then presses OK.
+    ''' Clicks the vertices on the sheet p, then presses OK, or Invio on the sheet.
     ''' </summary>
-    Private Sub Disegna(punti As Integer(,))
+    Private Sub Disegna(punti As Integer(,), Optional invio As Boolean = False)
         For k = 0 To punti.GetUpperBound(0)
             Premi(f.p, "OnMouseDown", punti(k, 0), punti(k, 1))
         Next
-        FormThread.Solleva(f.OkButton, "OnClick", EventArgs.Empty)
+        If invio Then
+            FormThread.Solleva(f.p, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        Else
+            FormThread.Solleva(f.OkButton, "OnClick", EventArgs.Empty)
+        End If
     End Sub
 
     Private Sub Apri(n As Integer)
@@ -61,7 +65,7 @@ Public Class NewScreensTests
     End Sub
 
     <Fact>
-    Public Sub Screen29AcceptsATrapezoidNotASquare()
+    Public Sub Screen29AcceptsATrapezoidNotASquareAndInvioConfirms()
         FormThread.Run(Sub()
                            Apri(29)
                            Disegna({{100, 100}, {300, 100}, {300, 300}, {100, 300}, {100, 100}})
@@ -69,7 +73,7 @@ Public Class NewScreensTests
                            For k = 1 To 5
                                FormThread.Solleva(f.p, "OnKeyDown", New KeyEventArgs(Keys.Space))
                            Next
-                           Disegna({{100, 100}, {300, 100}, {350, 300}, {50, 300}, {100, 100}})
+                           Disegna({{100, 100}, {300, 100}, {350, 300}, {50, 300}, {100, 100}}, invio:=True)
                            AssertEsatto("Continua")
                        End Sub)
     End Sub
