@@ -9,18 +9,30 @@ Public Class Screens7Tests
         End Get
     End Property
 
+    ''' <summary>
+    ''' Raises the event on the control as FormThread.Solleva does, but without DoEvents after it:
+    ''' temporizz2 would otherwise overwrite esatt 200 ms after an answer, before it is read.
+    ''' </summary>
+    Private Shared Sub Alza(ctl As Object, evento As String, e As EventArgs)
+        GetType(Control).GetMethod(evento, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {e})
+    End Sub
+
+    Private Shared Sub Premi(ctl As Object, Optional evento As String = "OnMouseDown")
+        Alza(ctl, evento, New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
+    End Sub
+
     Private Shared Sub Inizio()
-        FormThread.Solleva(F.inizio, "OnClick", EventArgs.Empty)
+        Alza(F.inizio, "OnClick", EventArgs.Empty)
     End Sub
 
     Private Shared Sub Scrivi(casella As Object, testo As String)
         For Each ch In testo
-            FormThread.Solleva(casella, "OnKeyPress", New KeyPressEventArgs(ch))
+            Alza(casella, "OnKeyPress", New KeyPressEventArgs(ch))
         Next
     End Sub
 
     Private Shared Sub Ok()
-        FormThread.Solleva(F.OkButton, "OnClick", EventArgs.Empty)
+        Alza(F.OkButton, "OnClick", EventArgs.Empty)
     End Sub
 
     ''' <summary>
@@ -36,10 +48,10 @@ Public Class Screens7Tests
         FormThread.Run(Sub()
                            FormThread.Apri(23)
                            Inizio()
-                           FormThread.Premi(Cells(2), MouseButtons.Left, "OnMouseUp")
+                           Premi(Cells(2), "OnMouseUp")
                            Sbagliato(100)
                            For Each k In {1, 5, 7, 12, 13, 17}
-                               FormThread.Premi(Cells(k), MouseButtons.Left, "OnMouseUp")
+                               Premi(Cells(k), "OnMouseUp")
                            Next
                            Assert.Equal("Esatto", F.esatt.Text)
                            Assert.Equal("Procedi", F.inizio.Text)
@@ -68,9 +80,9 @@ Public Class Screens7Tests
         FormThread.Run(Sub()
                            FormThread.Apri(27)
                            Inizio()
-                           FormThread.Premi(Cells(1))
+                           Premi(Cells(1))
                            Sbagliato(100)
-                           FormThread.Premi(Cells(4))
+                           Premi(Cells(4))
                            Assert.Equal("Esatto", F.esatt.Text)
                            Assert.Equal("Continua", F.inizio.Text)
                            FormThread.Apri(-1)
@@ -82,9 +94,9 @@ Public Class Screens7Tests
         FormThread.Run(Sub()
                            FormThread.Apri(31)
                            Inizio()
-                           FormThread.Premi(Cells(1))
+                           Premi(Cells(1))
                            Sbagliato(100)
-                           FormThread.Premi(Cells(2))
+                           Premi(Cells(2))
                            Assert.Equal("Esatto", F.esatt.Text)
                            Assert.Equal("Procedi", F.inizio.Text)
                            FormThread.Apri(-1)
@@ -96,10 +108,10 @@ Public Class Screens7Tests
         FormThread.Run(Sub()
                            FormThread.Apri(33)
                            Inizio()
-                           FormThread.Premi(Cells(3), MouseButtons.Left, "OnMouseUp")
+                           Premi(Cells(3), "OnMouseUp")
                            Sbagliato(100)
                            For Each k In {1, 2, 6, 7, 11}
-                               FormThread.Premi(Cells(k), MouseButtons.Left, "OnMouseUp")
+                               Premi(Cells(k), "OnMouseUp")
                            Next
                            Assert.Equal("Esatto", F.esatt.Text)
                            Assert.Equal("Procedi", F.inizio.Text)
