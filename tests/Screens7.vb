@@ -216,4 +216,30 @@ Public Class Screens7Tests
                            FormThread.Apri(-1)
                        End Sub)
     End Sub
+    ''' <summary>
+    ''' conta_es skips five exercises at 20 points each; the last one answered right ends the
+    ''' screen with Fine and writes the score to line 28 of voti.txt.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen28LastExerciseEndsWithFineAndSavesTheScore()
+        FormThread.Run(Sub()
+                           FormThread.Apri(28)
+                           Dim voti = IO.File.ReadAllLines("voti.txt")
+                           voti(27) = "55"
+                           IO.File.WriteAllLines("voti.txt", voti)
+                           Inizio()
+                           For k = 1 To 5
+                               Alza(F.conta_es, "OnClick", EventArgs.Empty)
+                           Next
+                           Assert.Equal(6, esercx)
+                           Assert.Equal("0", F.punti.Text)
+                           Dim serie = {"180", "220", "260", "300", "340", "380", "420", "460", "500"}
+                           For k = 0 To 8
+                               Scrivi(ResultTable(k + 2), serie(k))
+                           Next
+                           Assert.Equal("Fine", F.inizio.Text)
+                           Assert.Equal("0", IO.File.ReadAllLines("voti.txt")(27))
+                           FormThread.Apri(-1)
+                       End Sub)
+    End Sub
 End Class
