@@ -224,7 +224,7 @@ Public Class Screens7Tests
     Public Sub Screen28LastExerciseEndsWithFineAndSavesTheScore()
         FormThread.Run(Sub()
                            FormThread.Apri(28)
-                           Dim voti = IO.File.ReadAllLines("voti.txt")
+                           Dim voti(59) As String
                            voti(27) = "55"
                            IO.File.WriteAllLines("voti.txt", voti)
                            Inizio()
