@@ -38,8 +38,8 @@ Module prep_testo
             "cui la calcoleresti sul quaderno. Il segnalino mostra dove va la cifra successiva. Una cifra sbagliata " &
             "non viene scritta e toglie punti. Alla fine premi 'Continua' o 'Procedi'."
         spieg_cal_vel = "Scrivi il risultato di ogni operazione nel suo cartellino, con la tastiera o cliccando sui " &
-            "pulsanti delle cifre. Il tempo parte dalla prima cifra giusta. Una cifra sbagliata non viene scritta e " &
-            "toglie punti; finito un risultato si passa da soli al successivo. Se il tempo scade premi 'Continua' e riprova."
+            "pulsanti delle cifre. Il tempo parte dalla prima cifra giusta. Una cifra sbagliata non viene scritta;" &
+            " finito un risultato si passa da soli al successivo. Se il tempo scade perdi punti: premi 'Continua' e riprova."
         spieg_ass = "Per unire due cartellini porta il puntatore su un cartellino da spostare, tieni premuto il " &
             "pulsante sinistro del mouse, trascinalo sopra il posto vicino al cartellino giusto e lascia il pulsante. " &
             "Se è giusto resta lì, altrimenti torna indietro e perdi punti."
