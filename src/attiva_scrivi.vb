@@ -107,7 +107,6 @@ Module attiva_scrivi
                                 nc.SelectionStart = n3
                                 nc.SelectionLength = ni
                                 nc.SelectedText = ""
-                                nc.SelectionLength = 0 ' under Mono the deleted length stays selected
                                 ni = 0
                             End If
                             ' The accepted character is written from nb rather than taken from the
