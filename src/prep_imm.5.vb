@@ -73,13 +73,13 @@ Partial Module prep_imm
         Dim g()
         ReDim e(UBound(x))
         ReDim g(UBound(x))
-        ' Stores each slot's Width and Height, so they can be scaled before StretchImage changes
-        ' the sizing mode.
+        ' Stores each slot's image size (its AutoSize size, which Mono does not apply to a hidden
+        ' box), so they can be scaled before StretchImage changes the sizing mode.
         For c = 0 To UBound(x)
-            e(c) = pt(a + c).Width
+            e(c) = pt(a + c).PreferredSize.Width
         Next
         For c = 0 To UBound(x)
-            g(c) = pt(a + c).Height
+            g(c) = pt(a + c).PreferredSize.Height
         Next
         If UBound(coeff) = UBound(x) Then
             For c = 0 To UBound(x)

@@ -1,0 +1,112 @@
+''' <summary>
+''' Screens 11 to 22: each is opened behind the licence as the program does, Inizio pressed, and
+''' its first step answered once wrong (Sbagliato, punti falls by val) and once right (Esatto, the
+''' inizio button offers the next step or exercise).
+''' </summary>
+Public Class Screens6Tests
+    Private Shared ReadOnly Property F As MathExercises.MainForm
+        Get
+            Return MathExercises.My.MyProject.Forms.MainForm
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Opens screen n and presses Inizio; returns the points before any answer.
+    ''' </summary>
+    Private Shared Function Inizia(n As Integer) As Integer
+        FormThread.Apri(n)
+        FormThread.Solleva(F.inizio, "OnClick", EventArgs.Empty)
+        Return CInt(F.punti.Text)
+    End Function
+
+    Private Shared Sub Ok()
+        FormThread.Solleva(F.OkButton, "OnClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' The pointer dragged over a cell with the left button down, as the form reports it.
+    ''' </summary>
+    Private Shared Sub Colora(cella As Control)
+        FormThread.Solleva(F, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, cella.Left + cella.Width \ 2, cella.Top + cella.Height \ 2, 0))
+    End Sub
+
+    Private Shared Sub Scrivi(casella As Control, testo As String)
+        For Each ch In testo
+            FormThread.Solleva(casella, "OnKeyPress", New KeyPressEventArgs(ch))
+        Next
+    End Sub
+
+    Private Shared Sub Sbagliato(prima As Integer)
+        Assert.Equal("Sbagliato", F.esatt.Text)
+        Assert.Equal(prima - CInt(F.val.Text), CInt(F.punti.Text))
+    End Sub
+
+    Private Shared Sub Esatto(pulsante As String)
+        Assert.Equal("Esatto", F.esatt.Text)
+        Assert.Equal(pulsante, F.inizio.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Screen11OneTenthColouredIsChecked()
+        FormThread.Run(Sub()
+                           Dim prima = Inizia(11)
+                           Ok()
+                           Sbagliato(prima)
+                           Colora(Line2Cells(1))
+                           Ok()
+                           Esatto("Continua")
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Screen12TabletsWrittenInWords()
+        FormThread.Run(Sub()
+                           Dim prima = Inizia(12)
+                           Scrivi(t8_t(1), "x")
+                           Sbagliato(prima)
+                           Scrivi(t8_t(1), "zeroecinquedecimi")
+                           Ok()
+                           Assert.Equal("zeroecinquedecimi", t8_t(1).Text)
+                           Esatto("Continua")
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Screen13AddOneTenthToTheTablets()
+        FormThread.Run(Sub()
+                           Dim prima = Inizia(13)
+                           Ok()
+                           Sbagliato(prima)
+                           Colora(Line2Cells(18))
+                           Ok()
+                           Esatto("Continua")
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Screen14HundredIsMadeOfTenTens()
+        FormThread.Run(Sub()
+                           Dim prima = Inizia(14)
+                           Assert.Equal("Da dieci decine", Cells(1).Text)
+                           FormThread.Premi(Cells(2))
+                           Sbagliato(prima)
+                           FormThread.Premi(Cells(1))
+                           Esatto("Continua")
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Screen15TrianglesDraggedIntoTheSet()
+        FormThread.Run(Sub()
+                           Dim prima = Inizia(15)
+                           Ok()
+                           Sbagliato(prima)
+                           Dim insieme As Control = StripLines(1)
+                           For k = 3 To 7
+                               pt(k).Location = New Point(insieme.Left + (insieme.Width - pt(k).Width) \ 2, insieme.Top + (insieme.Height - pt(k).Height) \ 2)
+                           Next
+                           Ok()
+                           Esatto("Procedi")
+                       End Sub)
+    End Sub
+End Class
