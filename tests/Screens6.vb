@@ -11,9 +11,11 @@ Public Class Screens6Tests
     End Property
 
     ''' <summary>
-    ''' Opens screen n and presses Inizio; returns the points before any answer.
+    ''' Opens screen n and presses Inizio; returns the points before any answer. The verdict's
+    ''' one-shot timer is slowed so that it cannot replace Esatto/Sbagliato before the asserts.
     ''' </summary>
     Private Shared Function Inizia(n As Integer) As Integer
+        F.temporizz2.Interval = 60000
         FormThread.Apri(n)
         FormThread.Solleva(F.inizio, "OnClick", EventArgs.Empty)
         Return CInt(F.punti.Text)
@@ -106,6 +108,64 @@ Public Class Screens6Tests
                                pt(k).Location = New Point(insieme.Left + (insieme.Width - pt(k).Width) \ 2, insieme.Top + (insieme.Height - pt(k).Height) \ 2)
                            Next
                            Ok()
+                           Esatto("Procedi")
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Screen16ProblemDataWrittenInTheTable()
+        FormThread.Run(Sub()
+                           Inizia(16)
+                           Assert.Equal("Continua", F.inizio.Text)
+                           FormThread.Solleva(F.inizio, "OnClick", EventArgs.Empty)
+                           Dim prima = CInt(F.punti.Text)
+                           Scrivi(ResultTable(1), "8")
+                           Sbagliato(prima)
+                           Dim dati = {"7", "85€", "160€"}
+                           For k = 0 To 2
+                               Scrivi(ResultTable(k + 1), dati(k))
+                               Ok()
+                           Next
+                           Assert.Equal("Chitarre vendute       = 7", ResultTable(1).Text)
+                           Esatto("Continua")
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Screen17DiagramCellsFilledInOrder()
+        FormThread.Run(Sub()
+                           Dim prima = Inizia(17)
+                           Scrivi(Table7Cells(2), ":")
+                           Sbagliato(prima)
+                           Dim celle = {2, 3, 4, 6, 5, 7}, valori = {"x", "4", "2000", "5000", "-", "3000"}
+                           For k = 0 To 5
+                               Scrivi(Table7Cells(celle(k)), valori(k))
+                               Ok()
+                           Next
+                           Esatto("Procedi")
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A wrong key is only marked; the time running out costs val and asks to start again.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen18TableOfSixAgainstTheClock()
+        FormThread.Run(Sub()
+                           Dim prima = Inizia(18)
+                           Scrivi(ResultTable(1), "7")
+                           Assert.Equal("Sbagliato", F.esatt.Text)
+                           Assert.Equal(prima, CInt(F.punti.Text))
+                           For k = 0 To 20
+                               FormThread.Solleva(F.esercit, "OnClick", EventArgs.Empty)
+                           Next
+                           Sbagliato(prima)
+                           Assert.Equal("Continua", F.inizio.Text)
+                           FormThread.Solleva(F.inizio, "OnClick", EventArgs.Empty)
+                           Dim risposte = {"6", "12", "18", "24", "30", "36", "42", "48", "54", "60"}
+                           For k = 0 To 9
+                               Scrivi(ResultTable(k + 1), risposte(k))
+                           Next
                            Esatto("Procedi")
                        End Sub)
     End Sub
