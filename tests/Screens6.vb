@@ -169,4 +169,55 @@ Public Class Screens6Tests
                            Esatto("Procedi")
                        End Sub)
     End Sub
+
+    <Fact>
+    Public Sub Screen19ConcaveAnglesCounted()
+        FormThread.Run(Sub()
+                           Dim prima = Inizia(19)
+                           Scrivi(TextSlotGroup4(1), "3")
+                           Sbagliato(prima)
+                           Dim valori = {"1", "2", "0", "0", "2", "3", "0", "0"}
+                           For k = 0 To 7
+                               Scrivi(TextSlotGroup4(k + 1), valori(k))
+                               Ok()
+                           Next
+                           Esatto("Procedi")
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Screen21AddOneHundredthAcrossTheUnit()
+        FormThread.Run(Sub()
+                           Dim prima = Inizia(21)
+                           Scrivi(ResultTable(7), "1")
+                           Sbagliato(prima)
+                           Dim valori = {"0,99", "1", "1,01", "1,02", "9,99", "10", "10,01", "10,02", "99,99", "100", "100,01", "100,02", "0,1", "0,11", "0,12", "0,13"}
+                           Dim celle = {7, 8, 9, 10, 12, 13, 14, 15, 17, 18, 19, 20, 22, 23, 24, 25}
+                           For k = 0 To 15
+                               Scrivi(ResultTable(celle(k)), valori(k))
+                               Ok()
+                           Next
+                           Esatto("Procedi")
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A card dropped where it was taken goes back (Sbagliato); dropped on its number's grey box it
+    ''' stays. Tile 11 shows 40+6+0,8+0,02, which belongs to 46,82 (box 7).
+    ''' </summary>
+    <Fact>
+    Public Sub Screen22DecompositionCardJoinedToItsNumber()
+        FormThread.Run(Sub()
+                           Dim prima = Inizia(22)
+                           Assert.Equal("40+6+0,8+0,02", Line2Cells(11).Text)
+                           FormThread.Premi(Line2Cells(11))
+                           FormThread.Premi(Line2Cells(11), MouseButtons.Left, "OnMouseUp")
+                           Sbagliato(prima)
+                           FormThread.Premi(Line2Cells(11))
+                           Line2Cells(11).Location = Line2Cells(7).Location
+                           FormThread.Premi(Line2Cells(11), MouseButtons.Left, "OnMouseUp")
+                           Assert.Equal("Esatto", F.esatt.Text)
+                           Assert.Equal("si", Line2Cells(11).Tag)
+                       End Sub)
+    End Sub
 End Class
