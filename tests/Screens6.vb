@@ -220,4 +220,28 @@ Public Class Screens6Tests
                            Assert.Equal("si", Line2Cells(11).Tag)
                        End Sub)
     End Sub
+
+    ''' <summary>
+    ''' conta_es skips to the last exercise for 20 points each; answering its yes/no problems from
+    ''' spieg2.rtf right ends the screen on Fine and writes the points to line 15 of voti.txt.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen15LastExerciseEndsOnFineAndSavesThePoints()
+        FormThread.Run(Sub()
+                           Dim prima = Inizia(15)
+                           For k = 1 To 9
+                               FormThread.Solleva(F.conta_es, "OnClick", EventArgs.Empty)
+                           Next
+                           Assert.Equal(10, esercx)
+                           Assert.Equal(prima - 9 * 20, CInt(F.punti.Text))
+                           Assert.Contains("Un rettangolo ha 4 lati e 4 angoli retti?", F.rtb.Text)
+                           Dim risposte = {"no", "no", "sì", "sì"}
+                           For k = 0 To 3
+                               Scrivi(ResultTable(k + 1), risposte(k))
+                               Ok()
+                           Next
+                           Assert.Equal("Fine", F.inizio.Text)
+                           Assert.Equal(F.punti.Text, IO.File.ReadAllLines("voti.txt")(14))
+                       End Sub)
+    End Sub
 End Class
