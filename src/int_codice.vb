@@ -26,7 +26,9 @@ Module int_codice
         End If
         Select Case sotto_es
             Case 1
-                If tipo_int = "c" And n_int = 2 Then
+                ' Istruzioni opens on the release: the instructions' Ritorno, the same button,
+                ' goes back on a release, so opening on the press would come straight back.
+                If tipo_int = "c" And n_int = 2 And d = "mouseup" Then
                     n_intervento = -6
                     ExerciseEngine.scarica_tutto()
                     entrata.comincia()
@@ -42,9 +44,9 @@ Module int_codice
                     Dim code As Integer
                     code = trova_codice(cod)
 
-                    ' CInt throws if the last two characters of the typed text are not a number,
-                    ' including when the box is empty.
-                    cp = CInt(Right(TextSlotGroup1(1).Text, 2))
+                    ' Val reads an empty box or a non-number as 0, which no table entry gives, so
+                    ' it counts as a wrong code.
+                    cp = Val(Right(TextSlotGroup1(1).Text, 2))
                     ' Only the last two characters of each side are compared, so anything typed
                     ' before them does not affect the match.
                     If code = cp Then
@@ -442,7 +444,7 @@ Module int_codice
         lft_cb = {70, 100}
         top_cb = {30, 30}
         bglf_cb = {729, 699}
-        bgtp_cb = {569, 700}
+        bgtp_cb = {569, 530}
 
 
 
