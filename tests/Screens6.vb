@@ -4,6 +4,19 @@
 ''' inizio button offers the next step or exercise).
 ''' </summary>
 Public Class Screens6Tests
+    Implements IDisposable
+
+    ''' <summary>
+    ''' Back to the menu after each test, where StartTests expects the program to be, with the
+    ''' verdict timer as the designer sets it.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        FormThread.Run(Sub()
+                           F.temporizz2.Interval = 200
+                           FormThread.Apri(-1)
+                       End Sub)
+    End Sub
+
     Private Shared ReadOnly Property F As MathExercises.MainForm
         Get
             Return MathExercises.My.MyProject.Forms.MainForm
