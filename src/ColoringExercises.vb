@@ -23,9 +23,37 @@ Module ColoringExercises
                             colo = {1}
                             larg = {29}
                             p_im2(lx, ty, larg, colo, q)
+                            ' The 18 balls are pt(1) to pt(18), uncoloured; 'Invio' (OkButton)
+                            ' checks them.
+                            For SharedIndex = 1 To 18
+                                evid_im(SharedIndex, Color.Empty)
+                            Next
+                            MainForm.OkButton.Visible = True
+                            MainForm.OkButton.Enabled = True
+                            MainForm.AcceptButton = MainForm.OkButton
+                            MainForm.inizio.Text = ""
+                            sotto_es = 2
                         Else
                         End If
-                    Case Is > 1
+                    Case 2
+                        Dim m As Object = memorizza(, , , , , , , , , , , True)
+                        Dim m2 As Object = memorizza(, , , , , , , , , , , , , True)
+                        ' The left button colours a ball green, the right one gives it back its
+                        ' colour; 'Invio' is right when a third of the 18 balls, 6, are green.
+                        If m = "im" And (m2 = "mousedown" Or m2 = "mousemove") Then
+                            If memorizza(, , , , , , , True) = 1 Then evid_im(memorizza(, , , , , , , , True), Color.Green)
+                            If memorizza(, , , , , , , True) = 2 Then evid_im(memorizza(, , , , , , , , True), Color.Empty)
+                        End If
+                        If m = "ok" Then
+                            Dim verdi As Integer = 0
+                            For SharedIndex = 1 To 18
+                                If pt(SharedIndex).BackColor = Color.Green Then verdi = verdi + 1
+                            Next
+                            If verdi <> 6 Then errore()
+                            If verdi = 6 Then esatto() : p_inizio(3, True)
+                        End If
+                    Case Is > 2
+                        If memorizza(, , , , , , , , , , , True) = "inizio" Then fine()
                 End Select
             Case 2
         End Select

@@ -9,6 +9,27 @@ Public Class Screens8Tests
         End Get
     End Property
 
+    Private Shared testi As List(Of String)
+
+    ''' <summary>
+    ''' What esatt showed since the last look: temporizz2 overwrites it 200 ms after each answer.
+    ''' </summary>
+    Private Shared Function Mostrato() As List(Of String)
+        If testi Is Nothing Then
+            testi = New List(Of String)
+            AddHandler F.esatt.TextChanged, Sub() testi.Add(F.esatt.Text)
+        End If
+        Dim visti = New List(Of String)(testi)
+        testi.Clear()
+        F.esatt.Text = ""
+        Return visti
+    End Function
+
+    Private Shared Sub Esatto(Optional inizio As String = "Continua")
+        Assert.Contains("Esatto", Mostrato())
+        Assert.Equal(inizio, F.inizio.Text)
+    End Sub
+
     Private Shared Sub Inizio()
         FormThread.Solleva(F.inizio, "OnClick", EventArgs.Empty)
     End Sub
@@ -24,7 +45,7 @@ Public Class Screens8Tests
     End Sub
 
     Private Shared Sub Sbagliato(punti As Integer)
-        Assert.Equal("Sbagliato", F.esatt.Text)
+        Assert.Contains("Sbagliato", Mostrato())
         Assert.Equal(CStr(punti), F.punti.Text)
     End Sub
 
@@ -35,6 +56,7 @@ Public Class Screens8Tests
     <Fact>
     Public Sub BarChartColumnIsCheckedOnOk()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(35)
                            Inizio()
                            Inizio()
@@ -48,8 +70,7 @@ Public Class Screens8Tests
                            Next
                            FormThread.Premi(l1_t(16), , "OnMouseUp")
                            Ok()
-                           Assert.Equal("Esatto", F.esatt.Text)
-                           Assert.Equal("Continua", F.inizio.Text)
+                           Esatto()
                        End Sub)
     End Sub
 
@@ -59,6 +80,7 @@ Public Class Screens8Tests
     <Fact>
     Public Sub ThreeOperationProblemDataAreTyped()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(36)
                            Inizio()
                            Inizio()
@@ -68,8 +90,7 @@ Public Class Screens8Tests
                                Scrivi(ResultTable(Array.IndexOf({"7", "12", "1600€", "1200€"}, r) + 1), r)
                                Ok()
                            Next
-                           Assert.Equal("Esatto", F.esatt.Text)
-                           Assert.Equal("Continua", F.inizio.Text)
+                           Esatto()
                        End Sub)
     End Sub
 
@@ -79,13 +100,13 @@ Public Class Screens8Tests
     <Fact>
     Public Sub WeighingAnswerIsPicked()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(37)
                            Inizio()
                            FormThread.Premi(Cells(1))
                            Sbagliato(97)
                            FormThread.Premi(Cells(3))
-                           Assert.Equal("Esatto", F.esatt.Text)
-                           Assert.Equal("Procedi", F.inizio.Text)
+                           Esatto("Procedi")
                        End Sub)
     End Sub
 
@@ -96,10 +117,11 @@ Public Class Screens8Tests
     <Fact>
     Public Sub CountingBy35IsTypedAndClicked()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(38)
                            Inizio()
                            Scrivi(ResultTable(2), "8")
-                           Assert.Equal("Sbagliato", F.esatt.Text)
+                           Assert.Contains("Sbagliato", Mostrato())
                            Assert.Equal("", ResultTable(2).Text)
                            FormThread.Premi(Cells(8))
                            FormThread.Premi(Cells(1))
@@ -108,8 +130,7 @@ Public Class Screens8Tests
                            For i = 0 To 7
                                Scrivi(ResultTable(i + 3), risposte(i))
                            Next
-                           Assert.Equal("Esatto", F.esatt.Text)
-                           Assert.Equal("Procedi", F.inizio.Text)
+                           Esatto("Procedi")
                        End Sub)
     End Sub
 
@@ -119,6 +140,7 @@ Public Class Screens8Tests
     <Fact>
     Public Sub PerimeterIsTypedIntoTheGap()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(39)
                            Inizio()
                            Scrivi(ResultTable(1), "4")
@@ -126,8 +148,7 @@ Public Class Screens8Tests
                            Scrivi(ResultTable(1), "36")
                            Ok()
                            Assert.Equal("P = 36 cm", ResultTable(1).Text)
-                           Assert.Equal("Esatto", F.esatt.Text)
-                           Assert.Equal("Procedi", F.inizio.Text)
+                           Esatto("Procedi")
                        End Sub)
     End Sub
 
@@ -137,13 +158,13 @@ Public Class Screens8Tests
     <Fact>
     Public Sub ComplementaryFractionIsPicked()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(43)
                            Inizio()
                            FormThread.Premi(Cells(2))
                            Sbagliato(99)
                            FormThread.Premi(Cells(1))
-                           Assert.Equal("Esatto", F.esatt.Text)
-                           Assert.Equal("Continua", F.inizio.Text)
+                           Esatto()
                        End Sub)
     End Sub
 
@@ -153,14 +174,14 @@ Public Class Screens8Tests
     <Fact>
     Public Sub FlowchartBlockIsPicked()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(45)
                            Inizio()
                            Inizio()
                            FormThread.Premi(l1_t(1), , "OnMouseUp")
                            Sbagliato(98)
                            FormThread.Premi(l1_t(3), , "OnMouseUp")
-                           Assert.Equal("Esatto", F.esatt.Text)
-                           Assert.Equal("Continua", F.inizio.Text)
+                           Esatto()
                        End Sub)
     End Sub
 
@@ -170,6 +191,7 @@ Public Class Screens8Tests
     <Fact>
     Public Sub NetWeightFirstOperationIsWritten()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(46)
                            Inizio()
                            Inizio()
@@ -178,8 +200,7 @@ Public Class Screens8Tests
                            Sbagliato(97)
                            TextSlotGroup2(1).Text = "30hg=3kg"
                            Ok()
-                           Assert.Equal("Esatto", F.esatt.Text)
-                           Assert.Equal("Continua", F.inizio.Text)
+                           Esatto()
                        End Sub)
     End Sub
 
@@ -189,6 +210,7 @@ Public Class Screens8Tests
     <Fact>
     Public Sub DoubleBorrowSubtractionIsTyped()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(42)
                            Inizio()
                            Inizio()
@@ -196,8 +218,7 @@ Public Class Screens8Tests
                            Sbagliato(99)
                            Scrivi(F.t, "851")
                            Assert.Equal("8", op_t(22).Text)
-                           Assert.Equal("Esatto", F.esatt.Text)
-                           Assert.Equal("Procedi", F.inizio.Text)
+                           Esatto("Procedi")
                        End Sub)
     End Sub
 
@@ -208,6 +229,7 @@ Public Class Screens8Tests
     <Fact>
     Public Sub ImproperFractionIsNotPossibleOnOneCircle()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(44)
                            Inizio()
                            Ok()
@@ -216,8 +238,28 @@ Public Class Screens8Tests
                            FormThread.Premi(Cells(1))
                            Sbagliato(99)
                            FormThread.Premi(Cells(2))
-                           Assert.Equal("Esatto", F.esatt.Text)
-                           Assert.Equal("Procedi", F.inizio.Text)
+                           Esatto("Procedi")
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 41: a third of the 18 balls is coloured green with the left button (the right one takes
+    ''' the colour off) and checked with 'Invio'.
+    ''' </summary>
+    <Fact>
+    Public Sub ThirdOfTheBallsIsColoured()
+        FormThread.Run(Sub()
+                           Mostrato()
+                           FormThread.Apri(41)
+                           Inizio()
+                           For i = 1 To 7
+                               FormThread.Premi(pt(i))
+                           Next
+                           Ok()
+                           Sbagliato(98)
+                           FormThread.Premi(pt(7), MouseButtons.Right)
+                           Ok()
+                           Esatto()
                        End Sub)
     End Sub
 End Class
