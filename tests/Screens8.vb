@@ -262,4 +262,27 @@ Public Class Screens8Tests
                            Esatto()
                        End Sub)
     End Sub
+
+    ''' <summary>
+    ''' 38 to Fine: conta_es skips five exercises at 20 points each; the last column, counted by
+    ''' 240 from 1200, ends the screen and its score is saved on line 38 of voti.txt.
+    ''' </summary>
+    <Fact>
+    Public Sub CountingScreenReachesFineAndSavesTheScore()
+        FormThread.Run(Sub()
+                           FormThread.Apri(38)
+                           Inizio()
+                           For k = 1 To 5
+                               FormThread.Solleva(F.conta_es, "OnClick", EventArgs.Empty)
+                           Next
+                           Assert.Equal(6, esercx)
+                           Assert.Equal("0", F.punti.Text)
+                           Dim risposte = {"1440", "1680", "1920", "2160", "2400", "2640", "2880", "3120", "3360"}
+                           For i = 0 To 8
+                               Scrivi(ResultTable(i + 2), risposte(i))
+                           Next
+                           Assert.Equal("Fine", F.inizio.Text)
+                           Assert.Equal("0", IO.File.ReadAllLines("voti.txt")(37))
+                       End Sub)
+    End Sub
 End Class
