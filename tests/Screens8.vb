@@ -285,4 +285,33 @@ Public Class Screens8Tests
                            Assert.Equal("0", IO.File.ReadAllLines("voti.txt")(37))
                        End Sub)
     End Sub
+
+    ''' <summary>
+    ''' 46, the whole first problem: two operations written in the white labels, then the two
+    ''' answers typed into the gaps of the yellow sentences, until Procedi.
+    ''' </summary>
+    <Fact>
+    Public Sub NetWeightProblemIsSolvedToProcedi()
+        FormThread.Run(Sub()
+                           FormThread.Apri(46)
+                           Inizio()
+                           Inizio()
+                           TextSlotGroup2(1).Text = "30hg=3kg"
+                           Ok()
+                           Inizio()
+                           TextSlotGroup2(2).Text = "3+25=28"
+                           Ok()
+                           Inizio()
+                           Scrivi(ResultTable(1), "3")
+                           Ok()
+                           Assert.Equal(" La cassetta pesa 3 kg.", ResultTable(1).Text)
+                           Inizio()
+                           Scrivi(ResultTable(2), "28")
+                           Ok()
+                           Assert.Equal(" Il peso lordo della merce è 28 kg.", ResultTable(2).Text)
+                           Inizio()
+                           Assert.Equal("Procedi", F.inizio.Text)
+                           Assert.Equal("100", F.punti.Text)
+                       End Sub)
+    End Sub
 End Class
