@@ -62,8 +62,7 @@ Partial Module attiva
                 End If
 
                 If azio = "c" Then 'click
-                    ' Cells report only "mousedown" (carica_ct).
-                    If pos = "mousedown" Then
+                    If pos = "mouseup" Then
                         ' A click has no field check; it always writes into the current answer's
                         ' field. Here latch picks the clicked cell in the cell grid.
                         If PendingIndex <= UBound(CachedState) Then

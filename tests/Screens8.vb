@@ -34,6 +34,14 @@ Public Class Screens8Tests
         FormThread.Solleva(F.inizio, "OnClick", EventArgs.Empty)
     End Sub
 
+    ''' <summary>
+    ''' A click on a button: the press, then the release unless the press disabled it.
+    ''' </summary>
+    Private Shared Sub Clic(ctl As Control)
+        FormThread.Premi(ctl)
+        If ctl.Enabled Then FormThread.Premi(ctl, , "OnMouseUp")
+    End Sub
+
     Private Shared Sub Ok()
         FormThread.Solleva(F.OkButton, "OnClick", EventArgs.Empty)
     End Sub
@@ -103,9 +111,9 @@ Public Class Screens8Tests
                            Mostrato()
                            FormThread.Apri(37)
                            Inizio()
-                           FormThread.Premi(Cells(1))
+                           Clic(Cells(1))
                            Sbagliato(97)
-                           FormThread.Premi(Cells(3))
+                           Clic(Cells(3))
                            Esatto("Procedi")
                        End Sub)
     End Sub
@@ -123,8 +131,8 @@ Public Class Screens8Tests
                            Scrivi(ResultTable(2), "8")
                            Assert.Contains("Sbagliato", Mostrato())
                            Assert.Equal("", ResultTable(2).Text)
-                           FormThread.Premi(Cells(8))
-                           FormThread.Premi(Cells(1))
+                           Clic(Cells(8))
+                           Clic(Cells(1))
                            Assert.Equal("70", ResultTable(2).Text)
                            Dim risposte = {"105", "140", "175", "210", "245", "280", "315", "350"}
                            For i = 0 To 7
@@ -161,9 +169,9 @@ Public Class Screens8Tests
                            Mostrato()
                            FormThread.Apri(43)
                            Inizio()
-                           FormThread.Premi(Cells(2))
+                           Clic(Cells(2))
                            Sbagliato(99)
-                           FormThread.Premi(Cells(1))
+                           Clic(Cells(1))
                            Esatto()
                        End Sub)
     End Sub
@@ -178,9 +186,9 @@ Public Class Screens8Tests
                            FormThread.Apri(45)
                            Inizio()
                            Inizio()
-                           FormThread.Premi(l1_t(1), , "OnMouseUp")
+                           Clic(l1_t(1))
                            Sbagliato(98)
-                           FormThread.Premi(l1_t(3), , "OnMouseUp")
+                           Clic(l1_t(3))
                            Esatto()
                        End Sub)
     End Sub
@@ -235,9 +243,9 @@ Public Class Screens8Tests
                            Ok()
                            Assert.Equal("Continua", F.inizio.Text)
                            Inizio()
-                           FormThread.Premi(Cells(1))
+                           Clic(Cells(1))
                            Sbagliato(99)
-                           FormThread.Premi(Cells(2))
+                           Clic(Cells(2))
                            Esatto("Procedi")
                        End Sub)
     End Sub
@@ -253,7 +261,7 @@ Public Class Screens8Tests
                            FormThread.Apri(41)
                            Inizio()
                            For i = 1 To 7
-                               FormThread.Premi(pt(i))
+                               Clic(pt(i))
                            Next
                            Ok()
                            Sbagliato(98)
