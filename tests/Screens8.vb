@@ -3,6 +3,15 @@
 ''' step answered once wrong and once right through the real controls.
 ''' </summary>
 Public Class Screens8Tests
+    Implements IDisposable
+
+    ''' <summary>
+    ''' Each test ends back on the menu, where the start tests expect the program to be.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        FormThread.Run(Sub() FormThread.Apri(-1))
+    End Sub
+
     Private Shared ReadOnly Property F As MathExercises.MainForm
         Get
             Return MathExercises.My.MyProject.Forms.MainForm
