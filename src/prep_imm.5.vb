@@ -74,12 +74,13 @@ Partial Module prep_imm
         ReDim e(UBound(x))
         ReDim g(UBound(x))
         ' Stores each slot's Width and Height, so they can be scaled before StretchImage changes
-        ' the sizing mode.
+        ' the sizing mode. PreferredSize is the AutoSize size: Mono does not resize a box with no
+        ' window yet, and the scaled size of its last use would be scaled again.
         For c = 0 To UBound(x)
-            e(c) = pt(a + c).Width
+            e(c) = pt(a + c).PreferredSize.Width
         Next
         For c = 0 To UBound(x)
-            g(c) = pt(a + c).Height
+            g(c) = pt(a + c).PreferredSize.Height
         Next
         If UBound(coeff) = UBound(x) Then
             For c = 0 To UBound(x)
