@@ -74,8 +74,8 @@ Partial Module prep_imm
         ReDim e(UBound(x))
         ReDim g(UBound(x))
         ' Stores each slot's Width and Height, so they can be scaled before StretchImage changes
-        ' the sizing mode. PreferredSize is the AutoSize size: Mono does not resize a box with no
-        ' window yet, and the scaled size of its last use would be scaled again.
+        ' the sizing mode. PreferredSize is the AutoSize size: under Mono a reused box can keep the
+        ' scaled size of its last use, which would be scaled again.
         For c = 0 To UBound(x)
             e(c) = pt(a + c).PreferredSize.Width
         Next
