@@ -3,14 +3,52 @@
 ''' step answered once wrong and once right through the real controls.
 ''' </summary>
 Public Class Screens8Tests
+    Implements IDisposable
+
+    ''' <summary>
+    ''' Each test ends back on the menu, where the start tests expect the program to be.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        FormThread.Run(Sub() FormThread.Apri(-1))
+    End Sub
+
     Private Shared ReadOnly Property F As MathExercises.MainForm
         Get
             Return MathExercises.My.MyProject.Forms.MainForm
         End Get
     End Property
 
+    Private Shared testi As List(Of String)
+
+    ''' <summary>
+    ''' What esatt showed since the last look: temporizz2 overwrites it 200 ms after each answer.
+    ''' </summary>
+    Private Shared Function Mostrato() As List(Of String)
+        If testi Is Nothing Then
+            testi = New List(Of String)
+            AddHandler F.esatt.TextChanged, Sub() testi.Add(F.esatt.Text)
+        End If
+        Dim visti = New List(Of String)(testi)
+        testi.Clear()
+        F.esatt.Text = ""
+        Return visti
+    End Function
+
+    Private Shared Sub Esatto(Optional inizio As String = "Continua")
+        Assert.Contains("Esatto", Mostrato())
+        Assert.Equal(inizio, F.inizio.Text)
+    End Sub
+
     Private Shared Sub Inizio()
         FormThread.Solleva(F.inizio, "OnClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' A click on a button: the press, then the release unless the press disabled it.
+    ''' </summary>
+    Private Shared Sub Clic(ctl As Control)
+        FormThread.Premi(ctl)
+        If ctl.Enabled Then FormThread.Premi(ctl, , "OnMouseUp")
     End Sub
 
     Private Shared Sub Ok()
@@ -24,7 +62,7 @@ Public Class Screens8Tests
     End Sub
 
     Private Shared Sub Sbagliato(punti As Integer)
-        Assert.Equal("Sbagliato", F.esatt.Text)
+        Assert.Contains("Sbagliato", Mostrato())
         Assert.Equal(CStr(punti), F.punti.Text)
     End Sub
 
@@ -35,6 +73,7 @@ Public Class Screens8Tests
     <Fact>
     Public Sub BarChartColumnIsCheckedOnOk()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(35)
                            Inizio()
                            Inizio()
@@ -48,8 +87,7 @@ Public Class Screens8Tests
                            Next
                            FormThread.Premi(l1_t(16), , "OnMouseUp")
                            Ok()
-                           Assert.Equal("Esatto", F.esatt.Text)
-                           Assert.Equal("Continua", F.inizio.Text)
+                           Esatto()
                        End Sub)
     End Sub
 
@@ -59,6 +97,7 @@ Public Class Screens8Tests
     <Fact>
     Public Sub ThreeOperationProblemDataAreTyped()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(36)
                            Inizio()
                            Inizio()
@@ -68,8 +107,7 @@ Public Class Screens8Tests
                                Scrivi(ResultTable(Array.IndexOf({"7", "12", "1600€", "1200€"}, r) + 1), r)
                                Ok()
                            Next
-                           Assert.Equal("Esatto", F.esatt.Text)
-                           Assert.Equal("Continua", F.inizio.Text)
+                           Esatto()
                        End Sub)
     End Sub
 
@@ -79,13 +117,13 @@ Public Class Screens8Tests
     <Fact>
     Public Sub WeighingAnswerIsPicked()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(37)
                            Inizio()
-                           FormThread.Premi(Cells(1))
+                           Clic(Cells(1))
                            Sbagliato(97)
-                           FormThread.Premi(Cells(3))
-                           Assert.Equal("Esatto", F.esatt.Text)
-                           Assert.Equal("Procedi", F.inizio.Text)
+                           Clic(Cells(3))
+                           Esatto("Procedi")
                        End Sub)
     End Sub
 
@@ -96,20 +134,20 @@ Public Class Screens8Tests
     <Fact>
     Public Sub CountingBy35IsTypedAndClicked()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(38)
                            Inizio()
                            Scrivi(ResultTable(2), "8")
-                           Assert.Equal("Sbagliato", F.esatt.Text)
+                           Assert.Contains("Sbagliato", Mostrato())
                            Assert.Equal("", ResultTable(2).Text)
-                           FormThread.Premi(Cells(8), , "OnMouseUp")
-                           FormThread.Premi(Cells(1), , "OnMouseUp")
+                           Clic(Cells(8))
+                           Clic(Cells(1))
                            Assert.Equal("70", ResultTable(2).Text)
                            Dim risposte = {"105", "140", "175", "210", "245", "280", "315", "350"}
                            For i = 0 To 7
                                Scrivi(ResultTable(i + 3), risposte(i))
                            Next
-                           Assert.Equal("Esatto", F.esatt.Text)
-                           Assert.Equal("Procedi", F.inizio.Text)
+                           Esatto("Procedi")
                        End Sub)
     End Sub
 
@@ -119,6 +157,7 @@ Public Class Screens8Tests
     <Fact>
     Public Sub PerimeterIsTypedIntoTheGap()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(39)
                            Inizio()
                            Scrivi(ResultTable(1), "4")
@@ -126,8 +165,7 @@ Public Class Screens8Tests
                            Scrivi(ResultTable(1), "36")
                            Ok()
                            Assert.Equal("P = 36 cm", ResultTable(1).Text)
-                           Assert.Equal("Esatto", F.esatt.Text)
-                           Assert.Equal("Procedi", F.inizio.Text)
+                           Esatto("Procedi")
                        End Sub)
     End Sub
 
@@ -137,13 +175,13 @@ Public Class Screens8Tests
     <Fact>
     Public Sub ComplementaryFractionIsPicked()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(43)
                            Inizio()
-                           FormThread.Premi(Cells(2))
+                           Clic(Cells(2))
                            Sbagliato(99)
-                           FormThread.Premi(Cells(1))
-                           Assert.Equal("Esatto", F.esatt.Text)
-                           Assert.Equal("Continua", F.inizio.Text)
+                           Clic(Cells(1))
+                           Esatto()
                        End Sub)
     End Sub
 
@@ -153,14 +191,14 @@ Public Class Screens8Tests
     <Fact>
     Public Sub FlowchartBlockIsPicked()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(45)
                            Inizio()
                            Inizio()
-                           FormThread.Premi(l1_t(1), , "OnMouseUp")
+                           Clic(l1_t(1))
                            Sbagliato(98)
-                           FormThread.Premi(l1_t(3), , "OnMouseUp")
-                           Assert.Equal("Esatto", F.esatt.Text)
-                           Assert.Equal("Continua", F.inizio.Text)
+                           Clic(l1_t(3))
+                           Esatto()
                        End Sub)
     End Sub
 
@@ -170,6 +208,7 @@ Public Class Screens8Tests
     <Fact>
     Public Sub NetWeightFirstOperationIsWritten()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(46)
                            Inizio()
                            Inizio()
@@ -178,8 +217,7 @@ Public Class Screens8Tests
                            Sbagliato(97)
                            TextSlotGroup2(1).Text = "30hg=3kg"
                            Ok()
-                           Assert.Equal("Esatto", F.esatt.Text)
-                           Assert.Equal("Continua", F.inizio.Text)
+                           Esatto()
                        End Sub)
     End Sub
 
@@ -189,6 +227,7 @@ Public Class Screens8Tests
     <Fact>
     Public Sub DoubleBorrowSubtractionIsTyped()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(42)
                            Inizio()
                            Inizio()
@@ -196,8 +235,7 @@ Public Class Screens8Tests
                            Sbagliato(99)
                            Scrivi(F.t, "851")
                            Assert.Equal("8", op_t(22).Text)
-                           Assert.Equal("Esatto", F.esatt.Text)
-                           Assert.Equal("Procedi", F.inizio.Text)
+                           Esatto("Procedi")
                        End Sub)
     End Sub
 
@@ -208,16 +246,89 @@ Public Class Screens8Tests
     <Fact>
     Public Sub ImproperFractionIsNotPossibleOnOneCircle()
         FormThread.Run(Sub()
+                           Mostrato()
                            FormThread.Apri(44)
                            Inizio()
                            Ok()
                            Assert.Equal("Continua", F.inizio.Text)
                            Inizio()
-                           FormThread.Premi(Cells(1))
+                           Clic(Cells(1))
                            Sbagliato(99)
-                           FormThread.Premi(Cells(2))
-                           Assert.Equal("Esatto", F.esatt.Text)
+                           Clic(Cells(2))
+                           Esatto("Procedi")
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 41: a third of the 18 balls is coloured green with the left button (the right one takes
+    ''' the colour off) and checked with 'Invio'.
+    ''' </summary>
+    <Fact>
+    Public Sub ThirdOfTheBallsIsColoured()
+        FormThread.Run(Sub()
+                           Mostrato()
+                           FormThread.Apri(41)
+                           Inizio()
+                           For i = 1 To 7
+                               Clic(pt(i))
+                           Next
+                           Ok()
+                           Sbagliato(98)
+                           FormThread.Premi(pt(7), MouseButtons.Right)
+                           Ok()
+                           Esatto()
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 38 to Fine: conta_es skips five exercises at 20 points each; the last column, counted by
+    ''' 240 from 1200, ends the screen and its score is saved on line 38 of voti.txt.
+    ''' </summary>
+    <Fact>
+    Public Sub CountingScreenReachesFineAndSavesTheScore()
+        FormThread.Run(Sub()
+                           FormThread.Apri(38)
+                           Inizio()
+                           For k = 1 To 5
+                               FormThread.Solleva(F.conta_es, "OnClick", EventArgs.Empty)
+                           Next
+                           Assert.Equal(6, esercx)
+                           Assert.Equal("0", F.punti.Text)
+                           Dim risposte = {"1440", "1680", "1920", "2160", "2400", "2640", "2880", "3120", "3360"}
+                           For i = 0 To 8
+                               Scrivi(ResultTable(i + 2), risposte(i))
+                           Next
+                           Assert.Equal("Fine", F.inizio.Text)
+                           Assert.Equal("0", IO.File.ReadAllLines("voti.txt")(37))
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 46, the whole first problem: two operations written in the white labels, then the two
+    ''' answers typed into the gaps of the yellow sentences, until Procedi.
+    ''' </summary>
+    <Fact>
+    Public Sub NetWeightProblemIsSolvedToProcedi()
+        FormThread.Run(Sub()
+                           FormThread.Apri(46)
+                           Inizio()
+                           Inizio()
+                           TextSlotGroup2(1).Text = "30hg=3kg"
+                           Ok()
+                           Inizio()
+                           TextSlotGroup2(2).Text = "3+25=28"
+                           Ok()
+                           Inizio()
+                           Scrivi(ResultTable(1), "3")
+                           Ok()
+                           Assert.Equal(" La cassetta pesa 3 kg.", ResultTable(1).Text)
+                           Inizio()
+                           Scrivi(ResultTable(2), "28")
+                           Ok()
+                           Assert.Equal(" Il peso lordo della merce è 28 kg.", ResultTable(2).Text)
+                           Inizio()
                            Assert.Equal("Procedi", F.inizio.Text)
+                           Assert.Equal("100", F.punti.Text)
                        End Sub)
     End Sub
 End Class
