@@ -53,8 +53,8 @@ Partial Module prep_imm
 
         For c = a To b
 
-            ' AutoSize lets each slot take on its image's own size, which the loops at 72 and 75
-            ' then read.
+            ' AutoSize makes the image's own size each slot's PreferredSize, which the loops at 72
+            ' and 75 then read (Mono does not resize a hidden slot to it).
             pt(c).SizeMode = PictureBoxSizeMode.AutoSize
         Next
         If Not UBound(imm) <> UBound(x) Then
@@ -76,10 +76,10 @@ Partial Module prep_imm
         ' Stores each slot's Width and Height, so they can be scaled before StretchImage changes
         ' the sizing mode.
         For c = 0 To UBound(x)
-            e(c) = pt(a + c).Width
+            e(c) = pt(a + c).PreferredSize.Width
         Next
         For c = 0 To UBound(x)
-            g(c) = pt(a + c).Height
+            g(c) = pt(a + c).PreferredSize.Height
         Next
         If UBound(coeff) = UBound(x) Then
             For c = 0 To UBound(x)

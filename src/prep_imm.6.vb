@@ -49,8 +49,9 @@ Partial Module prep_imm
                 pt(i).BorderStyle = bordo(0)
             Next
         End If
-        ' AutoSize makes Width and Height take the image's own size, which the loops below read as
-        ' the base for scaling.
+        ' AutoSize makes the image's own size the slot's PreferredSize, which the loops below read
+        ' as the base for scaling. Mono does not resize a hidden slot to it, so Width and Height
+        ' would still hold the size of the last call and grow at every call.
         For i = in1 To in2
             pt(i).SizeMode = PictureBoxSizeMode.AutoSize
         Next
@@ -67,10 +68,10 @@ Partial Module prep_imm
         Dim l1(UBound(x)) As Object
         Dim l2(UBound(x)) As Object
         For i = 0 To UBound(x)
-            l1(i) = pt(in1 + i).Width
+            l1(i) = pt(in1 + i).PreferredSize.Width
         Next
         For i = 0 To UBound(x)
-            l2(i) = pt(in1 + i).Height
+            l2(i) = pt(in1 + i).PreferredSize.Height
         Next
         If UBound(coeff) = UBound(x) Then
             For i = 0 To UBound(x)

@@ -4,6 +4,15 @@
 ''' back as the screen's own routines judge them.
 ''' </summary>
 Public Class Screens9Tests
+    Implements IDisposable
+
+    ''' <summary>
+    ''' Each test leaves the program on the menu, as the start tests expect to find it.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        FormThread.Run(Sub() FormThread.Apri(-1))
+    End Sub
+
     Private Shared ReadOnly Property F As MathExercises.MainForm
         Get
             Return MathExercises.My.MyProject.Forms.MainForm
@@ -311,6 +320,26 @@ Public Class Screens9Tests
                                Clic(Line2Cells(19 + k), "OnMouseUp")
                            Next
                            Esatta("Procedi")
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Pictures shown again keep their size: the dealt cards of 55 (p_im2_tag) and the chosen
+    ''' diagram of 47 (p_im2) are scaled from their image, not from the slot's last size.
+    ''' </summary>
+    <Fact>
+    Public Sub PicturesShownAgainKeepTheirSize()
+        FormThread.Run(Sub()
+                           For Each schermo In {({55, 1}), ({47, 3})}
+                               Dim misure As New List(Of Size)
+                               For volta = 1 To 2
+                                   FormThread.Apri(schermo(0))
+                                   esercx = schermo(1)
+                                   Inizio()
+                                   misure.Add(pt(1).Size)
+                               Next
+                               Assert.Equal(misure(0), misure(1))
+                           Next
                        End Sub)
     End Sub
 End Class
