@@ -342,4 +342,24 @@ Public Class Screens9Tests
                            Next
                        End Sub)
     End Sub
+
+    ''' <summary>
+    ''' 54 to Fine: two exercises skipped with conta_es (20 points each), the last product typed
+    ''' right; Fine saves the score on line 54 of voti.txt.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen54ReachesFineAndSavesTheScore()
+        FormThread.Run(Sub()
+                           FormThread.Apri(54)
+                           Inizio()
+                           Dim p = CInt(F.punti.Text)
+                           Alza(F.conta_es, "OnClick", EventArgs.Empty)
+                           Alza(F.conta_es, "OnClick", EventArgs.Empty)
+                           Assert.Equal(3, esercx)
+                           Scrivi(F.t, "63141-0000-8607639027,")
+                           Assert.Equal("Fine", F.inizio.Text)
+                           Assert.Equal(CStr(p - 40), F.punti.Text)
+                           Assert.Equal(CStr(p - 40), IO.File.ReadAllLines("voti.txt")(53))
+                       End Sub)
+    End Sub
 End Class
