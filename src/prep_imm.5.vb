@@ -53,8 +53,8 @@ Partial Module prep_imm
 
         For c = a To b
 
-            ' AutoSize lets each slot take on its image's own size, which the loops at 72 and 75
-            ' then read.
+            ' AutoSize makes the image's own size each slot's PreferredSize, which the loops at 72
+            ' and 75 then read (Mono does not resize a hidden slot to it).
             pt(c).SizeMode = PictureBoxSizeMode.AutoSize
         Next
         If Not UBound(imm) <> UBound(x) Then

@@ -4,6 +4,15 @@
 ''' back as the screen's own routines judge them.
 ''' </summary>
 Public Class Screens9Tests
+    Implements IDisposable
+
+    ''' <summary>
+    ''' Each test leaves the program on the menu, as the start tests expect to find it.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        FormThread.Run(Sub() FormThread.Apri(-1))
+    End Sub
+
     Private Shared ReadOnly Property F As MathExercises.MainForm
         Get
             Return MathExercises.My.MyProject.Forms.MainForm
@@ -311,6 +320,46 @@ Public Class Screens9Tests
                                Clic(Line2Cells(19 + k), "OnMouseUp")
                            Next
                            Esatta("Procedi")
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Pictures shown again keep their size: the dealt cards of 55 (p_im2_tag) and the chosen
+    ''' diagram of 47 (p_im2) are scaled from their image, not from the slot's last size.
+    ''' </summary>
+    <Fact>
+    Public Sub PicturesShownAgainKeepTheirSize()
+        FormThread.Run(Sub()
+                           For Each schermo In {({55, 1}), ({47, 3})}
+                               Dim misure As New List(Of Size)
+                               For volta = 1 To 2
+                                   FormThread.Apri(schermo(0))
+                                   esercx = schermo(1)
+                                   Inizio()
+                                   misure.Add(pt(1).Size)
+                               Next
+                               Assert.Equal(misure(0), misure(1))
+                           Next
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 54 to Fine: two exercises skipped with conta_es (20 points each), the last product typed
+    ''' right; Fine saves the score on line 54 of voti.txt.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen54ReachesFineAndSavesTheScore()
+        FormThread.Run(Sub()
+                           FormThread.Apri(54)
+                           Inizio()
+                           Dim p = CInt(F.punti.Text)
+                           Alza(F.conta_es, "OnClick", EventArgs.Empty)
+                           Alza(F.conta_es, "OnClick", EventArgs.Empty)
+                           Assert.Equal(3, esercx)
+                           Scrivi(F.t, "63141-0000-8607639027,")
+                           Assert.Equal("Fine", F.inizio.Text)
+                           Assert.Equal(CStr(p - 40), F.punti.Text)
+                           Assert.Equal(CStr(p - 40), IO.File.ReadAllLines("voti.txt")(53))
                        End Sub)
     End Sub
 End Class
