@@ -11,18 +11,20 @@ Public Class Screens5Tests
 
     ''' <summary>
     ''' Runs a test on the forms' thread with the one-shot esatt refresh (temporizz2, 200 ms) held
-    ''' off, so a slow run cannot overwrite Esatto/Sbagliato before it is read; the menu is left
-    ''' open afterwards, as the start tests expect.
+    ''' off, so a slow run cannot overwrite Esatto/Sbagliato before it is read. Afterwards the menu is
+    ''' open and the last menu choice (salva_int) is as it was, so the other classes see the program
+    ''' as they would without these tests.
     ''' </summary>
     Private Shared Sub Prova(lavoro As Action)
         FormThread.Run(Sub()
-                           Dim intervallo = F.temporizz2.Interval
+                           Dim intervallo = F.temporizz2.Interval, scelta = salva_int
                            F.temporizz2.Interval = 600000
                            Try
                                lavoro()
                            Finally
                                F.temporizz2.Interval = intervallo
                                FormThread.Apri(-1)
+                               salva_int = scelta
                            End Try
                        End Sub)
     End Sub
