@@ -31,6 +31,8 @@ Module FormThread
                        Catch ex As Exception
                            errore = ex
                        Finally
+                           ' Every test ends on the menu, where the program starts.
+                           If n_intervento <> -1 Then Apri(-1)
                            fatto.Set()
                        End Try
                    End Sub)
