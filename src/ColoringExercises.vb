@@ -35,25 +35,27 @@ Module ColoringExercises
                             sotto_es = 2
                         Else
                         End If
-                    Case 2
+                    Case Is > 1
                         Dim m As Object = memorizza(, , , , , , , , , , , True)
                         Dim m2 As Object = memorizza(, , , , , , , , , , , , , True)
                         ' The left button colours a ball green, the right one gives it back its
                         ' colour; 'Invio' is right when a third of the 18 balls, 6, are green.
-                        If m = "im" And (m2 = "mousedown" Or m2 = "mousemove") Then
-                            If memorizza(, , , , , , , True) = 1 Then evid_im(memorizza(, , , , , , , , True), Color.Green)
-                            If memorizza(, , , , , , , True) = 2 Then evid_im(memorizza(, , , , , , , , True), Color.Empty)
+                        If sotto_es = 2 Then
+                            If m = "im" And (m2 = "mousedown" Or m2 = "mousemove") Then
+                                If memorizza(, , , , , , , True) = 1 Then evid_im(memorizza(, , , , , , , , True), Color.Green)
+                                If memorizza(, , , , , , , True) = 2 Then evid_im(memorizza(, , , , , , , , True), Color.Empty)
+                            End If
+                            If m = "ok" Then
+                                Dim verdi As Integer = 0
+                                For SharedIndex = 1 To 18
+                                    If pt(SharedIndex).BackColor = Color.Green Then verdi = verdi + 1
+                                Next
+                                If verdi <> 6 Then errore()
+                                If verdi = 6 Then esatto() : p_inizio(3, True)
+                            End If
+                        ElseIf m = "inizio" Then
+                            fine()
                         End If
-                        If m = "ok" Then
-                            Dim verdi As Integer = 0
-                            For SharedIndex = 1 To 18
-                                If pt(SharedIndex).BackColor = Color.Green Then verdi = verdi + 1
-                            Next
-                            If verdi <> 6 Then errore()
-                            If verdi = 6 Then esatto() : p_inizio(3, True)
-                        End If
-                    Case Is > 2
-                        If memorizza(, , , , , , , , , , , True) = "inizio" Then fine()
                 End Select
             Case 2
         End Select
