@@ -786,6 +786,9 @@ Module attiva_scrivi
                                         ov(ow(ox)).SelectionStart = t61
                                         ov(ow(ox)).SelectionLength = pd(ox)
                                         ov(ow(ox)).SelectedText = ""
+                                        ' Mono keeps the deleted length for the next SelectionStart,
+                                        ' which then selects text after the gap: clear it.
+                                        ov(ow(ox)).SelectionLength = 0
                                         pd(ox) = 0
                                     End If
                                     ov(ow(ox)).SelectionStart = t61

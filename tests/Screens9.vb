@@ -282,7 +282,8 @@ Public Class Screens9Tests
     End Sub
 
     ''' <summary>
-    ''' 59: the equivalences are completed in the middle of each cell, each closed with OK.
+    ''' 59: the equivalences are completed in the middle of each cell, in place of the dots, each
+    ''' closed with OK.
     ''' </summary>
     <Fact>
     Public Sub Screen59EquivalencesAreCompleted()
@@ -298,6 +299,7 @@ Public Class Screens9Tests
                                Alza(F.OkButton, "OnClick", EventArgs.Empty)
                            Next
                            Esatta("Continua")
+                           Assert.Equal("350 dm = 35 m", ResultTable(4).Text)
                        End Sub)
     End Sub
 
