@@ -213,6 +213,9 @@ Module vecchie
                                 Contr.SelectionStart = CInt(lunghezza)
                                 Contr.SelectionLength = n_punt1
                                 Contr.SelectedText = ""
+                                ' Mono keeps the deleted length for the next SelectionStart,
+                                ' which then selects text after the gap: clear it.
+                                Contr.SelectionLength = 0
                                 n_punt1 = 0
                             End If
 

@@ -364,4 +364,22 @@ Public Class Screens9Tests
                            Assert.Equal(CStr(p - 40), IO.File.ReadAllLines("voti.txt")(53))
                        End Sub)
     End Sub
+
+    ''' <summary>
+    ''' 56, step 9 (entered as prep_int enters a step): the answer is written in the sentence in
+    ''' place of the dots.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen56AnswerSentenceIsCompletedInPlace()
+        FormThread.Run(Sub()
+                           FormThread.Apri(56)
+                           Inizio()
+                           ActivityStep = 9 : sotto_es = 1
+                           Inizio()
+                           Scrivi(ResultTable(5), "3000")
+                           Alza(F.OkButton, "OnClick", EventArgs.Empty)
+                           Esatta("Continua")
+                           Assert.Equal("In tutto possiedo 3000 figurine.", ResultTable(5).Text)
+                       End Sub)
+    End Sub
 End Class
