@@ -282,7 +282,8 @@ Public Class Screens9Tests
     End Sub
 
     ''' <summary>
-    ''' 59: the equivalences are completed in the middle of each cell, each closed with OK.
+    ''' 59: the equivalences are completed in the middle of each cell, in place of the dots, each
+    ''' closed with OK.
     ''' </summary>
     <Fact>
     Public Sub Screen59EquivalencesAreCompleted()
@@ -298,6 +299,7 @@ Public Class Screens9Tests
                                Alza(F.OkButton, "OnClick", EventArgs.Empty)
                            Next
                            Esatta("Continua")
+                           Assert.Equal("350 dm = 35 m", ResultTable(4).Text)
                        End Sub)
     End Sub
 
@@ -360,6 +362,24 @@ Public Class Screens9Tests
                            Assert.Equal("Fine", F.inizio.Text)
                            Assert.Equal(CStr(p - 40), F.punti.Text)
                            Assert.Equal(CStr(p - 40), IO.File.ReadAllLines("voti.txt")(53))
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 56, step 9 (entered as prep_int enters a step): the answer is written in the sentence in
+    ''' place of the dots.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen56AnswerSentenceIsCompletedInPlace()
+        FormThread.Run(Sub()
+                           FormThread.Apri(56)
+                           Inizio()
+                           ActivityStep = 9 : sotto_es = 1
+                           Inizio()
+                           Scrivi(ResultTable(5), "3000")
+                           Alza(F.OkButton, "OnClick", EventArgs.Empty)
+                           Esatta("Continua")
+                           Assert.Equal("In tutto possiedo 3000 figurine.", ResultTable(5).Text)
                        End Sub)
     End Sub
 End Class
