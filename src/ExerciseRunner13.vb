@@ -105,64 +105,6 @@ Module ExerciseRunner13
         disegna_quadrilatero()
     End Sub
 
-    Private Sub esercizio03()
-
-    End Sub
-
-    Private Sub esercizio04()
-
-    End Sub
-
-    Private Sub esercizio05()
-
-    End Sub
-
-    Private Sub esercizio06()
-
-    End Sub
-
-    Private Sub esercizio07()
-
-    End Sub
-
-    Private Sub esercizio08()
-
-    End Sub
-
-    Private Sub esercizio09()
-
-    End Sub
-
-    Private Sub esercizio10()
-
-    End Sub
-
-    Private Sub esercizio11()
-
-    End Sub
-
-    Private Sub esercizio12()
-
-    End Sub
-
-    ''' <summary>
-    ''' When BackButton is hidden, this shows the start screen. When it is visible, everything is
-    ''' unloaded and the current exercise is resumed with n_intervento reset to 0.
-    ''' </summary>
-    Public Sub inizio()
-
-        If MainForm.BackButton.Visible = False Then
-            p_schermo()
-            Exit Sub
-        End If
-
-        If MainForm.BackButton.Visible = True Then
-            n_intervento = 0
-            scarica_tutto()
-            ritorno()
-        End If
-    End Sub
-
     ''' <summary>
     ''' Sets up the activity descriptor and resets the run to exercise 1, step 1, sub-step 1, with
     ''' no attempts. eserc(k) is the number of steps of exercise k.
@@ -196,7 +138,7 @@ Module ExerciseRunner13
     End Sub
 
     ''' <summary>
-    ''' Shows the counter, then dispatches to the exercise for esercx. Values outside 1 to 12 run
+    ''' Shows the counter, then dispatches to the exercise for esercx. Other values run
     ''' nothing.
     ''' </summary>
     Private Sub ritorno()           'gestione ritorno esercizi
@@ -208,26 +150,6 @@ Module ExerciseRunner13
                 esercizio01()
             Case 2
                 esercizio02()
-            Case 3
-                esercizio03()
-            Case 4
-                esercizio04()
-            Case 5
-                esercizio05()
-            Case 6
-                esercizio06()
-            Case 7
-                esercizio07()
-            Case 8
-                esercizio08()
-            Case 9
-                esercizio09()
-            Case 10
-                esercizio10()
-            Case 11
-                esercizio11()
-            Case 12
-                esercizio12()
         End Select
     End Sub
 
