@@ -89,12 +89,14 @@ Module ClickHandlers
             sotto_es = es
             Call ritorno()
         End If
-        If kind = "c" And value <> g And MainForm.inizio.Enabled = False Then
+        ' Under Mono a cell disabled on its press still reports the release of that press, so a
+        ' disabled cell is skipped here: one wrong click takes off val once.
+        If kind = "c" And value <> g And MainForm.inizio.Enabled = False And Cells(CInt(value)).Enabled Then
             Beep()
             MainForm.esatt.Text = "Sbagliato"
             MainForm.esatt.Visible = True
-            ' A disabled control raises no mouse events, so the wrong cell cannot be picked again
-            ' and take off points a second time.
+            ' The wrong cell is disabled, so it cannot be picked again and take off points a
+            ' second time.
             Cells(CInt(value)).Enabled = False
             Cells(CInt(value)).BackColor = Color.Red
             MainForm.temporizz2.Enabled = True

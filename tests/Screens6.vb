@@ -257,4 +257,18 @@ Public Class Screens6Tests
                            Assert.Equal(F.punti.Text, IO.File.ReadAllLines("voti.txt")(14))
                        End Sub)
     End Sub
+
+    ''' <summary>
+    ''' Under Mono the wrong cell, disabled on its press, still reports the release: the whole
+    ''' click must cost val once.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen14WrongClickCostsValOnce()
+        FormThread.Run(Sub()
+                           Dim prima = Inizia(14)
+                           FormThread.Premi(Cells(2))
+                           FormThread.Premi(Cells(2), MouseButtons.Left, "OnMouseUp")
+                           Sbagliato(prima)
+                       End Sub)
+    End Sub
 End Class
