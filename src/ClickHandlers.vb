@@ -91,7 +91,7 @@ Module ClickHandlers
         End If
         ' Under Mono a cell disabled on its press still reports the release of that press, so a
         ' disabled cell is skipped here: one wrong click takes off val once.
-        If kind = "c" And value <> g And MainForm.inizio.Enabled = False And Cells(CInt(value)).Enabled Then
+        If kind = "c" And value <> g And MainForm.inizio.Enabled = False AndAlso Cells(CInt(value)).Enabled Then
             Beep()
             MainForm.esatt.Text = "Sbagliato"
             MainForm.esatt.Visible = True

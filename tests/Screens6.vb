@@ -260,12 +260,13 @@ Public Class Screens6Tests
 
     ''' <summary>
     ''' Under Mono the wrong cell, disabled on its press, still reports the release: the whole
-    ''' click must cost val once.
+    ''' click must cost val once. The pointer crossing the form first must not upset the check.
     ''' </summary>
     <Fact>
     Public Sub Screen14WrongClickCostsValOnce()
         FormThread.Run(Sub()
                            Dim prima = Inizia(14)
+                           FormThread.Solleva(F, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 5, 5, 0))
                            FormThread.Premi(Cells(2))
                            FormThread.Premi(Cells(2), MouseButtons.Left, "OnMouseUp")
                            Sbagliato(prima)
