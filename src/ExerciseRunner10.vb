@@ -556,8 +556,8 @@ Module ExerciseRunner10
                     If tipo_oper = "mousedown" Then
                         ' Keeps the index into Line2Cells within 1..100.
                         If pos > 0 AndAlso pos < 101 Then
-                            If b = MouseButtons.Left Then Line2Cells(pos).BackColor = Color.Yellow
-                            If b = MouseButtons.Right Then Line2Cells(pos).BackColor = Color.White
+                            If b = 1 Then Line2Cells(pos).BackColor = Color.Yellow
+                            If b = 2 Then Line2Cells(pos).BackColor = Color.White
                         End If
                     End If
                 End If
@@ -683,8 +683,8 @@ Module ExerciseRunner10
                 If quale = "l2" Then
                     If tipo_oper = "mousedown" Then
                         If pos > 0 AndAlso pos < 101 Then
-                            If b = MouseButtons.Left Then Line2Cells(pos).BackColor = Color.Yellow
-                            If b = MouseButtons.Right Then Line2Cells(pos).BackColor = Color.White
+                            If b = 1 Then Line2Cells(pos).BackColor = Color.Yellow
+                            If b = 2 Then Line2Cells(pos).BackColor = Color.White
                         End If
                     End If
                 End If

@@ -242,4 +242,25 @@ Public Class Screens7Tests
                            FormThread.Apri(-1)
                        End Sub)
     End Sub
+    ''' <summary>
+    ''' Exercise 8: a left click on a cell of Line2Cells colours it (the loader reports the button as 1,
+    ''' not MouseButtons.Left), so two cells of strip 5 answer 2/10.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen23StripColouredByClickingItsCells()
+        FormThread.Run(Sub()
+                           FormThread.Apri(23)
+                           Inizio()
+                           For k = 1 To 7
+                               Alza(F.conta_es, "OnClick", EventArgs.Empty)
+                           Next
+                           Ok()
+                           Sbagliato(-40)
+                           Premi(Line2Cells(41))
+                           Premi(Line2Cells(42))
+                           Ok()
+                           Assert.Equal("Esatto", F.esatt.Text)
+                           Assert.Equal("Continua", F.inizio.Text)
+                       End Sub)
+    End Sub
 End Class
