@@ -68,4 +68,27 @@ Module FormThread
         n_intervento = n
         entrata.comincia()
     End Sub
+
+    ReadOnly Property F As MathExercises.MainForm
+        Get
+            Return MathExercises.My.MyProject.Forms.MainForm
+        End Get
+    End Property
+
+    Sub Inizio()
+        Solleva(F.inizio, "OnClick", EventArgs.Empty)
+    End Sub
+
+    Sub Ok()
+        Solleva(F.OkButton, "OnClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' Types testo into a text box, one key press at a time, as the pupil does.
+    ''' </summary>
+    Sub Scrivi(casella As Control, testo As String)
+        For Each ch In testo
+            Solleva(casella, "OnKeyPress", New KeyPressEventArgs(ch))
+        Next
+    End Sub
 End Module

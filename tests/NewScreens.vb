@@ -3,21 +3,6 @@
 ''' prepares its first step, a wrong answer costs the screen's penalty and a right one is accepted.
 ''' </summary>
 Public Class NewScreensTests
-    Implements IDisposable
-
-    ''' <summary>
-    ''' Back to the menu after each test, where StartTests expects the program to be.
-    ''' </summary>
-    Public Sub Dispose() Implements IDisposable.Dispose
-        FormThread.Run(Sub() FormThread.Apri(-1))
-    End Sub
-
-    Private ReadOnly Property f As MathExercises.MainForm
-        Get
-            Return MathExercises.My.MyProject.Forms.MainForm
-        End Get
-    End Property
-
     Private Sub Premi(ctl As Control, evento As String, Optional x As Integer = 0, Optional y As Integer = 0, Optional tasto As MouseButtons = MouseButtons.Left)
         FormThread.Solleva(ctl, evento, New MouseEventArgs(tasto, 1, x, y, 0))
     End Sub

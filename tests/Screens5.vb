@@ -3,12 +3,6 @@
 ''' (Sbagliato, punti less the screen's val) and a right one accepted (Esatto, inizio on Continua).
 ''' </summary>
 Public Class Screens5Tests
-    Private Shared ReadOnly Property F As MathExercises.MainForm
-        Get
-            Return MathExercises.My.MyProject.Forms.MainForm
-        End Get
-    End Property
-
     ''' <summary>
     ''' Runs a test on the forms' thread with the one-shot esatt refresh (temporizz2, 200 ms) held
     ''' off, so a slow run cannot overwrite Esatto/Sbagliato before it is read. Afterwards the menu is

@@ -17,12 +17,6 @@ Public Class Screens6Tests
                        End Sub)
     End Sub
 
-    Private Shared ReadOnly Property F As MathExercises.MainForm
-        Get
-            Return MathExercises.My.MyProject.Forms.MainForm
-        End Get
-    End Property
-
     ''' <summary>
     ''' Opens screen n and presses Inizio; returns the points before any answer. The verdict's
     ''' one-shot timer is slowed so that it cannot replace Esatto/Sbagliato before the asserts.
@@ -34,21 +28,11 @@ Public Class Screens6Tests
         Return CInt(F.punti.Text)
     End Function
 
-    Private Shared Sub Ok()
-        FormThread.Solleva(F.OkButton, "OnClick", EventArgs.Empty)
-    End Sub
-
     ''' <summary>
     ''' The pointer dragged over a cell with the left button down, as the form reports it.
     ''' </summary>
     Private Shared Sub Colora(cella As Control)
         FormThread.Solleva(F, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, cella.Left + cella.Width \ 2, cella.Top + cella.Height \ 2, 0))
-    End Sub
-
-    Private Shared Sub Scrivi(casella As Control, testo As String)
-        For Each ch In testo
-            FormThread.Solleva(casella, "OnKeyPress", New KeyPressEventArgs(ch))
-        Next
     End Sub
 
     Private Shared Sub Sbagliato(prima As Integer)

@@ -3,12 +3,6 @@
 ''' answer and accepts a right one.
 ''' </summary>
 Public Class Screens7Tests
-    Private Shared ReadOnly Property F As MathExercises.MainForm
-        Get
-            Return MathExercises.My.MyProject.Forms.MainForm
-        End Get
-    End Property
-
     ''' <summary>
     ''' Raises the event on the control as FormThread.Solleva does, but without DoEvents after it:
     ''' temporizz2 would otherwise overwrite esatt 200 ms after an answer, before it is read.
@@ -19,20 +13,6 @@ Public Class Screens7Tests
 
     Private Shared Sub Premi(ctl As Object, Optional evento As String = "OnMouseDown")
         Alza(ctl, evento, New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
-    End Sub
-
-    Private Shared Sub Inizio()
-        Alza(F.inizio, "OnClick", EventArgs.Empty)
-    End Sub
-
-    Private Shared Sub Scrivi(casella As Object, testo As String)
-        For Each ch In testo
-            Alza(casella, "OnKeyPress", New KeyPressEventArgs(ch))
-        Next
-    End Sub
-
-    Private Shared Sub Ok()
-        Alza(F.OkButton, "OnClick", EventArgs.Empty)
     End Sub
 
     ''' <summary>

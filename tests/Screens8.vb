@@ -3,21 +3,6 @@
 ''' step answered once wrong and once right through the real controls.
 ''' </summary>
 Public Class Screens8Tests
-    Implements IDisposable
-
-    ''' <summary>
-    ''' Each test ends back on the menu, where the start tests expect the program to be.
-    ''' </summary>
-    Public Sub Dispose() Implements IDisposable.Dispose
-        FormThread.Run(Sub() FormThread.Apri(-1))
-    End Sub
-
-    Private Shared ReadOnly Property F As MathExercises.MainForm
-        Get
-            Return MathExercises.My.MyProject.Forms.MainForm
-        End Get
-    End Property
-
     Private Shared testi As List(Of String)
 
     ''' <summary>
@@ -39,26 +24,12 @@ Public Class Screens8Tests
         Assert.Equal(inizio, F.inizio.Text)
     End Sub
 
-    Private Shared Sub Inizio()
-        FormThread.Solleva(F.inizio, "OnClick", EventArgs.Empty)
-    End Sub
-
     ''' <summary>
     ''' A click on a button: the press, then the release unless the press disabled it.
     ''' </summary>
     Private Shared Sub Clic(ctl As Control)
         FormThread.Premi(ctl)
         If ctl.Enabled Then FormThread.Premi(ctl, , "OnMouseUp")
-    End Sub
-
-    Private Shared Sub Ok()
-        FormThread.Solleva(F.OkButton, "OnClick", EventArgs.Empty)
-    End Sub
-
-    Private Shared Sub Scrivi(ctl As Control, testo As String)
-        For Each ch In testo
-            FormThread.Solleva(ctl, "OnKeyPress", New KeyPressEventArgs(ch))
-        Next
     End Sub
 
     Private Shared Sub Sbagliato(punti As Integer)

@@ -4,21 +4,6 @@
 ''' back as the screen's own routines judge them.
 ''' </summary>
 Public Class Screens9Tests
-    Implements IDisposable
-
-    ''' <summary>
-    ''' Each test leaves the program on the menu, as the start tests expect to find it.
-    ''' </summary>
-    Public Sub Dispose() Implements IDisposable.Dispose
-        FormThread.Run(Sub() FormThread.Apri(-1))
-    End Sub
-
-    Private Shared ReadOnly Property F As MathExercises.MainForm
-        Get
-            Return MathExercises.My.MyProject.Forms.MainForm
-        End Get
-    End Property
-
     ''' <summary>
     ''' Raises an event on a real control without pumping messages, so the 200 ms temporizz2
     ''' timer cannot overwrite esatt before it is read.
@@ -27,18 +12,8 @@ Public Class Screens9Tests
         GetType(Control).GetMethod(evento, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, {e})
     End Sub
 
-    Private Shared Sub Inizio()
-        Alza(F.inizio, "OnClick", EventArgs.Empty)
-    End Sub
-
     Private Shared Sub Clic(ctl As Control, Optional evento As String = "OnMouseDown")
         Alza(ctl, evento, New MouseEventArgs(MouseButtons.Left, 1, 2, 2, 0))
-    End Sub
-
-    Private Shared Sub Scrivi(ctl As Control, testo As String)
-        For Each c In testo
-            Alza(ctl, "OnKeyPress", New KeyPressEventArgs(c))
-        Next
     End Sub
 
     ''' <summary>
