@@ -49,9 +49,6 @@ Module ExerciseRunner13
                 Case 2
                     att_linea_spezz(3, 3, Color.Black)
                     Dim paso1 = memorizza(,,,,,,,,,,, True)
-                    ' Invio on the sheet confirms as the ok button does: att_linea_spezz keeps the focus
-                    ' on p, and p_schermo puts ok below the bottom edge of the screen.
-                    If paso1 = "p" And memorizza(,,,,,,,,,,,,, True) = "keydown" And memorizza(,,,,,,,,,,,,,,, True) = Keys.Enter Then paso1 = "ok"
 
                     If paso1 = "ok" Then
                         Dim paso2 As Object

@@ -130,6 +130,9 @@ Module attiva_disegno
 
             If ris_mem_e = "p" Then
                 If ris_mem_t = "keydown" Then
+                    ' The focus stays on the sheet, so Invio reaches it and not the ok button: it is
+                    ' recorded as the ok button's press, which the screens read.
+                    If ris_mem_a = Keys.Enter Then memorizza(True, , "ok")
                     If ris_mem_a = 32 Then
 
                         ' Undo with one point erases its dot. With no points, nothing happens.
@@ -342,6 +345,9 @@ Module attiva_disegno
 
             If ris_mem_e = "p" Then
                 If ris_mem_t = "keydown" Then
+                    ' The focus stays on the sheet, so Invio reaches it and not the ok button: it is
+                    ' recorded as the ok button's press, which the screens read.
+                    If ris_mem_a = Keys.Enter Then memorizza(True, , "ok")
                     If ris_mem_a = 32 Then
 
                         If i = 1 Then
