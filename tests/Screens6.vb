@@ -70,10 +70,14 @@ Public Class Screens6Tests
                        End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The starting number shows with the comma that the pupil types (Italian culture).
+    ''' </summary>
     <Fact>
     Public Sub Screen13AddOneTenthToTheTablets()
         FormThread.Run(Sub()
                            Dim prima = Inizia(13)
+                           Assert.Contains(LabelSlots, Function(l) l IsNot Nothing AndAlso l.Visible AndAlso l.Text = "1,7")
                            Ok()
                            Sbagliato(prima)
                            Colora(Line2Cells(18))
