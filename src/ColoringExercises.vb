@@ -31,6 +31,7 @@ Module ColoringExercises
                             MainForm.OkButton.Visible = True
                             MainForm.OkButton.Enabled = True
                             MainForm.AcceptButton = MainForm.OkButton
+                            MainForm.OkButton.Focus()
                             MainForm.inizio.Text = ""
                             sotto_es = 2
                         Else

@@ -220,6 +220,13 @@ Public Class MainForm
         entrata.ritorno()
     End Sub
 
+    Protected Overrides Function ProcessDialogKey(keyData As Keys) As Boolean
+        ' Invio clicks the AcceptButton and leaves the focus in the card, as on Windows: Mono's Form
+        ' first gives the focus to OkButton (off screen), whose KeyDown then reports every key as "ok".
+        If keyData = Keys.Enter AndAlso AcceptButton IsNot Nothing AndAlso Not TypeOf ActiveControl Is Button Then AcceptButton.PerformClick() : Return True
+        Return MyBase.ProcessDialogKey(keyData)
+    End Function
+
     Private Sub ok_KeyDown(sender As Object, e As KeyEventArgs) Handles OkButton.KeyDown
         Dim tasto As Keys = e.KeyCode
         ExerciseEngine.memorizza(True, Nothing, "ok", Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "keydown", Nothing, tasto, Nothing, Nothing, Nothing, Nothing)

@@ -12,7 +12,7 @@ Module prep_testo
     ''' Called by entrata.inizializza before any screen is built.
     ''' </summary>
     Sub prep_testi()
-        Const invio = " premi il tasto 'Invio' (o il pulsante 'ok')"
+        Const invio = " premi il tasto 'Invio'"
         spieg_iniz = "Premi il pulsante 'Inizio' e leggi la consegna che compare in alto. Qui a fianco troverai " &
             "le spiegazioni per rispondere. Ogni errore toglie punti dal punteggio scritto in basso. Quando " &
             "una parte è finita premi 'Continua', alla fine dell'esercizio premi 'Procedi'. Con 'Ritorno' torni alla pagina dell'esercitazione."
