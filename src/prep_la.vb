@@ -173,10 +173,6 @@ Module prep_la
         For SharedIndex = LBound(dati) To UBound(dati)
             Line2Cells(istart + SharedIndex).text = dati(SharedIndex)
         Next
-        ' Visibility is set before colours, alignment and border. This order does not change which
-        ' slots are used, because the count was taken at the start of the call.
-        For SharedIndex = istart To iend
-            Line2Cells(SharedIndex).Visible = True : Next
         If UBound(fore_c) = UBound(x) Then
             For SharedIndex = istart To iend
                 Line2Cells(SharedIndex).ForeColor = fore_c(SharedIndex - istart)
@@ -217,6 +213,10 @@ Module prep_la
                 Line2Cells(SharedIndex).BorderStyle = bordo(0)
             Next
         End If
+        ' Visibility comes last: under Mono a new BorderStyle remakes a shown cell's window on top of
+        ' the others, while showing a cell puts it back in its place in the form's z-order.
+        For SharedIndex = istart To iend
+            Line2Cells(SharedIndex).Visible = True : Next
     End Sub
     ''' <summary>
     ''' Same scheme on l3_t, counting slots 1 to 600, with the argument order and by-index text
