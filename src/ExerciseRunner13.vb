@@ -40,7 +40,7 @@ Module ExerciseRunner13
                         scarica_es()
                         Dim spieg = spieg_linea_spezz
 
-                        p_cons8(testo_disegno(), 90, 18, 10, 1, True, spieg, 2)
+                        p_cons8(testo_disegno(), 90, 14, 10, 1, True, spieg, 2)
                         p_foglio_dis_6(510, 560, 0, 91, Color.LightSeaGreen, True)
                         att_linea_spezz(3, 3, Color.Black)
 
