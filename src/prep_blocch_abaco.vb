@@ -511,6 +511,32 @@ Public Sub p_schier(x, y, larg_c, alt_c, rig_ret, col_ret, rig, col, imm, grand_
     ' visible.
     Dim c As Color = Nothing, coll As Pen = New Pen(If(color_a Is Nothing, c, CType(color_a, Color)), 2)
 
+    Dim x_im = x + dx + rs, y_im = y - dy * FontScale
+    Dim imnumx = {0}
+    Dim x_pos = ExerciseEngine.calc2_posx(x_im, larg_c, rig_ret, col_ret), y_pos = ExerciseEngine.calc2_posy(y_im, alt_c, rig_ret, col_ret)
+    Dim di = {grand_imm}, fc = {num_immagine}, vidrag = {True}
+    prep_imm.p_im2_6_bis(x_pos, y_pos, fc, di, imnumx, vidrag)
+
+    ' If more boxes are visible than one grid holds, the cells are taken from the next grid-sized
+    ' run of pt, offset by n_v.
+    Dim h As Integer = 0, n_v
+    For SharedIndex = 1 To UBound(pt)
+        If pt(SharedIndex).visible = True Then h = h + 1
+    Next
+    If h > rig_ret * col_ret Then n_v = col_ret * rig_ret
+    If h <= rig_ret * col_ret Then n_v = 0
+    ' Consecutive indices run through the rows of one column: index = row + rig_ret*column. With
+    ' rig_ret = 5, rig = 2 and col = 3, boxes 1, 2, 6, 7, 11 and 12 show, and the rest of the grid
+    ' is hidden.
+    For SharedInnerIndex = 0 To col_ret - 1
+        For SharedIndex = 1 To rig_ret
+            If SharedIndex <= rig And SharedInnerIndex <= col - 1 Then pt(SharedIndex + rig_ret * SharedInnerIndex + n_v).Visible = True
+            If SharedIndex > rig Or SharedInnerIndex > col - 1 Then pt(SharedIndex + rig_ret * SharedInnerIndex + n_v).Visible = False
+        Next
+    Next
+    ' The paint that hiding the cards leaves runs before the grid is drawn, not over it.
+    Application.DoEvents()
+
     ' Draw the grid
     For SharedIndex = 0 To rig_ret
         Dim x1 = x, y1 = y - alt_c * SharedIndex, x2 = x + larg, y2 = y1
@@ -550,30 +576,6 @@ Public Sub p_schier(x, y, larg_c, alt_c, rig_ret, col_ret, rig, col, imm, grand_
 
     MainForm.p.Image = imm.image
 
-    Dim x_im = x + dx + rs, y_im = y - dy * FontScale
-    Dim imnumx = {0}
-    Dim x_pos = ExerciseEngine.calc2_posx(x_im, larg_c, rig_ret, col_ret), y_pos = ExerciseEngine.calc2_posy(y_im, alt_c, rig_ret, col_ret)
-    Dim di = {grand_imm}, fc = {num_immagine}, vidrag = {True}
-    prep_imm.p_im2_6_bis(x_pos, y_pos, fc, di, imnumx, vidrag)
-
-    ' If more boxes are visible than one grid holds, the cells are taken from the next grid-sized
-    ' run of pt, offset by n_v.
-    Dim h As Integer = 0, n_v
-    For SharedIndex = 1 To UBound(pt)
-        If pt(SharedIndex).visible = True Then h = h + 1
-    Next
-    If h > rig_ret * col_ret Then n_v = col_ret * rig_ret
-    If h <= rig_ret * col_ret Then n_v = 0
-    ' Consecutive indices run through the rows of one column: index = row + rig_ret*column. With
-    ' rig_ret = 5, rig = 2 and col = 3, boxes 1, 2, 6, 7, 11 and 12 show, and the rest of the grid
-    ' is hidden.
-    For SharedInnerIndex = 0 To col_ret - 1
-        For SharedIndex = 1 To rig_ret
-            If SharedIndex <= rig And SharedInnerIndex <= col - 1 Then pt(SharedIndex + rig_ret * SharedInnerIndex + n_v).Visible = True
-            If SharedIndex > rig Or SharedInnerIndex > col - 1 Then pt(SharedIndex + rig_ret * SharedInnerIndex + n_v).Visible = False
-        Next
-    Next
-
 End Sub
 ''' <summary>
 ''' Same as p_schier, except the pictures come from p_im3_6_bis and visibility is applied to p3_t.
@@ -584,6 +586,29 @@ Public Sub p_schier_2(x, y, larg_c, alt_c, rig_ret, col_ret, rig, col, imm, gran
     Dim larg = larg_c * col_ret
     Dim griglia As Object = frm.CreateGraphics
     Dim c As Color = Nothing, coll As Pen = New Pen(If(color_a Is Nothing, c, CType(color_a, Color)), 2)
+
+    Dim x_im = x + dx + rs, y_im = y - dy * FontScale
+    Dim imnumx = {0}
+    Dim x_pos = ExerciseEngine.calc2_posx(x_im, larg_c, rig_ret, col_ret), y_pos = ExerciseEngine.calc2_posy(y_im, alt_c, rig_ret, col_ret)
+    Dim di = {grand_imm}, fc = {num_immagine}, vidrag = {True}
+    prep_imm.p_im3_6_bis(x_pos, y_pos, fc, di, imnumx, vidrag)
+
+    Dim h As Integer = 0, n_v
+    For SharedIndex = 1 To UBound(p3_t)
+        If p3_t(SharedIndex).visible = True Then h = h + 1
+    Next
+    If h > rig_ret * col_ret Then n_v = col_ret * rig_ret
+    If h <= rig_ret * col_ret Then n_v = 0
+
+
+    For SharedInnerIndex = 0 To col_ret - 1
+        For SharedIndex = 1 To rig_ret
+            If SharedIndex <= rig And SharedInnerIndex <= col - 1 Then p3_t(SharedIndex + rig_ret * SharedInnerIndex + n_v).Visible = True
+            If SharedIndex > rig Or SharedInnerIndex > col - 1 Then p3_t(SharedIndex + rig_ret * SharedInnerIndex + n_v).Visible = False
+        Next
+    Next
+    ' The paint that hiding the cards leaves runs before the grid is drawn, not over it.
+    Application.DoEvents()
 
     ' Draw the grid
     For SharedIndex = 0 To rig_ret
@@ -622,27 +647,6 @@ Public Sub p_schier_2(x, y, larg_c, alt_c, rig_ret, col_ret, rig, col, imm, gran
     prep_disegno.p_testo2_7(ria, cio, ri, {New Font("arial", 18 * FontScale, FontStyle.Bold)}, {Brushes_c})
 
     MainForm.p.Image = imm.image
-
-    Dim x_im = x + dx + rs, y_im = y - dy * FontScale
-    Dim imnumx = {0}
-    Dim x_pos = ExerciseEngine.calc2_posx(x_im, larg_c, rig_ret, col_ret), y_pos = ExerciseEngine.calc2_posy(y_im, alt_c, rig_ret, col_ret)
-    Dim di = {grand_imm}, fc = {num_immagine}, vidrag = {True}
-    prep_imm.p_im3_6_bis(x_pos, y_pos, fc, di, imnumx, vidrag)
-
-    Dim h As Integer = 0, n_v
-    For SharedIndex = 1 To UBound(p3_t)
-        If p3_t(SharedIndex).visible = True Then h = h + 1
-    Next
-    If h > rig_ret * col_ret Then n_v = col_ret * rig_ret
-    If h <= rig_ret * col_ret Then n_v = 0
-
-
-    For SharedInnerIndex = 0 To col_ret - 1
-        For SharedIndex = 1 To rig_ret
-            If SharedIndex <= rig And SharedInnerIndex <= col - 1 Then p3_t(SharedIndex + rig_ret * SharedInnerIndex + n_v).Visible = True
-            If SharedIndex > rig Or SharedInnerIndex > col - 1 Then p3_t(SharedIndex + rig_ret * SharedInnerIndex + n_v).Visible = False
-        Next
-    Next
 
 End Sub
 ''' <summary>

@@ -1497,6 +1497,7 @@ Module prep_disegno
             If bordo = True Then .BorderStyle = BorderStyle.FixedSingle Else .BorderStyle = BorderStyle.None
             .Visible = True
         End With
+        Application.DoEvents() ' the sheet's pending paint runs now, not over the figure drawn next
     End Sub
 
 End Module
