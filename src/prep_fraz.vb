@@ -42,6 +42,8 @@ Module prep_fraz
                 Line2Cells((SharedIndex - 1) * 10 + b + r - 1).Width = rs * larg / n_parti(SharedIndex - 1) + 2
                 Line2Cells((SharedIndex - 1) * 10 + b + r - 1).Left = rs * x + rs * larg / n_parti(SharedIndex - 1) * (b - 1)
                 Line2Cells((SharedIndex - 1) * 10 + b + r - 1).Visible = True
+                ' The parts lie above the spare slots, whatever order earlier screens left.
+                Line2Cells((SharedIndex - 1) * 10 + b + r - 1).BringToFront()
             Next
             For c = 1 To numer(SharedIndex - 1)
                 Line2Cells((SharedIndex - 1) * 10 + c + r - 1).BackColor = color_fr

@@ -4,14 +4,16 @@
 ''' </summary>
 Public Class StripTests
     ''' <summary>
-    ''' 23, exercise 1, on cells as carica_l2_t leaves them (no border yet, as on a fresh start):
-    ''' strip 1 is 1/2, so the middle of spare slot 3, still shown beneath, reads magenta on the
-    ''' screen, the colour of part 1 that covers it.
+    ''' 23, exercise 1, on cells as carica_l2_t leaves them (no border yet, as on a fresh start)
+    ''' and stacked as screen 12 exercise 5 leaves them (slot 60 on top): strip 1 is 1/2, so the
+    ''' middle of spare slot 3, still shown beneath, reads magenta on the screen, the colour of
+    ''' part 1 that covers it.
     ''' </summary>
     <Fact>
     Public Sub Screen23WidePartsCoverTheSpareSlots()
         FormThread.Run(Sub()
                            For k = 1 To 90 : Line2Cells(k).BorderStyle = BorderStyle.None : Next
+                           For k = 1 To 60 : Line2Cells(k).BringToFront() : Next
                            FormThread.Apri(23)
                            Inizio()
                            Dim parte = Line2Cells(1), riserva = Line2Cells(3)
