@@ -231,7 +231,7 @@ Module ExerciseController7
                         If stato = "inizio" Then
                             p_cons8("Incolonna correttamente ed esegui il calcolo da solo.", 120, 12, 12, 9, True, "", 1)
                             ApplyLabelLayout({50}, {383}, {"7,8 + 6,25 + 0,01 ="}, {110}, {130}, {Color.Orange}, {New Font("arial", 22 * FontScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
-                            p_operaz(150, 200, 40, 40, 7, 6, {"7,", "8,", "+"}, {3, 4, 6}, {2, 2, 2}, {2}, {5}, {5}, 20, 0)
+                            p_operaz(150, 200, 40, 40, 7, 6, {"7,", "8", "+"}, {3, 4, 6}, {2, 2, 2}, {2}, {5}, {5}, 20, 0)
                             ' 7,8 + 6,25 + 0,01 = 14,06. The result is typed 6, 0, 4, comma, 1 in
                             ' columns 5 down to 2.
                             att_operaz_2({"6", ",", "2", "5", "+", "0", ",", "0", "1", "=", "6", "0", "4", ",", "1"}, {3, 3, 4, 5, 6, 3, 3, 4, 5, 6, 5, 4, 3, 3, 2},
