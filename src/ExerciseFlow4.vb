@@ -137,12 +137,12 @@ Module ExerciseFlow4
                         ' The 12 rows match the twelve entries of rec.
                         Dim ri = calc_posx(5, 550, 12, 1) : Dim ci = calc_posy(120, 35, 12, 1)
                         Dim rec(11) As Object
-                        rec(0) = t0 : rec(1) = t1 : rec(2) = t2 : rec(3) = t3 : rec(4) = t4 : rec(5) = t5 : rec(6) = t6 : rec(7) = t7 : rec(8) = t8 : rec(9) = t9 : rec(10) = t0 : rec(11) = t11
+                        rec(0) = t0 : rec(1) = t1 : rec(2) = t2 : rec(3) = t3 : rec(4) = t4 : rec(5) = t5 : rec(6) = t6 : rec(7) = t7 : rec(8) = t8 : rec(9) = t9 : rec(10) = t10 : rec(11) = t11
 
                         PrepareChoices(nr, nc, ri, ci, 12, rec)
                         ' These are positions of the true statements in rec, so they must change
                         ' whenever rec is reordered.
-                        att_risposte_c({1, 2, 3, 7, 8, 9, 10, 11}, True)
+                        att_risposte_c({1, 2, 3, 7, 8, 9, 10}, True)
                 End Select
             Case > 1
                 att_risposte_c(0, 0)

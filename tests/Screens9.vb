@@ -109,6 +109,27 @@ Public Class Screens9Tests
     End Sub
 
     ''' <summary>
+    ''' 49, exercise 3: "L'angolo retto misura 180°." is shown and false; the seven true statements
+    ''' end the screen.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen49TrueAngleStatementsArePicked()
+        FormThread.Run(Sub()
+                           FormThread.Apri(49)
+                           esercx = 3
+                           Inizio()
+                           Dim p = CInt(F.punti.Text)
+                           Assert.Equal("L'angolo retto misura 180°.", Cells(11).Text)
+                           Clic(Cells(11), "OnMouseUp")
+                           Sbagliata(p)
+                           For Each n In {1, 2, 3, 7, 8, 9, 10}
+                               Clic(Cells(n), "OnMouseUp")
+                           Next
+                           Esatta("Fine")
+                       End Sub)
+    End Sub
+
+    ''' <summary>
     ''' 50: each green card is dragged onto the place beside the yellow word it names.
     ''' </summary>
     <Fact>
