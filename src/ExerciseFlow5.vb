@@ -169,10 +169,10 @@ Module int_ri_vis
         Dim d As String = "voti.txt"
         If IO.File.Exists(d) Then
             Dim legg() As String = IO.File.ReadAllLines(d)
-            For CurrentIndex = 0 To 59
+            For CurrentIndex = 0 To Math.Min(59, legg.Length - 1)
                 pagella2(CurrentIndex) = legg(CurrentIndex)
             Next
-            For CurrentIndex = 0 To 59
+            For CurrentIndex = 0 To Math.Min(59, legg.Length - 1)
                 LabelSlots(CurrentIndex + 1).text = legg(CurrentIndex)
             Next
         End If

@@ -254,7 +254,7 @@ Module ExercisePrep
             Dim file_voti As String = "voti.txt"
             If IO.File.Exists(file_voti) Then
                 Dim righe() As String = IO.File.ReadAllLines(file_voti)
-                For variabili_public.CurrentIndex = 0 To 59
+                For variabili_public.CurrentIndex = 0 To Math.Min(59, righe.Length - 1)
                     variabili_public.pagella2(variabili_public.CurrentIndex) = righe(variabili_public.CurrentIndex)
                 Next
             End If

@@ -175,6 +175,31 @@ Public Class FrameTests
     End Sub
 
     ''' <summary>
+    ''' A voti.txt shorter than 60 lines is read as far as it goes: the results open with its lines
+    ''' coloured and the rest blank, and Fine reads it and writes all 60 lines back.
+    ''' </summary>
+    <Fact>
+    Public Sub ResultsAndFineReadAShortVotiTxt()
+        FormThread.Run(Sub()
+                           IO.File.WriteAllLines("voti.txt", {"100", "90"})
+                           Try
+                               FormThread.Apri(-1)
+                               FormThread.Premi(Cells(63))
+                               Assert.Equal(-3, CInt(n_intervento))
+                               Assert.Equal(Color.Orange, LabelSlots(2).BackColor)
+                               Assert.Equal(Color.White, LabelSlots(3).BackColor)
+                               FormThread.Apri(28)
+                               ActivityStep = eserc(esercx) : ult_eserc = esercx
+                               ExercisePrep.p_inizio(3, True)
+                               Assert.Equal("90", IO.File.ReadAllLines("voti.txt")(1))
+                               Assert.Equal(60, IO.File.ReadAllLines("voti.txt").Length)
+                           Finally
+                               IO.File.Delete("voti.txt")
+                           End Try
+                       End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Exercise 2 has six pages, sch_ar 6 to 11: the first shows even after the menu's
     ''' Spiegazioni was pressed, and the buttons page on and back within them.
     ''' </summary>
