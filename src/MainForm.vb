@@ -285,7 +285,7 @@ Public Class MainForm
                 entrata.ritorno()
                 Exit Sub
         End Select
-        Dim ctl As Control = GetChildAtPoint(e.Location)
+        Dim ctl As Control = GetChildAtPoint(PointToClient(p.PointToScreen(e.Location)))
         If ctl IsNot Nothing Then
             Dim nome As String = ctl.Name
             Dim indice As Integer = Controls.GetChildIndex(ctl)
@@ -303,7 +303,7 @@ Public Class MainForm
     Private Sub p_MouseUp(sender As Object, e As MouseEventArgs) Handles p.MouseUp
         ' Like the form handlers, a release on p is reported only when GetChildAtPoint finds a
         ' control; otherwise the engine hears nothing.
-        Dim ctl As Control = GetChildAtPoint(e.Location)
+        Dim ctl As Control = GetChildAtPoint(PointToClient(p.PointToScreen(e.Location)))
         If ctl IsNot Nothing Then
             Dim nome As String = ctl.Name
             Dim indice As Integer = Controls.GetChildIndex(ctl)
