@@ -340,7 +340,7 @@ Module ExerciseLesson
 
                     p_cons2(txt, True)
                     l1_t(ActivityStep + 12).ForeColor = Color.Cyan
-                    lx = 90
+                    lx = 80
                     tip = 50
                     car = 400
                     sfo = 6
@@ -668,7 +668,7 @@ Module ExerciseLesson
                     bloc = spieg_graf_ok
                     p_cons3(txt, bloc, 2)
                     l1_t(ActivityStep + 13).ForeColor = Color.Cyan
-                    lx = 10
+                    lx = 100
                     tip = 50
                     car = 400
                     sfo = 9
