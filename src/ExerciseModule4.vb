@@ -328,7 +328,7 @@ Module ExerciseModule4
                                 ' 60 / scala = 12 is the expected height for Tedesco, the first
                                 ' column. The 16 and 20 repeat incr_font and limite_min from step
                                 ' 1.
-                                att_graf_ok(50, 400, 1, 5, 16, 60 / scala, 20, True, 75)
+                                att_graf_ok(50, 440, 1, 5, 16, 60 / scala, 20, True, 75)
 
                         End Select
 
@@ -364,7 +364,7 @@ Module ExerciseModule4
                                 ' Inglese 80, Spagnolo 20, Francese 35 and Russo 10. With scala 5
                                 ' these become 16, 4, 7 and 2. Tedesco, the first column, is
                                 ' handled in step 2.
-                                att_graf_ok(50, 400, ActivityStep - 1, 5, 16, Choose(ActivityStep - 2, 80 / scala, 20 / scala, 35 / scala, 10 / scala), 20, False, 75)
+                                att_graf_ok(50, 440, ActivityStep - 1, 5, 16, Choose(ActivityStep - 2, 80 / scala, 20 / scala, 35 / scala, 10 / scala), 20, False, 75)
                         End Select
 
                     Case Is > 1
