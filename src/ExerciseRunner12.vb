@@ -15,7 +15,7 @@ Module ExerciseRunner12
                             ' The ten answers step by the added amount from the starting number,
                             ' so 160 + 9 × 9 = 241. The first answer must equal the number
                             ' pre-filled by p_calc_vel.
-                            att_calc_vel2(50, {"160", "169", "178", "187", "196", "205", "214", "223", "232", "241"})
+                            att_calc_vel2(40, {"160", "169", "178", "187", "196", "205", "214", "223", "232", "241"})
 
 
                         End If

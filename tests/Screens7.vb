@@ -137,6 +137,7 @@ Public Class Screens7Tests
         FormThread.Run(Sub()
                            FormThread.Apri(28)
                            Inizio()
+                           Assert.Equal("40", Line2Cells(3).Text)
                            Scrivi(ResultTable(2), "5")
                            Assert.Equal("Sbagliato", F.esatt.Text)
                            Dim serie = {"169", "178", "187", "196", "205", "214", "223", "232", "241"}
