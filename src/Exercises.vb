@@ -165,9 +165,9 @@ Module Exercises
                             Dim conta As Object
                             For SharedIndex = 0 To UBound(App_ang)
                                 If verso = "oraria" Then
-                                    ' When the angles are interior, an angle of 180 or more counts
-                                    ' as concave, including exactly 180.
-                                    If App_ang(SharedIndex) >= 180 Then conta += 1
+                                    ' When the angles are interior, an angle of more than 180 counts
+                                    ' as concave, while exactly 180 does not.
+                                    If App_ang(SharedIndex) > 180 Then conta += 1
 
                                 End If
                             Next
@@ -289,7 +289,7 @@ Module Exercises
                             Dim conta As Object
                             For SharedIndex = 0 To UBound(App_ang)
                                 If verso = "oraria" Then
-                                    If App_ang(SharedIndex) >= 180 Then conta += 1
+                                    If App_ang(SharedIndex) > 180 Then conta += 1
 
                                 End If
                             Next

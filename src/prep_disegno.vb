@@ -1184,16 +1184,16 @@ Module prep_disegno
 
         If dx_pos = True Then
             For SharedIndex = 0 To UBound(VANG)
-                If VANG(SharedIndex) < 180 Then
+                If VANG(SharedIndex) <= 180 Then
                     contr = contr + 1
                 End If
                 If VANG(SharedIndex) >= 180 Then contr_neg = contr_neg + 1
             Next
 
 
-            ' Convex when every angle is below 180 or every angle is 180 or more. The second case
-            ' covers a convex figure clicked in the other direction, whose angles were measured on
-            ' the outside.
+            ' Convex when every angle is 180 or less or every angle is 180 or more: a straight angle
+            ' counts on both sides. The second case covers a convex figure clicked in the other
+            ' direction, whose angles were measured on the outside.
             If contr = UBound(VANG) + 1 Or contr_neg = UBound(VANG) + 1 Then
 
                 dx_rit = 2
