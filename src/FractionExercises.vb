@@ -1023,7 +1023,7 @@ Module FractionExercises
                             num_parti = 2
                             ' 4/2 is 2 wholes, out of the 8 halves in four circles.
                             num_colorare = 4
-                            Dim iniz As Object = 2
+                            Dim iniz As Object = 0
                             Dim lettura As Object = True
                             attiva_disegno.att_cerchi_sett(xcent, ycent, x_centro, num_parti, num_colorare, iniz, lettura)
 
