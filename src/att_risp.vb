@@ -139,8 +139,8 @@ Module att_risp
                         ' picked cell red, and qi stays the same.
                         If effettuatosceltaC = True Then
                             esatto()
+                            If Cells(tutto).BackColor <> Color.GreenYellow Then qi = qi + 1
                             Cells(tutto).BackColor = Color.GreenYellow
-                            qi = qi + 1
                         End If
                         If effettuatosceltaC <> True Then
                             errore()
@@ -193,8 +193,8 @@ Module att_risp
                         Next
                         If sopraL1 = -1 Then
                             esatto()
+                            If l1_t(tuttoL1).BackColor <> Color.GreenYellow Then ql = ql + 1
                             l1_t(tuttoL1).BackColor = Color.GreenYellow
-                            ql = ql + 1
                         End If
                         If sopraL1 <> -1 Then
                             errore()
@@ -257,6 +257,8 @@ Module att_risp
                             If sopraI = True Then
                                 esatto()
                                 evid_im(ris, Color.GreenYellow)
+                                ' The panel leaves the game, so picking it again counts no more.
+                                qn(ris).tag = Nothing
                                 qp = qp + 1
                             End If
                             If sopraI <> True Then

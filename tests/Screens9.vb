@@ -300,6 +300,27 @@ Public Class Screens9Tests
     End Sub
 
     ''' <summary>
+    ''' 59, exercise 3: the five equivalences that divide are picked; picking the first one again
+    ''' does not count for the others.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen59EveryDividingEquivalenceIsPicked()
+        FormThread.Run(Sub()
+                           FormThread.Apri(59)
+                           esercx = 3
+                           Inizio()
+                           For k = 1 To 5
+                               Clic(Cells(1), "OnMouseUp")
+                           Next
+                           Assert.Equal("", F.inizio.Text)
+                           For k = 2 To 5
+                               Clic(Cells(k), "OnMouseUp")
+                           Next
+                           Esatta("Continua")
+                       End Sub)
+    End Sub
+
+    ''' <summary>
     ''' 60: each green card naming a weight is dragged beside its unit.
     ''' </summary>
     <Fact>
