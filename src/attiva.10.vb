@@ -31,7 +31,8 @@ Case 2
   If evento = "mousedown" Or evento = "dblclick" Then
    DraftState = tipo
    ' TempObject becomes the first hidden index, which is the next picture to show, and TempObject
-   ' - 1 is the last visible one. If no picture is hidden, it keeps its previous value.
+   ' - 1 is the last visible one. If no picture is hidden, it is one past the last index.
+   TempObject = DraftTimer + 1
    For SharedIndex = DraftColumn To DraftTimer
     If DraftColor(SharedIndex).Visible = False Then
      TempObject = SharedIndex
