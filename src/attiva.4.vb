@@ -7,7 +7,7 @@ Partial Module attiva
                 PendingObject = ResultTable
                 PendingFlag = Cells
                 PendingIndex = 1
-                PendingObject(2).Enabled = True : PendingObject(2).Focus() : PendingObject(2).SelectionStart = Len(PendingObject(1).Text) : MainForm.inizio.Text = ""
+                PendingObject(2).Enabled = True : PendingObject(2).Focus() : PendingObject(2).SelectionStart = Len(PendingObject(2).Text) : MainForm.inizio.Text = ""
                 PendingHandle = tempo
                 Line2Cells(3).text = tempo
                 MainForm.timer.Interval = 1000
