@@ -24,6 +24,8 @@ Module attiva_disegno
                     gr = MainForm.p.CreateGraphics
                     Dim penna = New Pen(colore, spess)
                     gr.DrawLine(penna, x * FontScale, y * FontScale, x1 * FontScale, y1 * FontScale)
+                    penna.Dispose()
+                    gr.Dispose()
 
                     att_linea = "esatto"
 
@@ -100,7 +102,9 @@ Module attiva_disegno
                         grx = sfo.CreateGraphics
                         ' The dot's box has its top-left corner at the click and a size of 2 *
                         ' spess_a. It is always filled black, whatever colore is.
-                        grx.FillEllipse(New SolidBrush(Color.Black), ris_mem_x, ris_mem_y, spess_a * 2, spess_a * 2)
+                        Using brx As New SolidBrush(Color.Black)
+                            grx.FillEllipse(brx, ris_mem_x, ris_mem_y, spess_a * 2, spess_a * 2)
+                        End Using
 
                         ' From the second point on, a segment joins the previous point to this one
                         ' in colore.
@@ -119,8 +123,10 @@ Module attiva_disegno
 
 
                             grx.DrawLine(pen, x0, y0, x1, y1)
+                            pen.Dispose()
 
                         End If
+                        grx.Dispose()
 
                         i = i + 1
 
@@ -140,7 +146,10 @@ Module attiva_disegno
 
                             grx = sfo.CreateGraphics
 
-                            grx.FillEllipse(New SolidBrush(sfo.BackColor), CLICCX(i - 1), CLICCY(i - 1), spess_a * 2, spess_a * 2)
+                            Using brx As New SolidBrush(sfo.BackColor)
+                                grx.FillEllipse(brx, CLICCX(i - 1), CLICCY(i - 1), spess_a * 2, spess_a * 2)
+                            End Using
+                            grx.Dispose()
 
 
                         End If
@@ -162,8 +171,12 @@ Module attiva_disegno
                             col_penna = sfo.BackColor
                             pen = New Pen(col_penna, (spess_a))
                             grx.DrawLine(pen, CLICCX(i - 1), CLICCY(i - 1), CLICCX(i), CLICCY(i))
+                            pen.Dispose()
 
-                            grx.FillEllipse(New SolidBrush(sfo.BackColor), CLICCX(i), CLICCY(i), spess_a * 2, spess_a * 2)
+                            Using brx As New SolidBrush(sfo.BackColor)
+                                grx.FillEllipse(brx, CLICCX(i), CLICCY(i), spess_a * 2, spess_a * 2)
+                            End Using
+                            grx.Dispose()
                             CLICCX(i) = Nothing
                             CLICCY(i) = Nothing
 
@@ -273,7 +286,9 @@ Module attiva_disegno
                         CLICCY(i) = ris_mem_y
 
                         grx = sfo.CreateGraphics
-                        grx.FillEllipse(New SolidBrush(Color.Black), ris_mem_x, ris_mem_y, spess_a * 2, spess_a * 2)
+                        Using brx As New SolidBrush(Color.Black)
+                            grx.FillEllipse(brx, ris_mem_x, ris_mem_y, spess_a * 2, spess_a * 2)
+                        End Using
 
                         If i > 0 Then
 
@@ -290,8 +305,10 @@ Module attiva_disegno
 
 
                             grx.DrawLine(pen, x0, y0, x1, y1)
+                            pen.Dispose()
 
                         End If
+                        grx.Dispose()
 
                         i = i + 1
 
@@ -313,10 +330,10 @@ Module attiva_disegno
 
                         MainForm.l.Enabled = False
 
-                        ' Cursor.Position is in screen coordinates, and only the panel's Left and
-                        ' Top are subtracted here.
-                        xxx = pos.X - MainForm.p.Left
-                        yyy = pos.Y - MainForm.p.Top
+                        ' Cursor.Position is in screen coordinates, so it is converted to the
+                        ' panel's client coordinates here.
+                        xxx = MainForm.p.PointToClient(pos).X
+                        yyy = MainForm.p.PointToClient(pos).Y
 
                         d0 = 0 + i - 2
                         d1 = 1 + i - 2
@@ -354,7 +371,10 @@ Module attiva_disegno
 
                             grx = sfo.CreateGraphics
 
-                            grx.FillEllipse(New SolidBrush(sfo.BackColor), CLICCX(i - 1), CLICCY(i - 1), spess_a * 2, spess_a * 2)
+                            Using brx As New SolidBrush(sfo.BackColor)
+                                grx.FillEllipse(brx, CLICCX(i - 1), CLICCY(i - 1), spess_a * 2, spess_a * 2)
+                            End Using
+                            grx.Dispose()
 
 
                         End If
@@ -373,8 +393,12 @@ Module attiva_disegno
                             col_penna = sfo.BackColor
                             pen = New Pen(col_penna, (spess_a))
                             grx.DrawLine(pen, CLICCX(i - 1), CLICCY(i - 1), CLICCX(i), CLICCY(i))
+                            pen.Dispose()
 
-                            grx.FillEllipse(New SolidBrush(sfo.BackColor), CLICCX(i), CLICCY(i), spess_a * 2, spess_a * 2)
+                            Using brx As New SolidBrush(sfo.BackColor)
+                                grx.FillEllipse(brx, CLICCX(i), CLICCY(i), spess_a * 2, spess_a * 2)
+                            End Using
+                            grx.Dispose()
                             CLICCX(i) = Nothing
                             CLICCY(i) = Nothing
 
@@ -483,7 +507,9 @@ Module attiva_disegno
                         CLICCY(i) = ris_mem_y
 
                         grx = sfo.CreateGraphics
-                        grx.FillEllipse(New SolidBrush(Color.Black), ris_mem_x, ris_mem_y, spess_a * 2, spess_a * 2)
+                        Using brx As New SolidBrush(Color.Black)
+                            grx.FillEllipse(brx, ris_mem_x, ris_mem_y, spess_a * 2, spess_a * 2)
+                        End Using
 
                         If i > 0 Then
 
@@ -500,8 +526,10 @@ Module attiva_disegno
 
 
                             grx.DrawLine(pen, x0, y0, x1, y1)
+                            pen.Dispose()
 
                         End If
+                        grx.Dispose()
 
                         i = i + 1
 
@@ -517,7 +545,10 @@ Module attiva_disegno
 
                             grx = sfo.CreateGraphics
 
-                            grx.FillEllipse(New SolidBrush(sfo.BackColor), CLICCX(i - 1), CLICCY(i - 1), spess_a * 2, spess_a * 2)
+                            Using brx As New SolidBrush(sfo.BackColor)
+                                grx.FillEllipse(brx, CLICCX(i - 1), CLICCY(i - 1), spess_a * 2, spess_a * 2)
+                            End Using
+                            grx.Dispose()
 
 
                         End If
@@ -538,12 +569,16 @@ Module attiva_disegno
                             col_penna = sfo.BackColor
                             pen = New Pen(col_penna, (spess_a))
                             grx.DrawLine(pen, CLICCX(i - 1), CLICCY(i - 1), CLICCX(i), CLICCY(i))
+                            pen.Dispose()
 
                             ' The background-coloured pen also wipes grid lines under the removed
                             ' segment, so the grid is drawn again here.
                             p_reticolo(x_rr, y_rr, la_c_rr, al_c_rr, rig_r_rr, co_r_rr, 5, 5, coloB, spess_c_a)
 
-                            grx.FillEllipse(New SolidBrush(sfo.BackColor), CLICCX(i), CLICCY(i), spess_a * 2, spess_a * 2)
+                            Using brx As New SolidBrush(sfo.BackColor)
+                                grx.FillEllipse(brx, CLICCX(i), CLICCY(i), spess_a * 2, spess_a * 2)
+                            End Using
+                            grx.Dispose()
 
                             CLICCX(i) = Nothing
                             CLICCY(i) = Nothing
@@ -652,7 +687,9 @@ Module attiva_disegno
                         CLICCY(i) = ris_mem_y
 
                         grx = sfo.CreateGraphics
-                        grx.FillEllipse(New SolidBrush(Color.Black), ris_mem_x, ris_mem_y, spess_a * 2, spess_a * 2)
+                        Using brx As New SolidBrush(Color.Black)
+                            grx.FillEllipse(brx, ris_mem_x, ris_mem_y, spess_a * 2, spess_a * 2)
+                        End Using
 
                         If i > 0 Then
 
@@ -669,8 +706,10 @@ Module attiva_disegno
 
 
                             grx.DrawLine(pen, x0, y0, x1, y1)
+                            pen.Dispose()
 
                         End If
+                        grx.Dispose()
 
                         i = i + 1
 
@@ -686,7 +725,10 @@ Module attiva_disegno
 
                             grx = sfo.CreateGraphics
 
-                            grx.FillEllipse(New SolidBrush(sfo.BackColor), CLICCX(i - 1), CLICCY(i - 1), spess_a * 2, spess_a * 2)
+                            Using brx As New SolidBrush(sfo.BackColor)
+                                grx.FillEllipse(brx, CLICCX(i - 1), CLICCY(i - 1), spess_a * 2, spess_a * 2)
+                            End Using
+                            grx.Dispose()
 
 
                         End If
@@ -707,10 +749,14 @@ Module attiva_disegno
                             col_penna = sfo.BackColor
                             pen = New Pen(col_penna, (spess_a))
                             grx.DrawLine(pen, CLICCX(i - 1), CLICCY(i - 1), CLICCX(i), CLICCY(i))
+                            pen.Dispose()
 
                             p_reticolo(x_rr, y_rr, la_c_rr, al_c_rr, rig_r_rr, co_r_rr, 5, 5, coloB, spess_c_a)
 
-                            grx.FillEllipse(New SolidBrush(sfo.BackColor), CLICCX(i), CLICCY(i), spess_a * 2, spess_a * 2)
+                            Using brx As New SolidBrush(sfo.BackColor)
+                                grx.FillEllipse(brx, CLICCX(i), CLICCY(i), spess_a * 2, spess_a * 2)
+                            End Using
+                            grx.Dispose()
 
                             CLICCX(i) = Nothing
                             CLICCY(i) = Nothing
@@ -781,7 +827,7 @@ Module attiva_disegno
             indice_sbagliato = -1
             stato = indice_sbagliato
 
-            premuto = x_c
+            ReDim premuto(UBound(x_c, 1))
             For SharedIndex = 0 To UBound(premuto, 1)
                 premuto(SharedIndex) = -1
             Next
@@ -806,7 +852,7 @@ Module attiva_disegno
 
 
                     Dim xs
-                    xs = premuto
+                    ReDim xs(UBound(x_c, 1))
 
                     For SharedIndex = 0 To UBound(xs, 1)
 
@@ -878,8 +924,8 @@ Module attiva_disegno
     ''' </summary>
     Public Sub att_risposte_ang(ByVal centrox, ByVal centroy, ByVal raggio, ByVal lung_ang, ByVal iniz, ByVal amp, ByVal color_a, ByVal color_b, ByVal spess, ByVal scroll)
 
-        ' A Static array is sized once, from centrox on the first call into this method. Later
-        ' exercises must not pass more angles than that first one did.
+        ' A Static array, first sized from centrox and sized again from centrox in state 1 of
+        ' each exercise.
         Static premuto(UBound(centrox, 1))
 
         Static sfoondo
@@ -891,6 +937,7 @@ Module attiva_disegno
 
             sfoondo = MainForm.p
             x_c = centrox
+            ReDim premuto(UBound(centrox, 1))
             y_c = centroy
 
 
@@ -1349,6 +1396,10 @@ Module attiva_disegno
 
                             sotto_es = 3
                         End If
+                    End If
+
+                    If fin_c > ini_c + 360 Or fin_c < ini_c Then
+                        fin_c = fin_c - ang_d_ram
                     End If
 
                 End If

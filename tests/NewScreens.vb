@@ -79,6 +79,22 @@ Public Class NewScreensTests
     End Sub
 
     <Fact>
+    Public Sub Screen40AcceptsTheGiroAfterAWidenTooMany()
+        FormThread.Run(Sub()
+                           Apri(40)
+                           esercx = 2 : ActivityStep = 3 : sotto_es = 1
+                           FormThread.Inizio()
+                           ' 21 presses widen 45 to 360 degrees; the 22nd finds it already at 360.
+                           For k = 1 To 22
+                               Premi(f.p, "OnMouseDown", 100, 100)
+                               Premi(f.p, "OnMouseUp", 100, 100)
+                           Next
+                           FormThread.Ok()
+                           AssertEsatto("Procedi")
+                       End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Screen51BuildsTheArrayOfAProduct()
         FormThread.Run(Sub()
                            Apri(51)
