@@ -111,7 +111,7 @@ Public Class MainForm
     End Sub
 
     Private Sub t_KeyPress(sender As Object, e As KeyPressEventArgs) Handles t.KeyPress
-        Dim keyAscii As Object = Asc(e.KeyChar)
+        Dim keyAscii As Object = AscW(e.KeyChar)
         ExerciseEngine.memorizza(True, Nothing, "t", 1, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, "keypress", Nothing, Nothing, Nothing, keyAscii, Nothing, Nothing)
         ' Replacing the character with Chr(0) keeps t from inserting it; only the key code in the
         ' seventeenth argument reaches the engine.
@@ -205,7 +205,7 @@ Public Class MainForm
     End Sub
 
     Private Sub p_KeyPress(sender As Object, e As KeyPressEventArgs) Handles p.KeyPress
-        Dim keyAscii As Object = Asc(e.KeyChar)
+        Dim keyAscii As Object = AscW(e.KeyChar)
         ' A single keystroke on p can produce both this keypress report, carrying the character
         ' code in the seventeenth argument, and the keydown report, carrying the Keys value in the
         ' fifteenth.

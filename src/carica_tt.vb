@@ -262,7 +262,7 @@ Module carica_tt
         ritorno()
     End Sub
     Private Sub puls21_t_keypress(sender As Object, e As KeyPressEventArgs)
-        ExerciseEngine.memorizza(True, , "t", 21, , , , , , , , , "keypress", , , , Asc(e.KeyChar))
+        ExerciseEngine.memorizza(True, , "t", 21, , , , , , , , , "keypress", , , , AscW(e.KeyChar))
         e.KeyChar = ""
         ritorno()
     End Sub
