@@ -20,7 +20,7 @@ Public Sub abaco_rappr_num(Contr, aste_int, aste_d, num_da_rappr)
         ' out of the lower digits.
         resto_r = CLng(resto_r)
     Next
-    Dim rapp As Integer = 0
+    Dim rapp As String = ""
     For SharedIndex = 0 To UBound(resto_string)
         rapp = rapp & resto_string(SharedIndex)
     Next
@@ -549,6 +549,8 @@ Public Sub p_schier(x, y, larg_c, alt_c, rig_ret, col_ret, rig, col, imm, grand_
         Dim x1 = x + larg_c * SharedIndex, y1 = y, x2 = x1, y2 = y - alt
         griglia.DrawLine(coll, CInt(x1 * rs), CInt(y1 * FontScale), CInt(x2 * rs), CInt(y2 * FontScale))
     Next
+    coll.Dispose()
+    griglia.Dispose()
 
     ' There are col_ret + 1 labels, 0 to col_ret, because the numbers mark grid lines, not cells.
     Dim rio(col_ret), cia(col_ret), iot(col_ret)
@@ -622,6 +624,8 @@ Public Sub p_schier_2(x, y, larg_c, alt_c, rig_ret, col_ret, rig, col, imm, gran
         Dim x1 = x + larg_c * SharedIndex, y1 = y, x2 = x1, y2 = y1 - alt
         griglia.DrawLine(coll, CInt(x1 * rs), CInt(y1 * FontScale), CInt(x2 * rs), CInt(y2 * FontScale))
     Next
+    coll.Dispose()
+    griglia.Dispose()
 
     Dim rio(col_ret), cia(col_ret), iot(col_ret)
     For SharedIndex = 0 To UBound(rio)
