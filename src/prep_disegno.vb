@@ -26,6 +26,8 @@ Module prep_disegno
             myGraphics.FillEllipse(myBrush_a, CInt(x(SharedIndex) * FontScale), CInt(y(SharedIndex) * FontScale), spess, spess)
 
         Next
+        myBrush_a.Dispose()
+        myGraphics.Dispose()
 
     End Sub
 
@@ -202,6 +204,8 @@ Module prep_disegno
 
 
         dp.FillPie(color_a_, CSng(x - raggio_), CSng(y - raggio_), CSng(raggio_ * 2), CSng(raggio_ * 2), iniz_ang_, amp_)
+        color_a_.Dispose()
+        dp.Dispose()
 
 
     End Sub
@@ -221,6 +225,8 @@ Module prep_disegno
 
         ' GDI+ sweep is fin minus start, clockwise. Example: 30 to 120 fills 90 degrees.
         dp.FillPie(color_a_, x, y, raggio_, raggio_2, iniz_ang_, fin_ang_ - iniz_ang_)
+        color_a_.Dispose()
+        dp.Dispose()
     End Sub
 
     ''' <summary>
@@ -238,6 +244,8 @@ Module prep_disegno
         Dim fin_ang_ As Single = fin_ang
 
         dp.FillPie(color_a_, x, y, raggio_, raggio_2, iniz_ang_, fin_ang_ - iniz_ang_)
+        color_a_.Dispose()
+        dp.Dispose()
     End Sub
 
     Sub p_sett_circ_vuoto(ByVal centrox, ByVal centroy, ByVal raggio, ByVal color_a, ByVal iniz_ang, ByVal fin_ang, ByVal spess_linea)
@@ -255,6 +263,8 @@ Module prep_disegno
         Dim fin_ang_ As Single = fin_ang
 
         dp.DrawPie(color_test, x, y, raggio_, raggio_2, iniz_ang_, fin_ang_ - iniz_ang_)
+        color_test.Dispose()
+        dp.Dispose()
 
 
     End Sub
@@ -275,6 +285,8 @@ Module prep_disegno
         Dim fin_ang_ As Single = fin_ang
 
         dp.DrawPie(color_test, x, y, raggio_, raggio_2, iniz_ang_, fin_ang_ - iniz_ang_)
+        color_test.Dispose()
+        dp.Dispose()
 
 
     End Sub
@@ -294,6 +306,8 @@ Module prep_disegno
         Dim fin_ang_ As Single = fin_ang
 
         dp.DrawArc(color_test, x, y, raggio_, raggio_2, iniz_ang_, fin_ang_ - iniz_ang_)
+        color_test.Dispose()
+        dp.Dispose()
 
 
     End Sub
@@ -313,6 +327,8 @@ Module prep_disegno
         Dim fin_ang_ As Single = fin_ang
 
         dp.DrawArc(color_test, x, y, raggio_, raggio_2, iniz_ang_, fin_ang_ - iniz_ang_)
+        color_test.Dispose()
+        dp.Dispose()
 
 
     End Sub
@@ -350,7 +366,7 @@ Module prep_disegno
 
         Dim color_a_ As New Color
         color_a_ = color_b
-        Dim color_test As Pen = New Pen(Color.Black, CSng(spess))
+        Dim color_test As Pen = New Pen(color_a_, CSng(spess))
 
         For SharedIndex = 0 To UBound(x) - 1
             dx1 = CInt(Math.Ceiling(x(SharedIndex) * rs))
@@ -369,6 +385,8 @@ Module prep_disegno
         dy2 = CInt(Math.Ceiling(y(0) * rs))
 
         df.DrawLine(color_test, dx1, dy1, dx2, dy2)
+        color_test.Dispose()
+        df.Dispose()
 
 
     End Sub
@@ -398,6 +416,8 @@ Module prep_disegno
         dy2 = CInt(Math.Ceiling(y(0) * FontScale))
 
         df.DrawLine(color_test, dx1, dy1, dx2, dy2)
+        color_test.Dispose()
+        df.Dispose()
 
 
     End Sub
@@ -1088,13 +1108,13 @@ Module prep_disegno
     End Function
     'verifica se una figura è chiusa
     Function val_fig_chiusa(ByVal dx)
-        ' Only the x of the last click is compared with the x of the first. A numeric N_PUNTI
+        ' The last click is compared with the first on both x and y. A numeric N_PUNTI
         ' equal to Nothing means 0, so with no clicks the result is False.
         Dim volore
         Dim dx_chiusa
 
         If N_PUNTI <> Nothing Then
-            If Math.Abs(CLICCX(N_PUNTI - 1) - CLICCX(0)) < dx Then dx_chiusa = 2
+            If Math.Abs(CLICCX(N_PUNTI - 1) - CLICCX(0)) < dx And Math.Abs(CLICCY(N_PUNTI - 1) - CLICCY(0)) < dx Then dx_chiusa = 2
         End If
 
 
@@ -1269,6 +1289,8 @@ Module prep_disegno
             dr.DrawLine(color_test, CInt(li_x * FontScale), CInt(li_y * FontScale), CInt(ls_x * FontScale), CInt(ls_y * FontScale))
 
         Next
+        color_test.Dispose()
+        dr.Dispose()
 
 
     End Sub

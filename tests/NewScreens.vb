@@ -64,6 +64,16 @@ Public Class NewScreensTests
     End Sub
 
     <Fact>
+    Public Sub Screen29RefusesAFigureLeftOpen()
+        FormThread.Run(Sub()
+                           Apri(29)
+                           ' The last click is under the first vertex, not on it.
+                           Disegna({{100, 100}, {300, 100}, {350, 300}, {50, 300}, {100, 250}})
+                           AssertSbagliato("98")
+                       End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Screen40FindsTheAcuteAngles()
         FormThread.Run(Sub()
                            Apri(40)
