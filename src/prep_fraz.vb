@@ -238,7 +238,7 @@ Module prep_fraz
                 prep_la.ApplyControlLayout(ass, quan, dt_nl2, x2, y2, ds_nl2, c2, n2, col_nl2, pn_nl2)
             Next
         Next
-        For SharedIndex = 1 To Int(parte_col * 100)
+        For SharedIndex = 1 To Int(Math.Round(CDbl(parte_col * 100), 6))
             l3_t(SharedIndex).BackColor = color_a
         Next
     End Sub
@@ -268,7 +268,7 @@ Module prep_fraz
                 If evf = "l2" Then
                     If pos = "mousedown" Then
                         If ev >= rh Then
-                            If ev <= ra Then
+                            If ev < ra Then
                                 ' Every statement after Then on a single-line If is conditional,
                                 ' so Drag runs only for the same button.
                                 If rb = 1 Then Line2Cells(ev).BackColor = ri : Line2Cells(ev).Drag()
@@ -281,7 +281,7 @@ Module prep_fraz
                 If evf = "l2" Then
                     If pos = "dragover" Then
                         If ev >= rh Then
-                            If ev <= ra Then
+                            If ev < ra Then
                                 If rb = 1 Then Line2Cells(ev).BackColor = ri
                                 If rb = 2 Then Line2Cells(ev).BackColor = Color.White
                             End If
@@ -391,7 +391,7 @@ Module prep_fraz
                     If Math.Abs(ny - 60 / rn * rk) <= ro Then
                         ' This marks the cell just past the correct extent; for 45 cells that is
                         ' rl + 45.
-                        l3_t(rl + (60 / rn * rk)).BackColor = Color.Black
+                        If rl + (60 / rn * rk) <= rm Then l3_t(rl + (60 / rn * rk)).BackColor = Color.Black
                         ExerciseEngine.esatto() : ExercisePrep.p_inizio(3, rq)
                     End If
                 End If
