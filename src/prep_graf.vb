@@ -49,8 +49,10 @@ Module prep_graf
 
                 Dim brush_f As New SolidBrush(col_f)
                 graph.FillRectangle(brush_f, New Rectangle(x_p, y_p, b, h))
+                brush_f.Dispose()
 
             Next
+            graph.Dispose()
 
             MainForm.OkButton.Visible = True
             MainForm.OkButton.Enabled = True
@@ -117,6 +119,9 @@ Module prep_graf
 
                                 graph.DrawLine(pen_l, CInt(x1 * rs), CInt(y2 * FontScale), CInt(x2 * rs), CInt(op * FontScale))
                             Next
+                            pen_l.Dispose()
+                            brush_f.Dispose()
+                            graph.Dispose()
                             variabili_public.sotto_es = 3
                         End If
                     End If
@@ -151,6 +156,7 @@ Module prep_graf
                                 col_f = MainForm.BackColor
                                 Dim brush_f As New SolidBrush(col_f)
                                 graph.FillRectangle(brush_f, New Rectangle(x_p, y_p - rz, b, h))
+                                brush_f.Dispose()
 
                                 col_f = pt(rr).BackColor
                                 brush_f = New SolidBrush(col_f)
@@ -172,9 +178,12 @@ Module prep_graf
 
                                     graph.DrawLine(pen_l, CInt(x1 * rs), CInt(y2 * FontScale), CInt(x2 * rs), CInt(op * FontScale))
                                 Next
+                                pen_l.Dispose()
+                                brush_f.Dispose()
 
                                 variabili_public.sotto_es = 4
                             End If
+                            graph.Dispose()
                         End If
                     End If
                 End If
@@ -217,7 +226,7 @@ Module prep_graf
             Dim graph As Graphics = MainForm.CreateGraphics
 
 
-            Dim pen_l As New Pen(col_f, 3)
+            Dim pen_l As New Pen(Color.Black, 1)
             t1 = memorizza(, , , , , , , , , , , True)
             t2 = memorizza(, , , , , , , , , , , , , True)
 
@@ -233,6 +242,7 @@ Module prep_graf
                     col_f = pt(rr).BackColor
                     Dim brush_f As New SolidBrush(col_f)
                     graph.FillRectangle(brush_f, New Rectangle(t3, t4, t5, s_s + rz))
+                    brush_f.Dispose()
 
                     Dim q = ry
                     Dim w As Object
@@ -250,6 +260,8 @@ Module prep_graf
                     Next
                 End If
             End If
+            pen_l.Dispose()
+            graph.Dispose()
 
             ' Releasing the mouse stops the timer and returns to step 2, so the next press can
             ' grow or shrink again.
@@ -266,7 +278,7 @@ Module prep_graf
             Dim t1, t2
 
             Dim graph As Graphics = MainForm.CreateGraphics
-            Dim pen_l As New Pen(col_f, 3)
+            Dim pen_l As New Pen(Color.Black, 1)
             t1 = memorizza(, , , , , , , , , , , True)
             t2 = memorizza(, , , , , , , , , , , , , True)
 
@@ -288,10 +300,12 @@ Module prep_graf
                     col_f = MainForm.BackColor
                     Dim brush_f As New SolidBrush(col_f)
                     graph.FillRectangle(brush_f, New Rectangle(x_p, y_p - rz, w, h))
+                    brush_f.Dispose()
 
                     col_f = pt(rr).BackColor
                     brush_f = New SolidBrush(col_f)
                     graph.FillRectangle(brush_f, New Rectangle(x_p, y_p, w, h + rz))
+                    brush_f.Dispose()
 
                     Dim q = ry
                     Dim e As Object
@@ -309,6 +323,8 @@ Module prep_graf
                     Next
                 End If
             End If
+            pen_l.Dispose()
+            graph.Dispose()
 
             If t1 = "l1" Then
                 If t2 = "mouseup" Then
