@@ -109,8 +109,8 @@ Partial Module prep_imm
         Dim ic, fi, i As Object
         Dim j As Object
         j = 0
-        ' The visible-slot count here scans only slots 1 to 50.
-        For i = 1 To 50 Step 1
+        ' The visible-slot count here scans slots 1 to 170, as in ApplyImageLayout.
+        For i = 1 To 170 Step 1
             If (variabili_public.pt(i).visible = True) Then
                 j = j + 1
             End If
