@@ -78,7 +78,7 @@ Module prep_ins
             Next
         End If
         ' One offset per picture: dx = {1, 2} with x = {10, 20} gives {11, 22}.
-        If UBound(dx) = UBound(x) Then
+        If UBound(dx) > 0 And UBound(dx) = UBound(x) Then
 
             For CurrentIndex = 0 To UBound(x)
 
@@ -91,7 +91,7 @@ Module prep_ins
                 my(CurrentIndex) = y(CurrentIndex) + dy(0)
             Next
         End If
-        If UBound(dy) = UBound(x) Then
+        If UBound(dy) > 0 And UBound(dy) = UBound(x) Then
             For CurrentIndex = 0 To UBound(x)
                 my(CurrentIndex) = y(CurrentIndex) + dy(CurrentIndex)
             Next
