@@ -410,12 +410,12 @@ Module prep_la
         End If
     End Sub
     ''' <summary>
-    ''' Works on l1_t but counts only l1_t(1) to l1_t(10) as possibly occupied, while
-    ''' ApplyCompactLabelLayout counts up to 50 of the same array. A visible l1_t above slot 10 is
-    ''' therefore not included in istart here.
+    ''' Works on l1_t and counts l1_t(1) to l1_t(50) as possibly occupied, as
+    ''' ApplyCompactLabelLayout does on the same array, so calls to either routine stack on the
+    ''' same slots.
     ''' </summary>
     Sub p_l_traspbis(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal font, ByVal align, ByVal bordo, ByVal back_color, ByVal fore_c)
-        Dim temp = 0 : For SharedIndex = 1 To 10 : If l1_t(SharedIndex).visible = True Then temp = temp + 1
+        Dim temp = 0 : For SharedIndex = 1 To 50 : If l1_t(SharedIndex).visible = True Then temp = temp + 1
         Next : Dim istart = LBound(x) + 1 + temp, iend = istart + UBound(x)
         If UBound(alt) = UBound(x) Then
             For SharedIndex = istart To iend
