@@ -49,14 +49,19 @@ Module prep_recip
         xx = (x * FontScale) - (r * FontScale)
         yy = (y * FontScale)
         col = color_a
+        pn.Dispose()
         pn = New Pen(col, spess)
         g.DrawLine(pn, xx, yy, (x * FontScale) - (r * FontScale), (y * FontScale) - (alt * FontScale))
 
         xx = (x * FontScale) + (r * FontScale)
         yy = (y * FontScale)
         col = color_a
+        pn.Dispose()
         pn = New Pen(col, spess)
         g.DrawLine(pn, xx, yy, (x * FontScale) + (r * FontScale), (y * FontScale) - (alt * FontScale))
+        pn.Dispose()
+        bsb.Dispose()
+        g.Dispose()
 
         ' Kept so the pouring steps can redraw the same outline on every tick and place the liquid
         ' inside it.
@@ -147,6 +152,7 @@ Module prep_recip
         xbott = (x) * rs - (r * rs)
         ybott = py - dia2 / 2 * rs
         col = color_a
+        pn.Dispose()
         pn = New Pen(col, spess)
         g.DrawLine(pn, px, py, xbott, ybott)
 
@@ -155,6 +161,7 @@ Module prep_recip
         xbott = (x) * rs + (r * rs)
         ybott = py - dia2 / 2 * rs
         col = color_a
+        pn.Dispose()
         pn = New Pen(col, spess)
         g.DrawLine(pn, px, py, xbott, ybott)
 
@@ -167,6 +174,7 @@ Module prep_recip
         xbott = (x) * rs - (r / 4) * rs
         ybott = (y * rs) - (dia2 * rs) - (4 * rs)
         col = color_a
+        pn.Dispose()
         pn = New Pen(col, spess)
         g.DrawLine(pn, px, py, xbott, ybott)
 
@@ -175,8 +183,12 @@ Module prep_recip
         xbott = (x * rs) + (r / 4) * rs
         ybott = (y * rs) - (dia2 * rs) - (4 * rs)
         col = color_a
+        pn.Dispose()
         pn = New Pen(col, spess)
         g.DrawLine(pn, px, py, xbott, ybott)
+        pn.Dispose()
+        bsb.Dispose()
+        g.Dispose()
 
         RECIP_X = x
         RECIP_Y = y
@@ -253,12 +265,15 @@ Module prep_recip
                     ' liquid body. The new surface is then drawn 3 pixels higher in the darker
                     ' colour.
                     g.FillEllipse(bsb, ex, ey, ew, eh)
+                    bsb.Dispose()
                     ex = CInt(xx - rr)
                     ey = CInt(indy - rr * rapp)
                     ew = 2 * rr
                     eh = CInt(ew * rapp)
                     bsb = New SolidBrush(c2)
                     g.FillEllipse(bsb, ex, ey, ew, eh)
+                    bsb.Dispose()
+                    g.Dispose()
                     ' Redrawing the outline last keeps it on top of both ellipses.
                     p_recip1((RECIP_X), (RECIP_Y), (RECIP_RAGGIO), (RECIP_ALT), (RECIP_SPESS), (RECIP_COLOR_A))
                     ' Each cup raises the level by a tenth of the jug height. With alt=200 and
@@ -363,12 +378,15 @@ Module prep_recip
                     Dim bsb As SolidBrush
                     bsb = New SolidBrush(c1)
                     g.FillEllipse(bsb, ex, ey, ew, eh)
+                    bsb.Dispose()
                     ex = CInt(xx - k)
                     ey = CInt(idy - k)
                     ew = CInt(2 * k)
                     eh = CInt(ew * rapp)
                     bsb = New SolidBrush(c2)
                     g.FillEllipse(bsb, ex, ey, ew, eh)
+                    bsb.Dispose()
+                    g.Dispose()
                     p_recip1_bott((RECIP_X), (RECIP_Y), (RECIP_RAGGIO), (RECIP_SPESS), (RECIP_COLOR_A))
 
                     If pien <= 7 Then
@@ -483,12 +501,15 @@ Module prep_recip
                     Dim bsb As SolidBrush
                     bsb = New SolidBrush(c1)
                     g.FillEllipse(bsb, ex, ey, ew, eh)
+                    bsb.Dispose()
                     ex = CInt(xx - k)
                     ey = CInt(idy - k)
                     ew = CInt(2 * k)
                     eh = CInt(ew * rapp)
                     bsb = New SolidBrush(c2)
                     g.FillEllipse(bsb, ex, ey, ew, eh)
+                    bsb.Dispose()
+                    g.Dispose()
                     yyy = RECIP_Y
                     rr = RECIP_RAGGIO
                     ' The outline is redrawn with fixed values, and p_recip1_bott stores them in
@@ -580,12 +601,15 @@ Module prep_recip
                     Dim bsb As SolidBrush
                     bsb = New SolidBrush(c1)
                     g.FillEllipse(bsb, ex, ey, ew, eh)
+                    bsb.Dispose()
                     ex = CInt(xx - rr)
                     ey = CInt(indy - rr * rapp)
                     ew = 2 * rr
                     eh = CInt(ew * rapp)
                     bsb = New SolidBrush(c2)
                     g.FillEllipse(bsb, ex, ey, ew, eh)
+                    bsb.Dispose()
+                    g.Dispose()
                     p_recip1((RECIP_X), (RECIP_Y), (RECIP_RAGGIO), (RECIP_ALT), (RECIP_SPESS), (RECIP_COLOR_A))
                     ' With alt=100, FontScale=1 and quanto=5 each unit is 20 pixels, so a rise of
                     ' 47 pixels shows 2.
