@@ -3,13 +3,13 @@ Module variabili_public
     ''' User32 call that returns the system metric selected by nIndex.
     ''' </summary>
     Public Declare Function GetSystemMetrics Lib "User32" (ByVal nIndex As Integer) As Integer
-    Public Declare Function FloodFill Lib "gdi32" Alias "FloodFill" (ByVal hdc As Long, ByVal x As Long, ByVal y As Long, ByVal crColor As Long) As Long
+    Public Declare Function FloodFill Lib "gdi32" Alias "FloodFill" (ByVal hdc As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal crColor As Integer) As Integer
 
     ''' <summary>
     ''' ANSI form of the kernel32 call, which writes the system directory path into lpBuffer, up to
     ''' nSize characters, and returns its length.
     ''' </summary>
-    Public Declare Function GetSystemDirectory Lib "kernel32" Alias "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Long) As Long
+    Public Declare Function GetSystemDirectory Lib "kernel32" Alias "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Integer) As Integer
     ''' <summary>
     ''' TextSlotGroup2 and TextSlotGroup3: declared bound 20 gives slots 0 to 20; carica_textbox2 and
     ''' carica_textbox3 fill only 1 to 20, so slot 0 stays Nothing; typed As Object, so calls like
