@@ -1,5 +1,5 @@
 ''' <summary>
-''' The four screens written for issue 10 (20, 29, 40, 51): each opens behind the licence, Inizio
+''' The four screens 20, 29, 40 and 51: each opens behind the licence, Inizio
 ''' prepares its first step, a wrong answer costs the screen's penalty and a right one is accepted.
 ''' </summary>
 Public Class NewScreensTests
