@@ -61,8 +61,8 @@ Module prep_ass
 
         Dim sf(0) As Integer
         x1 = ExerciseEngine.calc_posx(x + dist_or, dist_vert, UBound(imm) + 1, 1)
-        ' Adding num_vert_3(0), the row height alt, starts the pictures one row lower than the
-        ' label columns.
+        ' p_im2 takes y as the pictures' bottom edge, so adding num_vert_3(0), the row height alt,
+        ' sets each picture on its row's bottom, level with the label columns.
         y1 = ExerciseEngine.calc_posy(y + num_vert_3(0), dist_vert, UBound(imm) + 1, 1)
         prep_imm.p_im2(x1, y1, imm, New Object() {coeff}, sf)
 
