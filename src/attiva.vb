@@ -8,14 +8,14 @@ Partial Module attiva
     Private OriginalTop As Object
     Private GrabOffsetX As Object
     Private GrabOffsetY As Object
-    Private CachedObject As Object
-    Private CachedIndex As Object
-    Private CachedOffset As Object
-    Private CachedFlag As Object
-    Private CachedHandle As Object
-    Private CachedSize As Object
-    Private CachedPoint As Object
-    Private CachedCount As Object
+    Private PieceSlots As Object
+    Private DraggedPieceIndex As Object
+    Private PiecePictures As Object
+    Private PieceStartLeft As Object
+    Private PieceStartTop As Object
+    Private PieceScrollFlag As Object
+    Private PieceGrabOffsetX As Object
+    Private PieceGrabOffsetY As Object
     Private CachedText As Object
     Private CachedItem As Object
     Private CachedRow As Object
