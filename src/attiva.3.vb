@@ -6,22 +6,22 @@ Partial Module attiva
         Select Case sotto_es
             Case 1
                 ' 1a FASE -> Inizializzazione:
-                CachedText = dati
-                CachedItem = ResultTable
-                CachedTimer = Cells
-                CachedRow = 0
-                CachedItem(1).Enabled = True
-                CachedItem(1).Focus()
-                CachedItem(1).SelectionStart = Len(CachedItem(1).Text)
+                TypingAnswers = dati
+                TypingBoxes = ResultTable
+                TypingKeys = Cells
+                TypingBoxesDone = 0
+                TypingBoxes(1).Enabled = True
+                TypingBoxes(1).Focus()
+                TypingBoxes(1).SelectionStart = Len(TypingBoxes(1).Text)
                 MainForm.inizio.Text = ""
-                CachedColor = tempo
+                TypingSecondsLeft = tempo
                 Line2Cells(3).text = tempo
                 MainForm.timer.Interval = 1000
-                ReDim CachedColumn(UBound(CachedText))
-                For SharedIndex = 0 To UBound(CachedText)
+                ReDim TypingPrefillLengths(UBound(TypingAnswers))
+                For SharedIndex = 0 To UBound(TypingAnswers)
                     ' Records each box's length before typing starts, so prefilled text is never
                     ' counted as part of the answer.
-                    CachedColumn(SharedIndex) = Len(CachedItem(SharedIndex + 1).Text)
+                    TypingPrefillLengths(SharedIndex) = Len(TypingBoxes(SharedIndex + 1).Text)
                 Next
                 ' Later calls handle key, click and timer events.
                 sotto_es = 2
@@ -38,20 +38,20 @@ Partial Module attiva
                 If tipo_op = "t" Then
 
                     If tipo = "keypress" Then
-                        If CachedRow <= 10 Then
-                            ' Only the active box, numbered CachedRow + 1, accepts keys. A
+                        If TypingBoxesDone <= 10 Then
+                            ' Only the active box, numbered TypingBoxesDone + 1, accepts keys. A
                             ' keypress in any other box is ignored.
-                            If num_field = CachedRow + 1 Then
-                                nEe = Len(CachedItem(num_field).Text)  'contenuto della casella
+                            If num_field = TypingBoxesDone + 1 Then
+                                nEe = Len(TypingBoxes(num_field).Text)  'contenuto della casella
                                 ' Characters typed so far are the box length minus its prefilled
                                 ' length. With a 3-character prefix and 5 characters now shown,
                                 ' flag3 is 2, so the third answer character is expected next.
-                                flag3 = nEe - CachedColumn(CachedRow)    'lunghezza risposta
+                                flag3 = nEe - TypingPrefillLengths(TypingBoxesDone)    'lunghezza risposta
                             Else
                                 Exit Sub
                             End If
 
-                            bb1 = Mid$(CachedText(CachedRow), flag3 + 1, 1)  ' lettera digitata l'ennesima volta
+                            bb1 = Mid$(TypingAnswers(TypingBoxesDone), flag3 + 1, 1)  ' lettera digitata l'ennesima volta
                             If bb1 = ChrW(pressed) Then ' caso lettera giusta
                                 ' movimento cursore:
                                 If num_field = 1 Then
@@ -60,8 +60,8 @@ Partial Module attiva
                                     MainForm.timer.Enabled = True
                                 End If
                                 ' The expected character is added at the end of the box.
-                                CachedItem(num_field).SelectionStart = nEe + 1
-                                CachedItem(num_field).SelectedText += bb1   ' aggiornamento casella
+                                TypingBoxes(num_field).SelectionStart = nEe + 1
+                                TypingBoxes(num_field).SelectedText += bb1   ' aggiornamento casella
 
                             End If
                             ' condizione error:
@@ -72,22 +72,22 @@ Partial Module attiva
                                 MainForm.temporizz2.Enabled = True
                             End If
 
-                            If flag3 + 1 = Len(CachedText(CachedRow)) Then
+                            If flag3 + 1 = Len(TypingAnswers(TypingBoxesDone)) Then
 
                                 If bb1 = ChrW(pressed) Then ' Se la lettera digitata è giusta
                                     ' A box counts as done only when its last character is typed
                                     ' correctly. The row then moves to the next box.
-                                    CachedRow = CachedRow + 1
+                                    TypingBoxesDone = TypingBoxesDone + 1
 
-                                    If CachedRow < 10 Then
+                                    If TypingBoxesDone < 10 Then
                                         ' Avanzamento cursore sulla casella seguente:
-                                        CachedItem(CachedRow + 1).Focus()
-                                        CachedItem(CachedRow + 1).SelectionStart = Len(CachedItem(CachedRow + 1).Text)
+                                        TypingBoxes(TypingBoxesDone + 1).Focus()
+                                        TypingBoxes(TypingBoxesDone + 1).SelectionStart = Len(TypingBoxes(TypingBoxesDone + 1).Text)
 
                                     End If
                                     ' After the tenth box the countdown stops and the exercise
                                     ' ends.
-                                    If CachedRow = 10 Then ' gestione fine esercizio
+                                    If TypingBoxesDone = 10 Then ' gestione fine esercizio
                                         esatto()
                                         MainForm.timer.Enabled = False
                                         Call p_inizio(3, False)
@@ -102,46 +102,46 @@ Partial Module attiva
                 If tipo_op = "c" Then
 
                     If tipo = "mouseup" Then
-                        If CachedRow <= UBound(CachedText) Then
-                            nEe = Len(CachedItem(CachedRow + 1).Text)  'contenuto della casella
-                            flag3 = nEe - CachedColumn(CachedRow)    'lunghezza risposta
-                            bb1 = Mid$(CachedText(CachedRow), flag3 + 1, 1)
+                        If TypingBoxesDone <= UBound(TypingAnswers) Then
+                            nEe = Len(TypingBoxes(TypingBoxesDone + 1).Text)  'contenuto della casella
+                            flag3 = nEe - TypingPrefillLengths(TypingBoxesDone)    'lunghezza risposta
+                            bb1 = Mid$(TypingAnswers(TypingBoxesDone), flag3 + 1, 1)
 
                             ' Here num_field indexes the on-screen key whose caption is compared.
                             ' The character always goes into the active box, whichever control was
                             ' clicked.
-                            If bb1 = CachedTimer(num_field).text Then   ' Se la lettera digitata è giusta
+                            If bb1 = TypingKeys(num_field).text Then   ' Se la lettera digitata è giusta
                                 ' Avanzamento cursore sulla casella:
-                                If CachedRow = 0 Then
+                                If TypingBoxesDone = 0 Then
                                     ' As with the keyboard, the countdown starts only on a correct
                                     ' character in the first box.
                                     MainForm.timer.Enabled = True
                                 End If
-                                CachedItem(CachedRow + 1).SelectionStart = nEe + 1
-                                CachedItem(CachedRow + 1).SelectedText += bb1   ' Aggiorna il testo della casella
-                                CachedItem(CachedRow + 1).Focus()
+                                TypingBoxes(TypingBoxesDone + 1).SelectionStart = nEe + 1
+                                TypingBoxes(TypingBoxesDone + 1).SelectedText += bb1   ' Aggiorna il testo della casella
+                                TypingBoxes(TypingBoxesDone + 1).Focus()
                             End If
                             ' Condizione error:
-                            If bb1 <> CachedTimer(num_field).text Then
+                            If bb1 <> TypingKeys(num_field).text Then
                                 Beep()
                                 MainForm.esatt.Text = "Sbagliato"
                                 MainForm.esatt.Visible = True
                                 MainForm.temporizz2.Enabled = True
                                 ' Focus returns to the active box so typing can continue from the
                                 ' keyboard after a click.
-                                CachedItem(CachedRow + 1).Focus()
+                                TypingBoxes(TypingBoxesDone + 1).Focus()
                             End If
                             ' Gestione fine digitazione:
-                            If flag3 + 1 = Len(CachedText(CachedRow)) Then
+                            If flag3 + 1 = Len(TypingAnswers(TypingBoxesDone)) Then
 
-                                If bb1 = CachedTimer(num_field).text Then
-                                    CachedRow = CachedRow + 1
+                                If bb1 = TypingKeys(num_field).text Then
+                                    TypingBoxesDone = TypingBoxesDone + 1
 
-                                    If CachedRow < 10 Then
-                                        CachedItem(CachedRow + 1).Focus()
-                                        CachedItem(CachedRow + 1).SelectionStart = Len(CachedItem(CachedRow + 1).Text)
+                                    If TypingBoxesDone < 10 Then
+                                        TypingBoxes(TypingBoxesDone + 1).Focus()
+                                        TypingBoxes(TypingBoxesDone + 1).SelectionStart = Len(TypingBoxes(TypingBoxesDone + 1).Text)
                                     End If
-                                    If CachedRow = 10 Then
+                                    If TypingBoxesDone = 10 Then
                                         esatto()
                                         MainForm.timer.Enabled = False
                                         testo1 = "Hai finito in tempo utile, puoi proseguire."
@@ -160,8 +160,8 @@ Partial Module attiva
                 If tipo_op = "timer" Then
                     ' Counts down once per 1000 ms tick. Starting from 60, the display reaches 0
                     ' after 60 ticks, and the 61st tick ends the exercise.
-                    CachedColor -= 1
-                    If CachedColor = -1 Then
+                    TypingSecondsLeft -= 1
+                    If TypingSecondsLeft = -1 Then
                         errore()
                         testo1 = "Il tempo è scaduto; devi ripartire schiacciando il pulsante 'Continua'"
                         MainForm.inizio.Text = "Continua"
@@ -171,8 +171,8 @@ Partial Module attiva
                         ' Back to phase 1, so the next call repeats the setup with the full time.
                         sotto_es = 1
                     End If
-                    If CachedColor >= 0 Then  'aggiornamento del display
-                        Line2Cells(3).text = CachedColor
+                    If TypingSecondsLeft >= 0 Then  'aggiornamento del display
+                        Line2Cells(3).text = TypingSecondsLeft
                     End If
                 End If
             Case 3

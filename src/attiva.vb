@@ -16,12 +16,12 @@ Partial Module attiva
     Private PieceScrollFlag As Object
     Private PieceGrabOffsetX As Object
     Private PieceGrabOffsetY As Object
-    Private CachedText As Object
-    Private CachedItem As Object
-    Private CachedRow As Object
-    Private CachedColumn As Object
-    Private CachedTimer As Object
-    Private CachedColor As Object
+    Private TypingAnswers As Object
+    Private TypingBoxes As Object
+    Private TypingBoxesDone As Object
+    Private TypingPrefillLengths As Object
+    Private TypingKeys As Object
+    Private TypingSecondsLeft As Object
     Private CachedState As Object
     Private PendingObject As Object
     Private PendingIndex As Object
