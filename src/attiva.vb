@@ -28,28 +28,6 @@ Partial Module attiva
     Private PendingOffset As Object
     Private PendingFlag As Object
     Private PendingHandle As Object
-    Private PendingSize As Object
-    Private PendingPoint As Object
-    Private PendingCount As Object
-    Private PendingText As Object
-    Private PendingItem As Object
-    Private PendingRow As Object
-    Private PendingColumn As Object
-    Private PendingTimer As Object
-    Private PendingColor As Object
-    Private PendingState As Object
-    Private LastObject As Object
-    Private LastIndex As Object
-    Private LastOffset As Object
-    Private LastFlag As Object
-    Private LastHandle As Object
-    Private LastSize As Object
-    Private LastPoint As Object
-    Private LastCount As Object
-    Private LastText As Object
-    Private LastItem As Object
-    Private LastRow As Object
-    Private LastColumn As Object
     Private LastTimer As Object
     Private LastColor As Object
     Private LastState As Object
