@@ -28,26 +28,26 @@ Partial Module attiva
     Private PendingOffset As Object
     Private PendingFlag As Object
     Private PendingHandle As Object
-    Private LastTimer As Object
-    Private LastColor As Object
-    Private LastState As Object
-    Private CurrentObject As Object
-    Private CurrentIndex As Object
-    Private CurrentOffset As Object
-    Private CurrentFlag As Object
-    Private CurrentHandle As Object
-    Private CurrentSize As Object
-    Private CurrentPoint As Object
-    Private CurrentCount As Object
-    Private CurrentText As Object
+    Private DigitsToType As Object
+    Private DigitCellNumbers As Object
+    Private DigitCells As Object
+    Private DigitsTyped As Object
+    Private GuideLinesShown As Object
+    Private GuideLineBase As Object
+    Private GuideLineTriggers As Object
+    Private HintTriggers As Object
+    Private HintTexts As Object
+    Private HintsShown As Object
+    Private OvalMembers As Object
+    Private DraggedOvalIndex As Object
     Private CurrentItem As Object
     Private CurrentRow As Object
-    Private CurrentColumn As Object
+    Private OvalPictures As Object
     Private CurrentTimer As Object
     Private CurrentColor As Object
-    Private CurrentState As Object
-    Private PreviousObject As Object
-    Private PreviousIndex As Object
+    Private OvalShape As Object
+    Private OvalGrabOffsetX As Object
+    Private OvalGrabOffsetY As Object
     Private PreviousOffset As Object
     Private PreviousFlag As Object
     Private PreviousHandle As Object
