@@ -2,11 +2,11 @@ Partial Module attiva
     Public Sub att_spost_im_ins1_ok2(quali, quanti, contr_elliss, scroll)
         Select Case sotto_es
             Case 1
-                PreviousOffset = quali 'oggetti da spostare 
-                PreviousFlag = quanti 'quanti di quelli da trovare
-                PreviousColumn = scroll
-                PreviousRow = StripLines(CInt(contr_elliss))
-                PreviousCount = pt
+                EllipseMembers = quali 'oggetti da spostare 
+                EllipseExpectedCount = quanti 'quanti di quelli da trovare
+                EllipseScrollFlag = scroll
+                EllipseShape = StripLines(CInt(contr_elliss))
+                EllipsePictures = pt
                 MainForm.inizio.Text = ""
                 MainForm.inizio.Enabled = False
                 MainForm.OkButton.Visible = True
@@ -15,7 +15,7 @@ Partial Module attiva
                 Dim uam As Integer = UBound(quali) 'fa in modo che la prop sia marcata 
                 SharedIndex = 0
                 While SharedIndex <= uam
-                    PreviousCount(quali(SharedIndex)).tag = "dentro"
+                    EllipsePictures(quali(SharedIndex)).tag = "dentro"
                     SharedIndex += 1
                 End While
                 sotto_es = 2
@@ -32,13 +32,13 @@ Partial Module attiva
                 If o1 = "im" Then
                     If mo = "mousedown" Then
                         ' Only pictures marked "dentro" can be picked up. The others never move.
-                        If PreviousCount(ssx).tag = "dentro" Then
+                        If EllipsePictures(ssx).tag = "dentro" Then
                             ' This keeps the grab offset between the mouse and the picture corner,
                             ' so the picture does not jump under the cursor while it is dragged.
-                            PreviousTimer = Control.MousePosition.X - PreviousCount(ssx).Left
-                            PreviousColor = Control.MousePosition.Y - PreviousCount(ssx).Top
-                            PreviousHandle = ssx
-                            PreviousCount(PreviousHandle).BringToFront()
+                            EllipseGrabOffsetX = Control.MousePosition.X - EllipsePictures(ssx).Left
+                            EllipseGrabOffsetY = Control.MousePosition.Y - EllipsePictures(ssx).Top
+                            DraggedEllipseIndex = ssx
+                            EllipsePictures(DraggedEllipseIndex).BringToFront()
 
                             sotto_es = 3
                         End If
@@ -46,16 +46,16 @@ Partial Module attiva
                 End If
                 'controllo della posizione relativa
                 If o1 = "ok" Then
-                    Dim xw = calc_fuochi(PreviousRow)
+                    Dim xw = calc_fuochi(EllipseShape)
 
-                    ' Only pictures 1 up to the index stored last in PreviousOffset are tested, so
+                    ' Only pictures 1 up to the index stored last in EllipseMembers are tested, so
                     ' that entry must be the highest one to check.
-                    Dim u As Integer = CInt(PreviousOffset(UBound(PreviousOffset)))
+                    Dim u As Integer = CInt(EllipseMembers(UBound(EllipseMembers)))
                     SharedIndex = 1
                     Dim giusto = 0
                     While SharedIndex <= u
-                        Dim xa = (PreviousCount(SharedIndex).Left) + (PreviousCount(SharedIndex).Width / 2)
-                        Dim ya = (PreviousCount(SharedIndex).Top) + (PreviousCount(SharedIndex).Height / 2)
+                        Dim xa = (EllipsePictures(SharedIndex).Left) + (EllipsePictures(SharedIndex).Width / 2)
+                        Dim ya = (EllipsePictures(SharedIndex).Top) + (EllipsePictures(SharedIndex).Height / 2)
                         Dim f1x = Math.Sqrt(CDbl((xa - xw(0)) ^ 2 + (ya - xw(1)) ^ 2))
                         Dim f2x = Math.Sqrt(CDbl((xa - xw(2)) ^ 2 + (ya - xw(3)) ^ 2))
                         Dim somma = f1x + f2x
@@ -63,11 +63,11 @@ Partial Module attiva
                         ' up to less than the major axis, taken here as the ellipse's Width. For
                         ' example, with foci at (40,50) and (160,50) and a width of 200, a picture
                         ' centred at (100,50) gives 60+60=120, which is inside.
-                        If somma < PreviousRow.Width Then
-                            If PreviousCount(SharedIndex).tag = "dentro" Then giusto += 1
+                        If somma < EllipseShape.Width Then
+                            If EllipsePictures(SharedIndex).tag = "dentro" Then giusto += 1
 
 
-                            If PreviousCount(SharedIndex).tag <> "dentro" Then
+                            If EllipsePictures(SharedIndex).tag <> "dentro" Then
                                 ' One wrong picture inside the ellipse makes the whole answer
                                 ' wrong. -1 can never match a count, and the scan stops there.
                                 giusto = -1
@@ -78,8 +78,8 @@ Partial Module attiva
                         SharedIndex += 1
                     End While
                     ' Too few correct pictures fails the answer just as a wrong one does.
-                    If giusto <> PreviousFlag Then errore()
-                    If giusto = PreviousFlag Then esatto() : p_inizio(4, PreviousColumn)
+                    If giusto <> EllipseExpectedCount Then errore()
+                    If giusto = EllipseExpectedCount Then esatto() : p_inizio(4, EllipseScrollFlag)
                 End If
 
 
@@ -95,9 +95,9 @@ Partial Module attiva
 
                 If o1 = "im" Then
                     If mo = "mousemove" Then
-                        Dim valx = PreviousCount(PreviousHandle).Left
-                        Dim valy = PreviousCount(PreviousHandle).Top
-                        PreviousCount(PreviousHandle).location = New Point(CInt(Control.MousePosition.X - PreviousTimer), CInt(Control.MousePosition.Y - PreviousColor))
+                        Dim valx = EllipsePictures(DraggedEllipseIndex).Left
+                        Dim valy = EllipsePictures(DraggedEllipseIndex).Top
+                        EllipsePictures(DraggedEllipseIndex).location = New Point(CInt(Control.MousePosition.X - EllipseGrabOffsetX), CInt(Control.MousePosition.Y - EllipseGrabOffsetY))
                     End If
                 End If
 

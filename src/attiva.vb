@@ -48,18 +48,18 @@ Partial Module attiva
     Private OvalShape As Object
     Private OvalGrabOffsetX As Object
     Private OvalGrabOffsetY As Object
-    Private PreviousOffset As Object
-    Private PreviousFlag As Object
-    Private PreviousHandle As Object
+    Private EllipseMembers As Object
+    Private EllipseExpectedCount As Object
+    Private DraggedEllipseIndex As Object
     Private PreviousSize As Object
     Private PreviousPoint As Object
-    Private PreviousCount As Object
+    Private EllipsePictures As Object
     Private PreviousText As Object
     Private PreviousItem As Object
-    Private PreviousRow As Object
-    Private PreviousColumn As Object
-    Private PreviousTimer As Object
-    Private PreviousColor As Object
+    Private EllipseShape As Object
+    Private EllipseScrollFlag As Object
+    Private EllipseGrabOffsetX As Object
+    Private EllipseGrabOffsetY As Object
     Private PreviousState As Object
     Private SavedObject As Object
     Private SavedIndex As Object
