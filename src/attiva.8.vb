@@ -12,12 +12,12 @@ Partial Module attiva
         'Inizializzazione
         Select Case sotto_es
             Case 1
-                PreviousState = Quali1
-                SavedObject = quali2
-                SavedItem = scroll
-                SavedCount = StripLines(1)
-                SavedText = StripLines(2)
-                SavedHandle = pt
+                FirstAreaMembers = Quali1
+                SecondAreaMembers = quali2
+                AreaScrollFlag = scroll
+                FirstAreaShape = StripLines(1)
+                SecondAreaShape = StripLines(2)
+                AreaPictures = pt
 
                 MainForm.inizio.Text = "" : MainForm.inizio.Enabled = False
                 MainForm.OkButton.Visible = True
@@ -25,11 +25,11 @@ Partial Module attiva
 
                 ' Tags mark where each image belongs; the OK check compares them with where the
                 ' image actually lies.
-                For SharedIndex = 0 To UBound(PreviousState)
-                    SavedHandle(PreviousState(SharedIndex)).Tag = "dentro1"
+                For SharedIndex = 0 To UBound(FirstAreaMembers)
+                    AreaPictures(FirstAreaMembers(SharedIndex)).Tag = "dentro1"
                 Next
-                For SharedIndex = 0 To UBound(SavedObject)
-                    SavedHandle(SavedObject(SharedIndex)).Tag = "dentro2"
+                For SharedIndex = 0 To UBound(SecondAreaMembers)
+                    AreaPictures(SecondAreaMembers(SharedIndex)).Tag = "dentro2"
                 Next
 
                 sotto_es = 2
@@ -50,10 +50,10 @@ Partial Module attiva
                     If tip = "mousedown" Then
                         ' The cursor's offset from the image corner is kept so the image doesn't
                         ' jump to the cursor while dragged.
-                        SavedRow = Control.MousePosition.X - SavedHandle(pref).Left
-                        SavedColumn = Control.MousePosition.Y - SavedHandle(pref).Top
-                        SavedIndex = pref
-                        SavedHandle(SavedIndex).BringToFront()
+                        AreaGrabOffsetX = Control.MousePosition.X - AreaPictures(pref).Left
+                        AreaGrabOffsetY = Control.MousePosition.Y - AreaPictures(pref).Top
+                        DraggedAreaIndex = pref
+                        AreaPictures(DraggedAreaIndex).BringToFront()
                         sotto_es = 3
                     End If
                 End If
@@ -61,32 +61,32 @@ Partial Module attiva
                 If ogg = "ok" Then
 
                     dentro1 = 0
-                    For SharedIndex = 1 To UBound(SavedHandle)
-                        If SavedHandle(SharedIndex).visible = True Then dentro1 += 1
+                    For SharedIndex = 1 To UBound(AreaPictures)
+                        If AreaPictures(SharedIndex).visible = True Then dentro1 += 1
                     Next
 
                     ' Restored before the first check because the later "dentro2" loop overwrites
                     ' images listed for both areas.
-                    For SharedIndex = 0 To UBound(PreviousState)
-                        SavedHandle(PreviousState(SharedIndex)).Tag = "dentro1"
+                    For SharedIndex = 0 To UBound(FirstAreaMembers)
+                        AreaPictures(FirstAreaMembers(SharedIndex)).Tag = "dentro1"
                     Next
 
-                    x_ = calc_fuochi(SavedCount)
+                    x_ = calc_fuochi(FirstAreaShape)
                     For SharedIndex = 1 To dentro1
                         ' The image centre is what is tested, e.g. Left 100 and Width 40 give x1 =
                         ' 120.
-                        x1 = (SavedHandle(SharedIndex).Left + (SavedHandle(SharedIndex).Width / 2))
-                        y1 = (SavedHandle(SharedIndex).Top + (SavedHandle(SharedIndex).Height / 2))
+                        x1 = (AreaPictures(SharedIndex).Left + (AreaPictures(SharedIndex).Width / 2))
+                        y1 = (AreaPictures(SharedIndex).Top + (AreaPictures(SharedIndex).Height / 2))
                         x2 = Sqrt(((x1) - x_(0)) ^ 2 + ((y1) - x_(1)) ^ 2)
                         x3 = Sqrt(((x1) - x_(2)) ^ 2 + ((y1) - x_(3)) ^ 2)
                         ' Inside the oval when the distances to the two points from calc_fuochi
                         ' add up to less than its width, e.g. 30 + 50 = 80 < 100.
                         stp = x2 + x3
-                        If stp < (SavedCount.Width) Then
-                            If SavedHandle(SharedIndex).Tag = "dentro1" Then
+                        If stp < (FirstAreaShape.Width) Then
+                            If AreaPictures(SharedIndex).Tag = "dentro1" Then
                                 dentro1rif += 1
                             End If
-                            If SavedHandle(SharedIndex).Tag <> "dentro1" Then
+                            If AreaPictures(SharedIndex).Tag <> "dentro1" Then
                                 ' -1 never equals a list length, so any wrongly placed image
                                 ' forces the error below.
                                 dentro1rif = -1
@@ -97,22 +97,22 @@ Partial Module attiva
 
                     ' Applied after the first check so images listed for both areas only need to
                     ' be tagged "dentro1" during that check.
-                    For SharedIndex = 0 To UBound(SavedObject)
-                        SavedHandle(SavedObject(SharedIndex)).Tag = "dentro2"
+                    For SharedIndex = 0 To UBound(SecondAreaMembers)
+                        AreaPictures(SecondAreaMembers(SharedIndex)).Tag = "dentro2"
                     Next
 
-                    x_ = calc_fuochi(SavedText)
+                    x_ = calc_fuochi(SecondAreaShape)
                     For SharedIndex = 1 To dentro1
-                        x1 = (SavedHandle(SharedIndex).Left + (SavedHandle(SharedIndex).Width / 2))
-                        y1 = (SavedHandle(SharedIndex).Top + (SavedHandle(SharedIndex).Height / 2))
+                        x1 = (AreaPictures(SharedIndex).Left + (AreaPictures(SharedIndex).Width / 2))
+                        y1 = (AreaPictures(SharedIndex).Top + (AreaPictures(SharedIndex).Height / 2))
                         x2 = Sqrt(((x1) - x_(0)) ^ 2 + ((y1) - x_(1)) ^ 2)
                         x3 = Sqrt(((x1) - x_(2)) ^ 2 + ((y1) - x_(3)) ^ 2)
                         stp = x2 + x3
-                        If stp < (SavedText.Width) Then
-                            If SavedHandle(SharedIndex).Tag = "dentro2" Then
+                        If stp < (SecondAreaShape.Width) Then
+                            If AreaPictures(SharedIndex).Tag = "dentro2" Then
                                 dentro2rif += 1
                             End If
-                            If SavedHandle(SharedIndex).Tag <> "dentro2" Then
+                            If AreaPictures(SharedIndex).Tag <> "dentro2" Then
                                 dentro2rif = -1
                                 Exit For
                             End If
@@ -121,9 +121,9 @@ Partial Module attiva
 
                     ' Success needs exactly as many correctly tagged images inside each area as
                     ' that area's list holds, e.g. 3 for a 3-item list.
-                    If dentro1rif <> UBound(PreviousState) + 1 Or dentro2rif <> UBound(SavedObject) + 1 Then errore()
+                    If dentro1rif <> UBound(FirstAreaMembers) + 1 Or dentro2rif <> UBound(SecondAreaMembers) + 1 Then errore()
 
-                    If dentro1rif = UBound(PreviousState) + 1 And dentro2rif = UBound(SavedObject) + 1 Then esatto() : p_inizio(4, False)
+                    If dentro1rif = UBound(FirstAreaMembers) + 1 And dentro2rif = UBound(SecondAreaMembers) + 1 Then esatto() : p_inizio(4, False)
                 End If
 
             Case 3
@@ -137,9 +137,9 @@ Partial Module attiva
 
                 If ogg = "im" Then
                     If tip = "mousemove" Then
-                        mousex = SavedHandle(SavedIndex).Left
-                        mousey = SavedHandle(SavedIndex).Top
-                        SavedHandle(SavedIndex).Location = New System.Drawing.Point(CInt(Control.MousePosition.X - SavedRow), CInt(Control.MousePosition.Y - SavedColumn))
+                        mousex = AreaPictures(DraggedAreaIndex).Left
+                        mousey = AreaPictures(DraggedAreaIndex).Top
+                        AreaPictures(DraggedAreaIndex).Location = New System.Drawing.Point(CInt(Control.MousePosition.X - AreaGrabOffsetX), CInt(Control.MousePosition.Y - AreaGrabOffsetY))
                     End If
                     If tip = "mouseup" Then
                         sotto_es = 2

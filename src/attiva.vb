@@ -60,19 +60,19 @@ Partial Module attiva
     Private EllipseScrollFlag As Object
     Private EllipseGrabOffsetX As Object
     Private EllipseGrabOffsetY As Object
-    Private PreviousState As Object
-    Private SavedObject As Object
-    Private SavedIndex As Object
+    Private FirstAreaMembers As Object
+    Private SecondAreaMembers As Object
+    Private DraggedAreaIndex As Object
     Private SavedOffset As Object
     Private SavedFlag As Object
-    Private SavedHandle As Object
+    Private AreaPictures As Object
     Private SavedSize As Object
     Private SavedPoint As Object
-    Private SavedCount As Object
-    Private SavedText As Object
-    Private SavedItem As Object
-    Private SavedRow As Object
-    Private SavedColumn As Object
+    Private FirstAreaShape As Object
+    Private SecondAreaShape As Object
+    Private AreaScrollFlag As Object
+    Private AreaGrabOffsetX As Object
+    Private AreaGrabOffsetY As Object
     Private FirstGroup As Object
     Private SavedColor As Object
     Private DraggedIndex2 As Object
