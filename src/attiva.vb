@@ -73,19 +73,19 @@ Partial Module attiva
     Private AreaScrollFlag As Object
     Private AreaGrabOffsetX As Object
     Private AreaGrabOffsetY As Object
-    Private FirstGroup As Object
-    Private SavedColor As Object
-    Private DraggedIndex2 As Object
+    Private FirstGroupMembers As Object
+    Private SecondGroupMembers As Object
+    Private DraggedCardIndex As Object
     Private DraftObject As Object
     Private DraftIndex As Object
-    Private Controls As Object
+    Private CardLabels As Object
     Private DraftFlag As Object
     Private DraftHandle As Object
-    Private DraftSize As Object
-    Private DraftPoint As Object
-    Private DraftCount As Object
-    Private DraftText As Object
-    Private DraftItem As Object
+    Private FirstGroupShape As Object
+    Private SecondGroupShape As Object
+    Private CardScrollFlag As Object
+    Private CardGrabOffsetX As Object
+    Private CardGrabOffsetY As Object
     Private DraftRow As Object
     Private DraftColumn As Object
     Private DraftTimer As Object
