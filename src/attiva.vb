@@ -40,22 +40,14 @@ Partial Module attiva
     Private HintsShown As Object
     Private OvalMembers As Object
     Private DraggedOvalIndex As Object
-    Private CurrentItem As Object
-    Private CurrentRow As Object
     Private OvalPictures As Object
-    Private CurrentTimer As Object
-    Private CurrentColor As Object
     Private OvalShape As Object
     Private OvalGrabOffsetX As Object
     Private OvalGrabOffsetY As Object
     Private EllipseMembers As Object
     Private EllipseExpectedCount As Object
     Private DraggedEllipseIndex As Object
-    Private PreviousSize As Object
-    Private PreviousPoint As Object
     Private EllipsePictures As Object
-    Private PreviousText As Object
-    Private PreviousItem As Object
     Private EllipseShape As Object
     Private EllipseScrollFlag As Object
     Private EllipseGrabOffsetX As Object
@@ -63,11 +55,7 @@ Partial Module attiva
     Private FirstAreaMembers As Object
     Private SecondAreaMembers As Object
     Private DraggedAreaIndex As Object
-    Private SavedOffset As Object
-    Private SavedFlag As Object
     Private AreaPictures As Object
-    Private SavedSize As Object
-    Private SavedPoint As Object
     Private FirstAreaShape As Object
     Private SecondAreaShape As Object
     Private AreaScrollFlag As Object
@@ -76,11 +64,7 @@ Partial Module attiva
     Private FirstGroupMembers As Object
     Private SecondGroupMembers As Object
     Private DraggedCardIndex As Object
-    Private DraftObject As Object
-    Private DraftIndex As Object
     Private CardLabels As Object
-    Private DraftFlag As Object
-    Private DraftHandle As Object
     Private FirstGroupShape As Object
     Private SecondGroupShape As Object
     Private CardScrollFlag As Object
@@ -93,14 +77,10 @@ Partial Module attiva
     Private DraftState As Object
     Private TempObject As Object
     Private TempIndex As Object
-    Private TempOffset As Object
-    Private TempFlag As Object
     Private TempHandle As Object
     Private TempSize As Object
     Private TempPoint As Object
     Private TempCount As Object
-    Private TempText As Object
-    Private TempItem As Object
     Private TempRow As Object
     Private TempColumn As Object
 
