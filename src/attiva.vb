@@ -22,12 +22,12 @@ Partial Module attiva
     Private TypingPrefillLengths As Object
     Private TypingKeys As Object
     Private TypingSecondsLeft As Object
-    Private CachedState As Object
-    Private PendingObject As Object
-    Private PendingIndex As Object
-    Private PendingOffset As Object
-    Private PendingFlag As Object
-    Private PendingHandle As Object
+    Private SumAnswers As Object
+    Private SumBoxes As Object
+    Private SumAnswersDone As Object
+    Private SumPrefillLengths As Object
+    Private SumKeys As Object
+    Private SumSecondsLeft As Object
     Private DigitsToType As Object
     Private DigitCellNumbers As Object
     Private DigitCells As Object
