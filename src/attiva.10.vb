@@ -5,11 +5,11 @@ Dim dato, cosa, tipo, evento
 dato = memorizza(, , , , , , , , True)
 Select Case sotto_es
 Case 1
- DraftRow = num
- DraftColumn = iniz
- DraftTimer = fin
- TempObject = -1
- DraftColor = pt
+ RevealTargetCount = num
+ RevealFirstIndex = iniz
+ RevealLastIndex = fin
+ RevealNextIndex = -1
+ RevealPictures = pt
 
  ' istruzioni per la prima volta ===============================
  MainForm.inizio.Text = ""
@@ -29,31 +29,32 @@ Case 2
 
  If cosa = "form" Then
   If evento = "mousedown" Or evento = "dblclick" Then
-   DraftState = tipo
-   ' TempObject becomes the first hidden index, which is the next picture to show, and TempObject
-   ' - 1 is the last visible one. If no picture is hidden, it is one past the last index.
-   TempObject = DraftTimer + 1
-   For SharedIndex = DraftColumn To DraftTimer
-    If DraftColor(SharedIndex).Visible = False Then
-     TempObject = SharedIndex
+   RevealDirection = tipo
+   ' RevealNextIndex becomes the first hidden index, which is the next picture to show, and
+   ' RevealNextIndex - 1 is the last visible one. If no picture is hidden, it is one past the last
+   ' index.
+   RevealNextIndex = RevealLastIndex + 1
+   For SharedIndex = RevealFirstIndex To RevealLastIndex
+    If RevealPictures(SharedIndex).Visible = False Then
+     RevealNextIndex = SharedIndex
      Exit For
     End If
    Next SharedIndex
    ' One step is taken on the press itself, so a click shorter than the 200 ms tick still moves
    ' one picture.
-   If DraftState = 1 Then ' ampliamento
-    If TempObject <= DraftTimer Then
-     DraftColor(TempObject).Visible = True
-     TempObject = TempObject + 1
+   If RevealDirection = 1 Then ' ampliamento
+    If RevealNextIndex <= RevealLastIndex Then
+     RevealPictures(RevealNextIndex).Visible = True
+     RevealNextIndex = RevealNextIndex + 1
     End If
    End If
-   If DraftState = 2 Then ' riduzione
-    If TempObject > DraftColumn Then
-     DraftColor(TempObject - 1).Visible = False
-     TempObject = TempObject - 1
+   If RevealDirection = 2 Then ' riduzione
+    If RevealNextIndex > RevealFirstIndex Then
+     RevealPictures(RevealNextIndex - 1).Visible = False
+     RevealNextIndex = RevealNextIndex - 1
     End If
    End If
-   MainForm.esatt.Text = CStr(TempObject)
+   MainForm.esatt.Text = CStr(RevealNextIndex)
    MainForm.timer.Enabled = True
    MainForm.timer.Interval = 200
    ' While the button is held, only timer ticks and mouseup are handled, and ok is ignored.
@@ -63,8 +64,8 @@ Case 2
 
  If cosa = "ok" Then
   Dim num_ar As Integer = 0 : Dim ok As Boolean = True
-  For SharedIndex = DraftColumn To DraftTimer
-   If DraftColor(SharedIndex).Visible = False Then
+  For SharedIndex = RevealFirstIndex To RevealLastIndex
+   If RevealPictures(SharedIndex).Visible = False Then
     ' The count is the index before the first hidden picture, so it equals the number shown only
     ' when the range starts at 1. For example, with iniz 1, pictures 1 to 4 visible and 5 hidden,
     ' the count is 4.
@@ -73,12 +74,12 @@ Case 2
    End If
    ' This runs after the visibility test, so reaching the last index means every picture in the
    ' range is visible.
-   If SharedIndex = DraftTimer Then
-    num_ar = DraftTimer
+   If SharedIndex = RevealLastIndex Then
+    num_ar = RevealLastIndex
    End If
   Next SharedIndex
-  If num_ar = DraftRow Then ok = True
-  If num_ar <> DraftRow Then ok = False
+  If num_ar = RevealTargetCount Then ok = True
+  If num_ar <> RevealTargetCount Then ok = False
   If ok = True Then
    esatto()
    p_inizio(4, True)
@@ -91,16 +92,16 @@ Case 3
  evento = memorizza(, , , , , , , , , , , , , True)
 
  If cosa = "timer" Then
-  If DraftState = 1 Then ' ampliamento
-   If TempObject <= DraftTimer Then
-    DraftColor(TempObject).Visible = True
-    TempObject = TempObject + 1
+  If RevealDirection = 1 Then ' ampliamento
+   If RevealNextIndex <= RevealLastIndex Then
+    RevealPictures(RevealNextIndex).Visible = True
+    RevealNextIndex = RevealNextIndex + 1
    End If
   End If
-  If DraftState = 2 Then ' riduzione
-   If TempObject > DraftColumn Then
-    DraftColor(TempObject - 1).Visible = False
-    TempObject = TempObject - 1
+  If RevealDirection = 2 Then ' riduzione
+   If RevealNextIndex > RevealFirstIndex Then
+    RevealPictures(RevealNextIndex - 1).Visible = False
+    RevealNextIndex = RevealNextIndex - 1
    End If
   End If
  End If
@@ -128,7 +129,7 @@ End Sub
 Select Case sotto_es
 Case 1
  ' istruzioni per la prima volta ===============================
- TempHandle = pt
+ MovablePictures = pt
 
  MainForm.inizio.Text = ""
  MainForm.inizio.Enabled = False
@@ -139,7 +140,7 @@ Case 1
  'prende solo quelli che sono dentro
  For SharedIndex = 0 To UBound(quali)
   ' Only pictures tagged here can be picked up on mousedown.
-  TempHandle(quali(SharedIndex)).tag = "dentro"
+  MovablePictures(quali(SharedIndex)).tag = "dentro"
  Next SharedIndex
  sotto_es = 2
 
@@ -155,15 +156,15 @@ Case 2
 
  If cosa = "im" Then
   If evento = "mousedown" Then
-   If TempHandle(id_).tag = "dentro" Then
+   If MovablePictures(id_).tag = "dentro" Then
     ' This offset between the cursor and the picture's corner is kept through the drag so the
     ' picture does not jump to the cursor. For example, cursor X 500 and Left 120 give 380, and a
     ' later cursor X of 530 puts Left at 150.
-    TempSize = Control.MousePosition.X - TempHandle(id_).Left
-    TempPoint = Control.MousePosition.Y - TempHandle(id_).top
-    TempIndex = id_
+    MovableGrabOffsetX = Control.MousePosition.X - MovablePictures(id_).Left
+    MovableGrabOffsetY = Control.MousePosition.Y - MovablePictures(id_).top
+    DraggedMovableIndex = id_
     ' The dragged picture is drawn above the others.
-    TempHandle(TempIndex).BringToFront()
+    MovablePictures(DraggedMovableIndex).BringToFront()
     sotto_es = 3
    End If
   End If
@@ -186,9 +187,9 @@ Case 3
 
  If cosa = "im" Then
   If evento = "mousemove" Then
-   x_ = TempHandle(TempIndex).Left
-   y_ = TempHandle(TempIndex).Top
-   TempHandle(TempIndex).location = New Point(Control.MousePosition.X - TempSize, Control.MousePosition.Y - TempPoint)
+   x_ = MovablePictures(DraggedMovableIndex).Left
+   y_ = MovablePictures(DraggedMovableIndex).Top
+   MovablePictures(DraggedMovableIndex).location = New Point(Control.MousePosition.X - MovableGrabOffsetX, Control.MousePosition.Y - MovableGrabOffsetY)
   End If
  End If
 
@@ -234,10 +235,10 @@ Case 2
   If evento = "mousedown" Then
    If l1_t(id_).Tag = "dentro" Then
     ' Same offset rule as for pictures.
-    TempRow = Control.MousePosition.X - l1_t(id_).Left
-    TempColumn = Control.MousePosition.Y - l1_t(id_).top
-    TempCount = id_
-    l1_t(TempCount).BringToFront()
+    LabelGrabOffsetX = Control.MousePosition.X - l1_t(id_).Left
+    LabelGrabOffsetY = Control.MousePosition.Y - l1_t(id_).top
+    DraggedLabelIndex = id_
+    l1_t(DraggedLabelIndex).BringToFront()
     sotto_es = 3
    End If
   End If
@@ -260,9 +261,9 @@ Case 3
 
  If cosa = "l1" Then
   If evento = "mousemove" Then
-   x_ = l1_t(TempCount).Left
-   y_ = l1_t(TempCount).Top
-   l1_t(TempCount).location = New Point(Control.MousePosition.X - TempRow, Control.MousePosition.Y - TempColumn)
+   x_ = l1_t(DraggedLabelIndex).Left
+   y_ = l1_t(DraggedLabelIndex).Top
+   l1_t(DraggedLabelIndex).location = New Point(Control.MousePosition.X - LabelGrabOffsetX, Control.MousePosition.Y - LabelGrabOffsetY)
   End If
  End If
 

@@ -70,19 +70,19 @@ Partial Module attiva
     Private CardScrollFlag As Object
     Private CardGrabOffsetX As Object
     Private CardGrabOffsetY As Object
-    Private DraftRow As Object
-    Private DraftColumn As Object
-    Private DraftTimer As Object
-    Private DraftColor As Object
-    Private DraftState As Object
-    Private TempObject As Object
-    Private TempIndex As Object
-    Private TempHandle As Object
-    Private TempSize As Object
-    Private TempPoint As Object
-    Private TempCount As Object
-    Private TempRow As Object
-    Private TempColumn As Object
+    Private RevealTargetCount As Object
+    Private RevealFirstIndex As Object
+    Private RevealLastIndex As Object
+    Private RevealPictures As Object
+    Private RevealDirection As Object
+    Private RevealNextIndex As Object
+    Private DraggedMovableIndex As Object
+    Private MovablePictures As Object
+    Private MovableGrabOffsetX As Object
+    Private MovableGrabOffsetY As Object
+    Private DraggedLabelIndex As Object
+    Private LabelGrabOffsetX As Object
+    Private LabelGrabOffsetY As Object
 
     ''' <summary>
     ''' Drives the exercise as a state machine on sotto_es: 1 sets up, 2 waits for a tile to be
