@@ -62,7 +62,7 @@ Partial Module AppleFractionExercise
                             Dim cm_orig_x = calc_posx(515, 68, 8, 1)
                             Dim cm_orig_y = calc_posy(104, 60, 8, 1)
                             Dim ncaratteri = {1, 1, 1, 1, 1, 1, 2, 3}
-                            Dim fnt = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                            Dim fnt = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                             Dim col_foreground = {Color.Yellow}
                             Dim col_background = {Color.Black}
                             PrepareLabels7(alt, larg, ncaratteri, cm_orig_x, cm_orig_y, col_foreground, col_background, fnt)
@@ -75,7 +75,7 @@ Partial Module AppleFractionExercise
                             ' 60·1/2=30, 60·1/3=20, 60·1/4=15, 60·1/5=12, 60·1/6=10, 60·1/10=6,
                             ' 60·2/3=40 and 60·3/4=45.
                             ncaratteri = {2, 3, 4, 5, 6, 10, 3, 4}
-                            fnt = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                            fnt = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                             col_foreground = {Color.Yellow}
                             col_background = {Color.Black}
                             PrepareLabels7(alt, larg, ncaratteri, cm_orig_x, cm_orig_y, col_foreground, col_background, fnt)
@@ -96,7 +96,7 @@ Partial Module AppleFractionExercise
                             ' Eight labels with empty text, placed from y 100, one position per
                             ' strip.
                             Dim testo = {"", "", "", "", "", "", "", ""}
-                            fnt = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                            fnt = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                             Dim col_font = {2}
                             dist = {1}
                             col_foreground = {Color.Yellow}

@@ -79,8 +79,8 @@ Partial Module AppleFractionExercise
                     largh_f = 50
                     alt_f = 30
                     caract_f = "" : alline_f = ""
-                    ' The font size scales with FontScale, so 18 is the unscaled size.
-                    col_lin_f = Color.Yellow : fonte_lin_f = New Font("arial", 18 * FontScale, FontStyle.Bold) : col_txt_f = Color.Black
+                    ' The font size scales with HeightScale, so 18 is the unscaled size.
+                    col_lin_f = Color.Yellow : fonte_lin_f = New Font("arial", 18 * HeightScale, FontStyle.Bold) : col_txt_f = Color.Black
                     p_fraz_t7(posx_frac, posy_frac, largh_f, alt_f, caract_f, alline_f, col_lin_f, fonte_lin_f, col_txt_f)
 
                     ' selezioniamo le tabelle di inserimento della numerose

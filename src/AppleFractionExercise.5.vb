@@ -74,8 +74,8 @@ Partial Module AppleFractionExercise
                             Dim t1 = "1"
                             Dim t2 = "2"
                             Dim backc = Color.Yellow
-                            ' The font size scales with FontScale, so the 18 is the base size.
-                            Dim fnt = New Font("arial", 18 * FontScale, FontStyle.Bold)
+                            ' The font size scales with HeightScale, so the 18 is the base size.
+                            Dim fnt = New Font("arial", 18 * HeightScale, FontStyle.Bold)
                             Dim forec = Color.Black
                             p_fraz_t7(x, y, wd, ht, t1, t2, backc, fnt, forec)
                             ' The start button is blanked and disabled while the exercise is open.
@@ -192,7 +192,7 @@ Partial Module AppleFractionExercise
                             Dim t1 = "1"
                             Dim t2 = "2"
                             Dim backc = Color.Yellow
-                            Dim fnt = New Font("arial", 18 * FontScale, FontStyle.Bold)
+                            Dim fnt = New Font("arial", 18 * HeightScale, FontStyle.Bold)
                             Dim forec = Color.Black
                             p_fraz_t7(x, y, wd, ht, t1, t2, backc, fnt, forec)
                             ' Only this step brings the two card cells to the front. BringToFront
@@ -280,7 +280,7 @@ Partial Module AppleFractionExercise
                             ' A denominator of 3 divides the 12 pictures into groups of 4.
                             Dim t2 = "3"
                             Dim backc = Color.Yellow
-                            Dim fnt = New Font("arial", 18 * FontScale, FontStyle.Bold)
+                            Dim fnt = New Font("arial", 18 * HeightScale, FontStyle.Bold)
                             Dim forec = Color.Black
                             p_fraz_t7(x, y, wd, ht, t1, t2, backc, fnt, forec)
                             MainForm.inizio.Text = ""
@@ -362,7 +362,7 @@ Partial Module AppleFractionExercise
                             Dim t1 = "1"
                             Dim t2 = "3"
                             Dim backc = Color.Yellow
-                            Dim fnt = New Font("arial", 18 * FontScale, FontStyle.Bold)
+                            Dim fnt = New Font("arial", 18 * HeightScale, FontStyle.Bold)
                             Dim forec = Color.Black
                             p_fraz_t7(x, y, wd, ht, t1, t2, backc, fnt, forec)
                             MainForm.inizio.Text = ""
@@ -443,7 +443,7 @@ Partial Module AppleFractionExercise
                             Dim t1 = "1"
                             Dim t2 = "4"
                             Dim backc = Color.Yellow
-                            Dim fnt = New Font("arial", 18 * FontScale, FontStyle.Bold)
+                            Dim fnt = New Font("arial", 18 * HeightScale, FontStyle.Bold)
                             Dim forec = Color.Black
                             p_fraz_t7(x, y, wd, ht, t1, t2, backc, fnt, forec)
                             MainForm.inizio.Text = ""
@@ -527,7 +527,7 @@ Partial Module AppleFractionExercise
                             Dim t1 = "1"
                             Dim t2 = "4"
                             Dim backc = Color.Yellow
-                            Dim fnt = New Font("arial", 18 * FontScale, FontStyle.Bold)
+                            Dim fnt = New Font("arial", 18 * HeightScale, FontStyle.Bold)
                             Dim forec = Color.Black
                             p_fraz_t7(x, y, wd, ht, t1, t2, backc, fnt, forec)
                             MainForm.inizio.Text = ""
@@ -610,7 +610,7 @@ Partial Module AppleFractionExercise
                             Dim t1 = "2"
                             Dim t2 = "3"
                             Dim backc = Color.Yellow
-                            Dim fnt = New Font("arial", 18 * FontScale, FontStyle.Bold)
+                            Dim fnt = New Font("arial", 18 * HeightScale, FontStyle.Bold)
                             Dim forec = Color.Black
                             p_fraz_t7(x, y, wd, ht, t1, t2, backc, fnt, forec)
                             MainForm.inizio.Text = ""
@@ -690,7 +690,7 @@ Partial Module AppleFractionExercise
                             Dim t1 = "2"
                             Dim t2 = "3"
                             Dim backc = Color.Yellow
-                            Dim fnt = New Font("arial", 18 * FontScale, FontStyle.Bold)
+                            Dim fnt = New Font("arial", 18 * HeightScale, FontStyle.Bold)
                             Dim forec = Color.Black
                             p_fraz_t7(x, y, wd, ht, t1, t2, backc, fnt, forec)
                             MainForm.inizio.Text = ""
@@ -770,7 +770,7 @@ Partial Module AppleFractionExercise
                             Dim t1 = "3"
                             Dim t2 = "4"
                             Dim backc = Color.Yellow
-                            Dim fnt = New Font("arial", 18 * FontScale, FontStyle.Bold)
+                            Dim fnt = New Font("arial", 18 * HeightScale, FontStyle.Bold)
                             Dim forec = Color.Black
                             p_fraz_t7(x, y, wd, ht, t1, t2, backc, fnt, forec)
                             MainForm.inizio.Text = ""
@@ -851,7 +851,7 @@ Partial Module AppleFractionExercise
                             Dim t1 = "3"
                             Dim t2 = "4"
                             Dim backc = Color.Yellow
-                            Dim fnt = New Font("arial", 18 * FontScale, FontStyle.Bold)
+                            Dim fnt = New Font("arial", 18 * HeightScale, FontStyle.Bold)
                             Dim forec = Color.Black
                             p_fraz_t7(x, y, wd, ht, t1, t2, backc, fnt, forec)
                             MainForm.inizio.Text = ""
@@ -932,7 +932,7 @@ Partial Module AppleFractionExercise
                             Dim t1 = "3"
                             Dim t2 = "3"
                             Dim backc = Color.Yellow
-                            Dim fnt = New Font("arial", 18 * FontScale, FontStyle.Bold)
+                            Dim fnt = New Font("arial", 18 * HeightScale, FontStyle.Bold)
                             Dim forec = Color.Black
                             p_fraz_t7(x, y, wd, ht, t1, t2, backc, fnt, forec)
                             MainForm.inizio.Text = ""
@@ -1013,7 +1013,7 @@ Partial Module AppleFractionExercise
                             Dim t1 = "3"
                             Dim t2 = "3"
                             Dim backc = Color.Yellow
-                            Dim fnt = New Font("arial", 18 * FontScale, FontStyle.Bold)
+                            Dim fnt = New Font("arial", 18 * HeightScale, FontStyle.Bold)
                             Dim forec = Color.Black
                             p_fraz_t7(x, y, wd, ht, t1, t2, backc, fnt, forec)
                             MainForm.inizio.Text = ""
@@ -1093,7 +1093,7 @@ Partial Module AppleFractionExercise
                             Dim t1 = "4"
                             Dim t2 = "4"
                             Dim backc = Color.Yellow
-                            Dim fnt = New Font("arial", 18 * FontScale, FontStyle.Bold)
+                            Dim fnt = New Font("arial", 18 * HeightScale, FontStyle.Bold)
                             Dim forec = Color.Black
                             p_fraz_t7(x, y, wd, ht, t1, t2, backc, fnt, forec)
                             MainForm.inizio.Text = ""
@@ -1174,7 +1174,7 @@ Partial Module AppleFractionExercise
                             Dim t1 = "4"
                             Dim t2 = "4"
                             Dim backc = Color.Yellow
-                            Dim fnt = New Font("arial", 18 * FontScale, FontStyle.Bold)
+                            Dim fnt = New Font("arial", 18 * HeightScale, FontStyle.Bold)
                             Dim forec = Color.Black
                             p_fraz_t7(x, y, wd, ht, t1, t2, backc, fnt, forec)
                             MainForm.inizio.Text = ""

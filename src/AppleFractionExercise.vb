@@ -12,12 +12,12 @@ Partial Module AppleFractionExercise
 
                         ' The example's numerator "1" goes in the first card only. The seven empty
                         ' cards are left for the pupil.
-                        PrepareLabels7({22}, {32}, {"1", "", "", "", "", "", "", ""}, ExerciseEngine.calc_posx(515, 68, 8, 1), ExerciseEngine.calc_posy(104, 60, 8, 1), {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * FontScale, FontStyle.Bold)})
+                        PrepareLabels7({22}, {32}, {"1", "", "", "", "", "", "", ""}, ExerciseEngine.calc_posx(515, 68, 8, 1), ExerciseEngine.calc_posy(104, 60, 8, 1), {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * HeightScale, FontStyle.Bold)})
 
-                        PrepareLabels7({22}, {32}, {"2", "", "", "", "", "", "", ""}, ExerciseEngine.calc_posx(515, 68, 8, 1), ExerciseEngine.calc_posy(130, 60, 8, 1), {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * FontScale, FontStyle.Bold)})
+                        PrepareLabels7({22}, {32}, {"2", "", "", "", "", "", "", ""}, ExerciseEngine.calc_posx(515, 68, 8, 1), ExerciseEngine.calc_posy(130, 60, 8, 1), {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * HeightScale, FontStyle.Bold)})
                         PrepareImage({1}, {20}, ExerciseEngine.calc_posx(516, 70, 8, 1), ExerciseEngine.calc_posy(127, 60, 8, 1), {mag_imm_picturebox(88).image}, {PictureBoxSizeMode.StretchImage}, New Integer(0) {})
                         Dim pos_x As Object = ExerciseEngine.calc_posx(511, 70, 8, 1)
-                        ApplyLabelLayoutWithText({54}, {40}, {"", "", "", "", "", "", "", ""}, pos_x, ExerciseEngine.calc_posy(100, 60, 8, 1), {New Font("arial", 12 * FontScale, FontStyle.Bold)}, {2}, {1}, {Color.Yellow}, {Color.Black})
+                        ApplyLabelLayoutWithText({54}, {40}, {"", "", "", "", "", "", "", ""}, pos_x, ExerciseEngine.calc_posy(100, 60, 8, 1), {New Font("arial", 12 * HeightScale, FontStyle.Bold)}, {2}, {1}, {Color.Yellow}, {Color.Black})
 
                         ' Cells 1 to 8 hold numerators and cells 9 to 16 hold denominators, one
                         ' pair per strip, so the upper bound is twice the strip count.
@@ -70,11 +70,11 @@ Partial Module AppleFractionExercise
 
 
                         ' The card fraction must equal exactly one strip's fraction for this step.
-                        PrepareLabels7({22}, {32}, {Choose(ActivityStep, 1, 1, 1, 1, 2, "1", 1, 2)}, ExerciseEngine.calc_posx(102, 68, 1, 1), ExerciseEngine.calc_posy(532, 60, 1, 1), {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * FontScale, FontStyle.Bold)})
-                        PrepareLabels7({22}, {32}, {Choose(ActivityStep, 2, 3, 7, 4, 2, 10, 5, 3)}, ExerciseEngine.calc_posx(102, 68, 1, 1), ExerciseEngine.calc_posy(560, 60, 1, 1), {Color.Yellow}, {Color.Black}, New Font() {New Font("arial", 12 * FontScale, FontStyle.Bold)})
+                        PrepareLabels7({22}, {32}, {Choose(ActivityStep, 1, 1, 1, 1, 2, "1", 1, 2)}, ExerciseEngine.calc_posx(102, 68, 1, 1), ExerciseEngine.calc_posy(532, 60, 1, 1), {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * HeightScale, FontStyle.Bold)})
+                        PrepareLabels7({22}, {32}, {Choose(ActivityStep, 2, 3, 7, 4, 2, 10, 5, 3)}, ExerciseEngine.calc_posx(102, 68, 1, 1), ExerciseEngine.calc_posy(560, 60, 1, 1), {Color.Yellow}, {Color.Black}, New Font() {New Font("arial", 12 * HeightScale, FontStyle.Bold)})
                         PrepareImage({2}, {28}, ExerciseEngine.calc_posx(105, 70, 1, 1), ExerciseEngine.calc_posy(556, 60, 1, 1), {mag_imm_picturebox(88).image}, {PictureBoxSizeMode.StretchImage}, New Integer(0) {})
                         Dim pos_x As Object = ExerciseEngine.calc_posx(98, 70, 1, 1)
-                        ApplyLabelLayoutWithText({54}, {40}, {""}, pos_x, ExerciseEngine.calc_posy(530, 60, 1, 1), {New Font("arial", 12 * FontScale, FontStyle.Bold)}, {2}, {1}, {Color.Yellow}, {Color.Black})
+                        ApplyLabelLayoutWithText({54}, {40}, {""}, pos_x, ExerciseEngine.calc_posy(530, 60, 1, 1), {New Font("arial", 12 * HeightScale, FontStyle.Bold)}, {2}, {1}, {Color.Yellow}, {Color.Black})
 
                         For SharedIndex = 1 To 1
                             Table7Cells(SharedIndex).borderstyle = 0

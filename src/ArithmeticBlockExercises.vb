@@ -69,7 +69,7 @@ Module ArithmeticBlockExercises
                 ' Blocks drawn per step: 1100, then 1110, then 1111.
                 arisp = Choose(ActivityStep, 1100, 1110, 1111)
                 p_blocchi_mille_1(arisp)
-                Dim f_a As New Font("arial", 18 * FontScale, FontStyle.Bold)
+                Dim f_a As New Font("arial", 18 * HeightScale, FontStyle.Bold)
                 Dim f_s1() = {f_a}
                 Dim lar1() = {150}
                 Dim lh1() = {45}
@@ -122,7 +122,7 @@ Module ArithmeticBlockExercises
 
 
                 Dim coltx() = {Color.Black}
-                Dim fonte As New Font("arial", 24 * FontScale, FontStyle.Bold)
+                Dim fonte As New Font("arial", 24 * HeightScale, FontStyle.Bold)
                 Dim fonts() = {fonte}
                 Dim ptx, hau, lung, posy, colsfo, tx As Object
                 hau = {100}
@@ -178,7 +178,7 @@ Module ArithmeticBlockExercises
                 postxx = {2}
                 postyx = {1}
                 lcol = {Color.Black}
-                fonts = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                fonts = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                 hau = {70}
                 ptx = {45}
                 lung = {470}
@@ -228,7 +228,7 @@ Module ArithmeticBlockExercises
                 postxx = {2}
                 postyx = {1}
                 lcol = {Color.Black}
-                fonts = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                fonts = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                 hau = {70}
                 ptx = {45}
                 lung = {470}
@@ -239,7 +239,7 @@ Module ArithmeticBlockExercises
                 ' 380, takes the written answer. Both use y = 598 - 45 = 553.
                 ApplyLabelLayout(ptx, hau, tx, lung, posy, coltx, fonts, postxx, postyx, lcol)
 
-                fonts = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                fonts = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                 hau = {70}
                 ptx = {45}
                 lung = {380}
@@ -291,7 +291,7 @@ Module ArithmeticBlockExercises
                 postxx = {2}
                 postyx = {1}
                 lcol = {Color.Black}
-                fonts = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                fonts = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                 hau = {70}
                 ptx = {45}
                 lung = {470}
@@ -302,7 +302,7 @@ Module ArithmeticBlockExercises
 
 
                 lcol = {Color.Black}
-                fonts = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                fonts = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                 hau = {70}
                 ptx = {45}
                 lung = {380}
@@ -354,7 +354,7 @@ Module ArithmeticBlockExercises
                 postxx = {2}
                 postyx = {1}
                 lcol = {Color.Black}
-                fonts = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                fonts = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                 hau = {70}
                 ptx = {45}
                 lung = {470}
@@ -365,7 +365,7 @@ Module ArithmeticBlockExercises
 
 
                 lcol = {Color.Black}
-                fonts = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                fonts = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                 hau = {80}
                 ptx = {45}
                 lung = {380}
@@ -419,7 +419,7 @@ Module ArithmeticBlockExercises
                 postxx = {2}
                 postyx = {1}
                 lcol = {Color.Black}
-                fonts = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                fonts = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                 hau = {70}
                 ptx = {45}
                 lung = {470}
@@ -429,7 +429,7 @@ Module ArithmeticBlockExercises
                 ApplyLabelLayout(ptx, hau, tx, lung, posy, coltx, fonts, postxx, postyx, lcol)
 
                 lcol = {Color.Black}
-                fonts = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                fonts = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                 hau = {70}
                 ptx = {45}
                 lung = {380}
@@ -481,7 +481,7 @@ Module ArithmeticBlockExercises
                 postxx = {2}
                 postyx = {1}
                 lcol = {Color.Black}
-                fonts = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                fonts = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                 hau = {70}
                 ptx = {45}
                 lung = {470}
@@ -490,7 +490,7 @@ Module ArithmeticBlockExercises
                 tx = {arisp}
                 ApplyLabelLayout(ptx, hau, tx, lung, posy, coltx, fonts, postxx, postyx, lcol)
 
-                fonts = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                fonts = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                 hau = {70}
                 ptx = {45}
                 lung = {380}
@@ -540,7 +540,7 @@ Module ArithmeticBlockExercises
                 postxx = {2}
                 postyx = {1}
                 lcol = {Color.Black}
-                fonts = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                fonts = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                 hau = {70}
                 ptx = {45}
                 lung = {470}
@@ -551,7 +551,7 @@ Module ArithmeticBlockExercises
 
 
                 lcol = {Color.Black}
-                fonts = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                fonts = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                 hau = {70}
                 ptx = {45}
                 lung = {380}

@@ -30,7 +30,7 @@ Module ExerciseController
                             p_abaco(540, 350, 10, 450, 4, 0, num)
 
                             Dim lc(0) As System.Drawing.Font
-                            lc(0) = New Font("arial", 14 * FontScale, FontStyle.Bold)
+                            lc(0) = New Font("arial", 14 * HeightScale, FontStyle.Bold)
                             Dim width_l(0) As Integer
                             Dim height_l(0) As Integer
                             width_l(0) = 180
@@ -125,7 +125,7 @@ Module ExerciseController
                             Dim b_col_t(0) As System.Drawing.Color
                             b_col_t(0) = Color.Black
                             Dim t_t(0) As System.Drawing.Font
-                            t_t(0) = New Font("arial", 18 * FontScale, FontStyle.Bold)
+                            t_t(0) = New Font("arial", 18 * HeightScale, FontStyle.Bold)
                             Dim height_t(0) As Integer
                             Dim width_t(0) As Integer
                             Dim posy_t(0) As Integer
@@ -196,7 +196,7 @@ Module ExerciseController
                             If ActivityStep = 8 Then num2 = {n1, n2, n3}
 
                             Dim lc(0) As System.Drawing.Font
-                            lc(0) = New Font("arial", 12 * FontScale, FontStyle.Bold)
+                            lc(0) = New Font("arial", 12 * HeightScale, FontStyle.Bold)
                             Dim width_l(0) As Integer
                             Dim height_l(0) As Integer
                             Dim b_col_l(0) As System.Drawing.Color
@@ -255,7 +255,7 @@ Module ExerciseController
                             Dim f_col_l(0) As System.Drawing.Color
                             f_col_l(0) = Color.Black
                             Dim lc(0) As System.Drawing.Font
-                            lc(0) = New Font("arial", 18 * FontScale, FontStyle.Bold)
+                            lc(0) = New Font("arial", 18 * HeightScale, FontStyle.Bold)
                             Dim width_l(0) As Integer
                             Dim height_l(0) As Integer
                             Dim posy_l(0) As Integer
@@ -304,7 +304,7 @@ Module ExerciseController
                             Dim p_tx(0) As System.Drawing.Color
                             p_tx(0) = Color.Black
                             Dim t_t(0) As System.Drawing.Font
-                            t_t(0) = New Font("courier new", 16 * FontScale, FontStyle.Bold)
+                            t_t(0) = New Font("courier new", 16 * HeightScale, FontStyle.Bold)
                             Dim width_t(0) As Integer
                             Dim height_t(0) As Integer
                             height_t(0) = 30
@@ -371,7 +371,7 @@ Module ExerciseController
                             Dim p_tx(0) As System.Drawing.Color
                             p_tx(0) = Color.Black
                             Dim t_t(0) As System.Drawing.Font
-                            t_t(0) = New Font("courier new", 16 * FontScale, FontStyle.Bold)
+                            t_t(0) = New Font("courier new", 16 * HeightScale, FontStyle.Bold)
                             Dim width_t(0) As Integer
                             Dim height_t(0) As Integer
                             height_t(0) = 30

@@ -228,7 +228,7 @@ Module ExerciseController10
         i_7 = Color.Yellow
         i_8 = Color.LightCyan
         i_9 = Color.GreenYellow
-        Dim font1 = New Object() {New Font("courier new", 16 * FontScale, FontStyle.Bold)}
+        Dim font1 = New Object() {New Font("courier new", 16 * HeightScale, FontStyle.Bold)}
         Dim cordx = New Object() {70}
         Dim cordy = New Object() {60}
         Dim c1x As Object = calc_posx(43, 70, 6, 10)
@@ -249,7 +249,7 @@ Module ExerciseController10
         p_c(cordy, cordx, mm, c1x, c1y, e, font1)
 
         'creo label spiegazioni
-        font1 = New Object() {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+        font1 = New Object() {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
         Dim dimx = New Object() {233, 233, 234, 99}
         Dim dimy = New Object() {50, 50, 50, 28}
         Dim coordx As Object = New Integer() {43, 276, 509, 700}
@@ -264,7 +264,7 @@ Module ExerciseController10
         coordx = New Integer() {43, 43, 43, 43}
         coordy = New Integer() {15, 140, 55, 550}
         scr = New String() {"MATEMATICA 4^ ELEMENTARE (parte prima)", "Esercitazioni", "Premere  il pulsante 'Spiegazioni'per conoscere il funzionamento del programma", ""}
-        font1 = New Object() {New Font("arial", 20 * FontScale, FontStyle.Bold), New Font("arial", 16 * FontScale, FontStyle.Bold), New Font("arial", 12 * FontScale, FontStyle.Bold), New Font("arial", 10 * FontScale, FontStyle.Bold)}
+        font1 = New Object() {New Font("arial", 20 * HeightScale, FontStyle.Bold), New Font("arial", 16 * HeightScale, FontStyle.Bold), New Font("arial", 12 * HeightScale, FontStyle.Bold), New Font("arial", 10 * HeightScale, FontStyle.Bold)}
         Dim alig As Object = New Integer() {2, 2, 2, 1}
         Dim angl As Object = New Integer(3) {}
         Dim coll As Object = New Color() {Color.Transparent}
@@ -273,8 +273,8 @@ Module ExerciseController10
         LabelSlots(4).Visible = True
 
         MainForm.rtb.Width = 700 * rs
-        MainForm.rtb.Height = 430 * FontScale
-        MainForm.rtb.Top = 140 * FontScale
+        MainForm.rtb.Height = 430 * HeightScale
+        MainForm.rtb.Top = 140 * HeightScale
         MainForm.rtb.Left = 43 * rs
         MainForm.rtb.BackColor = Color.Yellow
         MainForm.rtb.BringToFront()

@@ -31,9 +31,9 @@ Module ExerciseController4
                             Dim POSX As Object = {360}
                             Dim POSY As Object = {50}
                             Dim TE As Object = {""}
-                            ' The font size grows with FontScale: at 1.5 the 20-point font becomes
+                            ' The font size grows with HeightScale: at 1.5 the 20-point font becomes
                             ' 30 points.
-                            Dim fo As Object = {New Font("arial", 20 * FontScale, FontStyle.Bold)}
+                            Dim fo As Object = {New Font("arial", 20 * HeightScale, FontStyle.Bold)}
                             Dim co As Object = {Color.Yellow}
                             Dim cof As Object = {Color.Black}
                             Dim W As Object = {100}
@@ -102,7 +102,7 @@ Module ExerciseController4
                             Dim POSX As Object = {400}
                             Dim POSY As Object = {50}
                             Dim TE As Object = {""}
-                            Dim fo As Object = {New Font("arial", 20 * FontScale, FontStyle.Bold)}
+                            Dim fo As Object = {New Font("arial", 20 * HeightScale, FontStyle.Bold)}
                             Dim co As Object = {Color.Yellow}
                             Dim cof As Object = {Color.Black}
                             Dim W As Object = {80}
@@ -162,7 +162,7 @@ Module ExerciseController4
                             Dim POSX As Object = {120}
                             Dim POSY As Object = {50}
                             Dim TE As Object = {""}
-                            Dim fo As Object = {New Font("arial", 20 * FontScale, FontStyle.Bold)}
+                            Dim fo As Object = {New Font("arial", 20 * HeightScale, FontStyle.Bold)}
                             Dim co As Object = {Color.Yellow}
                             Dim cof As Object = {Color.Black}
                             Dim W As Object = {270}
@@ -223,7 +223,7 @@ Module ExerciseController4
                             Dim POSX As Object = {120}
                             Dim POSY As Object = {50}
                             Dim TE As Object = {""}
-                            Dim fo As Object = {New Font("arial", 20 * FontScale, FontStyle.Bold)}
+                            Dim fo As Object = {New Font("arial", 20 * HeightScale, FontStyle.Bold)}
                             Dim co As Object = {Color.Yellow}
                             Dim cof As Object = {Color.Black}
                             Dim W As Object = {270}
@@ -293,7 +293,7 @@ Module ExerciseController4
                             Dim bor As Object = {2}
                             Dim al As Object = {1}
                             Dim cof As Object = {Color.Black}
-                            Dim fo As Object = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            Dim fo As Object = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             Dim POSX As Object = {120}
                             Dim POSY As Object = {50}
                             Dim W As Object = {220}
@@ -404,7 +404,7 @@ Module ExerciseController4
                             Dim bor As Object = {2}
                             Dim al As Object = {1}
                             Dim cof As Object = {Color.Black}
-                            Dim fo As Object = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            Dim fo As Object = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             Dim POSX As Object = {120}
                             Dim POSY As Object = {50}
                             Dim W As Object = {220}

@@ -46,7 +46,7 @@ Module ExerciseController5
                     pos_y_bot = New Integer() {270}
                     Dim c_bot = New Color() {Color.DarkGray}
                     Dim txt_bot = New String() {"Da dieci decine", "Da dieci unità", "Da dieci decimi", "Da dieci centesimi"}
-                    Dim font_bot = New Font() {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                    Dim font_bot = New Font() {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
                     Call p_c(n_bot, pos_y_bot, txt_bot, pos_x_bot, pos_y_bot1, c_bot, font_bot)
 
                     ' The correct button index equals the step because txt_bot is ordered to match
@@ -189,7 +189,7 @@ Module ExerciseController5
 
                     Dim n_font = New Integer() {100}
                     Dim n_colore = New Integer() {40}
-                    Dim font = New Font() {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                    Dim font = New Font() {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                     Dim c_font = New Color() {Color.Yellow}
                     Dim txt = New String() {""}
 
@@ -295,7 +295,7 @@ Module ExerciseController5
                     Dim pos_3_risp1 = Choose(ActivityStep, 1, 3, 2, 2, 1, 3, 2, 1)
 
                     n_colore = New Integer() {270}
-                    Dim font = New Font() {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                    Dim font = New Font() {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
 
                     Dim col_bot = New Color() {Color.DarkGray}
                     p_c(n_font, n_colore, pos_3_risp, pos_v_1, pos_v_2, col_bot, font)
@@ -348,7 +348,7 @@ Module ExerciseController5
                     Dim n_font = New Integer() {2}
                     Dim n_colore = New Integer() {1}
                     Dim c_font As Color() = New Color() {Color.Black}
-                    Dim font As Font() = New Font() {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                    Dim font As Font() = New Font() {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                     Dim posx_label = New Integer() {90}
                     Dim posy_label = New Integer() {40}
                     Dim pos_x = New Integer() {200}

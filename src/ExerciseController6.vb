@@ -77,7 +77,7 @@ Module ExerciseController6
                 If risultato = "inizio" Then
                     p_cons8("Scomponi i seguenti numeri come nell'esempio.", 90, 18, 12, 6, True, spieg_scrivi, 1)
                     Dim colori_formula0() As System.Drawing.Color = {Color.Black}
-                    Dim font_formula0() As System.Drawing.Font = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                    Dim font_formula0() As System.Drawing.Font = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                     Dim base_max_formula() As Integer = {400}
                     Dim altezza_max_formula() As Integer = {34}
                     Dim x_form As Object = calc_posx(80, 105, 10, 1)
@@ -188,7 +188,7 @@ Module ExerciseController6
                 If risultato = "inizio" Then
                     p_cons8("Scomponi i seguenti numeri come nell'esempio.", 90, 18, 12, 6, True, spieg_scrivi, 1)
                     Dim colori_formula0() As System.Drawing.Color = {Color.Black}
-                    Dim font_formula0() As System.Drawing.Font = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                    Dim font_formula0() As System.Drawing.Font = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                     Dim base_max_formula() As Integer = {400}
                     Dim altezza_max_formula() As Integer = {34}
                     Dim x_form As Object = calc_posx(80, 105, 10, 1)

@@ -19,7 +19,7 @@ Module ExerciseController7
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
                             p_cons8("Incolonna correttamente il secondo numero decimale di questa addizione  osservando dove si sposta il cursore e poi esegui il calcolo. Per incominciare premi 'Invio' e segui le istruzioni che appariranno su questo pannello.", 120, 12, 12, 9, True, "", 1)
-                            ApplyLabelLayout({50}, {273}, {"8,37+54,95="}, {150}, {130}, {Color.Orange}, {New Font("arial", 22 * FontScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
+                            ApplyLabelLayout({50}, {273}, {"8,37+54,95="}, {150}, {130}, {Color.Orange}, {New Font("arial", 22 * HeightScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
                             ' The grid size given here (7 and 5) matches the pair passed to
                             ' att_operaz_2 in step 2, and every exercise keeps the two equal. The
                             ' first addend sits on row 2 with its units digit and comma sharing
@@ -66,7 +66,7 @@ Module ExerciseController7
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
                             p_cons8("Incolonna correttamente ed esegui il calcolo. Per incominciare premi 'Invio' e segui le istruzioni che appariranno su questo pannello.", 120, 12, 12, 9, True, "", 1)
-                            ApplyLabelLayout({50}, {273}, {"49,75+37,8="}, {150}, {130}, {Color.Orange}, {New Font("arial", 22 * FontScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
+                            ApplyLabelLayout({50}, {273}, {"49,75+37,8="}, {150}, {130}, {Color.Orange}, {New Font("arial", 22 * HeightScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
                             p_operaz(150, 200, 40, 40, 7, 5, {"4", "9,", "7", "5", "+"}, {2, 3, 4, 5, 6}, {2, 2, 2, 2, 2}, {2}, {4}, {5}, 20, 0)
                             att_niente()
                         End If
@@ -103,7 +103,7 @@ Module ExerciseController7
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
                             p_cons8("Incolonna correttamente ed esegui il calcolo. Per incominciare premi 'Invio' e segui le istruzioni che appariranno su questo pannello.", 120, 12, 12, 9, True, "", 1)
-                            ApplyLabelLayout({50}, {273}, {"141,2 + 788,95 ="}, {150}, {130}, {Color.Orange}, {New Font("arial", 22 * FontScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
+                            ApplyLabelLayout({50}, {273}, {"141,2 + 788,95 ="}, {150}, {130}, {Color.Orange}, {New Font("arial", 22 * HeightScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
                             p_operaz(150, 200, 40, 40, 8, 5, {"1", "4", "1,", "2", "+"}, {2, 3, 4, 5, 7}, {2, 2, 2, 2, 2}, {2}, {4}, {5}, 20, 0)
                             att_niente()
                         End If
@@ -138,7 +138,7 @@ Module ExerciseController7
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
                             p_cons8("Incolonna correttamente ed esegui il calcolo. Per incominciare premi 'Invio' e segui le istruzioni che appariranno su questo pannello.", 120, 12, 12, 9, True, "", 1)
-                            ApplyLabelLayout({50}, {273}, {"653,2 + 38,49 ="}, {150}, {130}, {Color.Orange}, {New Font("arial", 22 * FontScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
+                            ApplyLabelLayout({50}, {273}, {"653,2 + 38,49 ="}, {150}, {130}, {Color.Orange}, {New Font("arial", 22 * HeightScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
                             p_operaz(150, 200, 40, 40, 8, 5, {"6", "5", "3,", "2", "+"}, {2, 3, 4, 5, 7}, {2, 2, 2, 2, 2}, {2}, {4}, {5}, 20, 0)
                             att_niente()
                         End If
@@ -170,7 +170,7 @@ Module ExerciseController7
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
                             p_cons8("Incolonna correttamente ed esegui il calcolo. Per incominciare premi 'Invio' e segui le istruzioni che appariranno su questo pannello.", 120, 12, 12, 9, True, "", 1)
-                            ApplyLabelLayout({50}, {273}, {"2300 + 49,28 ="}, {150}, {130}, {Color.Orange}, {New Font("arial", 22 * FontScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
+                            ApplyLabelLayout({50}, {273}, {"2300 + 49,28 ="}, {150}, {130}, {Color.Orange}, {New Font("arial", 22 * HeightScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
                             ' 2300 has no comma, so its units digit 0 is in column 5, where the
                             ' second addend puts its 9 and comma. The grid widens to 9 columns to
                             ' hold the result 2349,28.
@@ -208,7 +208,7 @@ Module ExerciseController7
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
                             p_cons8("Incolonna correttamente ed esegui il calcolo da solo.", 120, 12, 12, 9, True, "", 1)
-                            ApplyLabelLayout({50}, {383}, {"47,5 + 131,2 + 2304,8="}, {110}, {130}, {Color.Orange}, {New Font("arial", 22 * FontScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
+                            ApplyLabelLayout({50}, {383}, {"47,5 + 131,2 + 2304,8="}, {110}, {130}, {Color.Orange}, {New Font("arial", 22 * HeightScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
                             p_operaz(150, 200, 40, 40, 8, 6, {"4", "7,", "5", "+"}, {4, 5, 6, 7}, {2, 2, 2, 2}, {2}, {5}, {6}, 20, 0)
                             ' 47,5 + 131,2 + 2304,8 = 2483,5. The result is typed 5, 3, comma, 8,
                             ' 4, 2 in columns 6 down to 2. New Integer(0) {} is a one-element
@@ -230,7 +230,7 @@ Module ExerciseController7
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
                             p_cons8("Incolonna correttamente ed esegui il calcolo da solo.", 120, 12, 12, 9, True, "", 1)
-                            ApplyLabelLayout({50}, {383}, {"7,8 + 6,25 + 0,01 ="}, {110}, {130}, {Color.Orange}, {New Font("arial", 22 * FontScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
+                            ApplyLabelLayout({50}, {383}, {"7,8 + 6,25 + 0,01 ="}, {110}, {130}, {Color.Orange}, {New Font("arial", 22 * HeightScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
                             p_operaz(150, 200, 40, 40, 7, 6, {"7,", "8", "+"}, {3, 4, 6}, {2, 2, 2}, {2}, {5}, {5}, 20, 0)
                             ' 7,8 + 6,25 + 0,01 = 14,06. The result is typed 6, 0, 4, comma, 1 in
                             ' columns 5 down to 2.
@@ -251,7 +251,7 @@ Module ExerciseController7
                         memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing)
                         If stato = "inizio" Then
                             p_cons8("Incolonna correttamente ed esegui il calcolo da solo.", 120, 12, 12, 9, True, "", 1)
-                            ApplyLabelLayout({50}, {383}, {"16,2 + 4,95 + 0,7 ="}, {110}, {130}, {Color.Orange}, {New Font("arial", 22 * FontScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
+                            ApplyLabelLayout({50}, {383}, {"16,2 + 4,95 + 0,7 ="}, {110}, {130}, {Color.Orange}, {New Font("arial", 22 * HeightScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
                             p_operaz(150, 200, 40, 40, 7, 6, {"1", "6,", "2", "+"}, {2, 3, 4, 6}, {2, 2, 2, 2}, {2}, {5}, {5}, 20, 0)
                             att_operaz_2({"4", ",", "9", "5", "+", "0", ",", "7", "=", "5", "8", "1", ",", "2"}, {3, 3, 4, 5, 6, 3, 3, 4, 6, 5, 4, 3, 3, 2},
                                          {3, 3, 3, 3, 3, 4, 4, 4, 4, 5, 5, 5, 5, 5}, {9}, New Object() {"Metti la virgola", "Ora metti le altre cifre.", "Metti la virgola"}, New Integer(0) {}, 7, 6, 1)

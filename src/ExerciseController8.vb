@@ -36,7 +36,7 @@ Module ExerciseController8
                                 Dim te5$ = "In tutto la scuola spender" & "à" & " ....... euro."
                                 Dim colt, fonts
                                 colt = {Color.Black}
-                                fonts = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                                fonts = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                                 Dim b_y, bord, x_0, x_1, t, colf
                                 b_y = {300, 300, 300, 300, 550}
                                 bord = {28}
@@ -46,7 +46,7 @@ Module ExerciseController8
                                 t = {te1, te2, te3, te4, te5}
                                 ' Five texts: four data rows and the answer sentence. b_y, x_0,
                                 ' x_1 and t each hold five values, one per text. The font size is
-                                ' scaled by FontScale.
+                                ' scaled by HeightScale.
                                 prep_tx.PrepareTable(bord, b_y, t, x_0, x_1, colf, colt, fonts)
                                 b_y = {250}
                                 bord = {30}
@@ -387,7 +387,7 @@ Module ExerciseController8
                                 Dim te5$ = "Al signor Rossi sono rimasti ....... euro."
                                 Dim colt, fonts
                                 colt = {Color.Black}
-                                fonts = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                                fonts = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                                 Dim b_y, bord, x_0, x_1, t, colf
                                 b_y = {300, 300, 300, 300, 550}
                                 bord = {28}

@@ -110,9 +110,9 @@ Module ExerciseFlow
         MainForm.Show()
         MainForm.WindowState = FormWindowState.Maximized
         ' These arrays are read by index, so entry i of each describes the same button.
-        Dim font() = New Font() {New Font("arial", 12 * FontScale, FontStyle.Bold),
-                                  New Font("arial", 12 * FontScale, FontStyle.Bold),
-                                  New Font("arial", 10 * FontScale, FontStyle.Bold)}
+        Dim font() = New Font() {New Font("arial", 12 * HeightScale, FontStyle.Bold),
+                                  New Font("arial", 12 * HeightScale, FontStyle.Bold),
+                                  New Font("arial", 10 * HeightScale, FontStyle.Bold)}
         Dim al() = New Integer() {150, 150, 100}
         Dim ta() = New Integer() {50, 50, 28}
         Dim le() = New Integer() {140, 540, 700}
@@ -136,7 +136,7 @@ Module ExerciseFlow
         Dim inft() As Integer = {2}
         Dim imm(0) As Integer
         Dim col1() = New Color() {Color.Black}
-        font = New Font() {New Font("arial", 36 * FontScale, FontStyle.Bold)}
+        font = New Font() {New Font("arial", 36 * HeightScale, FontStyle.Bold)}
         al = New Integer() {540}
         ta = New Integer() {60}
         le = New Integer() {130}

@@ -132,34 +132,34 @@ Module int_ri_vis
         stili2 = {2} : dimi2 = {1} : bencoli = {Color.Black}
         ' Heights and tops are scaled by RecordHeader, and widths and lefts by RecordSet,
         ' throughout the layout.
-        benfo = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+        benfo = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
         xx2 = {70} : yy2 = {40}
         xb = calc_posx(78 - 35, 41 + 30, 6, 10) ' 43, 71, 6, 10
         yb = calc_posy(237 + 33, 8 + 33, 6, 10) '270, 41, 6, 10
         bencol = {Color.White} : bentst = {""}
         ApplyLabelLayout(yy2, xx2, bentst, xb, yb, bencol, benfo, stili2, dimi2, bencoli)
-        benfo = {New Font("arial", 10 * FontScale, FontStyle.Bold)}
+        benfo = {New Font("arial", 10 * HeightScale, FontStyle.Bold)}
         xx2 = {99} : yy2 = {28} : xb = {700} : yb = {571}
         ' This single button is labelled "Ritorno" and placed at 700, 571.
         bencol = {Color.DarkGray} : bentst = {"Ritorno"}
         p_c(yy2, xx2, bentst, xb, yb, bencol, benfo)
         xx2 = {750} : yy2 = {70} : bentst = {""} : xb = {25} : yb = {520}
-        benfo = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+        benfo = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
         stili2 = {1}
         dimi2 = {0}  ' vuoto
         bencol = {Color.Transparent} : bencoli = {Color.White}
         p_l_trasp(yy2, xx2, bentst, xb, yb, benfo, stili2, dimi2, bencol, bencoli)
-        MainForm.porta_cons.Height = 220 * FontScale : MainForm.porta_cons.Width = 780 * rs
-        MainForm.porta_cons.Top = 20 * FontScale : MainForm.porta_cons.Left = 5 * rs
-        MainForm.porta_cons.Font = New Font("arial", 12 * FontScale)
+        MainForm.porta_cons.Height = 220 * HeightScale : MainForm.porta_cons.Width = 780 * rs
+        MainForm.porta_cons.Top = 20 * HeightScale : MainForm.porta_cons.Left = 5 * rs
+        MainForm.porta_cons.Font = New Font("arial", 12 * HeightScale)
         MainForm.porta_cons.AutoSize = False : MainForm.porta_cons.BorderStyle = 0
         MainForm.porta_cons.BackColor = Color.Transparent : MainForm.porta_cons.ForeColor = Color.Black
         MainForm.porta_cons.Visible = True : MainForm.porta_cons.Enabled = True
         ' porta_cons becomes a borderless, transparent 780 by 220 text area near the top that
         ' shows spieg_ri_vis2.
         MainForm.porta_cons.Text = spieg_ri_vis2
-        MainForm.sfondo.Height = 608 * FontScale : MainForm.sfondo.Width = 808 * rs
-        MainForm.sfondo.Left = -4 * rs : MainForm.sfondo.Top = -6 * FontScale
+        MainForm.sfondo.Height = 608 * HeightScale : MainForm.sfondo.Width = 808 * rs
+        MainForm.sfondo.Left = -4 * rs : MainForm.sfondo.Top = -6 * HeightScale
         MainForm.sfondo.Image = MagnifierForm1.PictureBox3.Image
         MainForm.sfondo.SizeMode = 0 ' 1 =>strecth; 2=>autosize; 3=>center
         ' The background picture is assigned but kept hidden and disabled.

@@ -277,9 +277,9 @@ Module ExerciseLesson
                     Dim t_r, font, lar As Object
                     ' 3 × 2 = 6 matches the six entries in tx.
                     t_r = calc_posx(100, 300, 3, 2) : lar = calc_posy(450, 28, 3, 2)
-                    ' The size is scaled by FontScale. Courier New is monospaced, so the
+                    ' The size is scaled by HeightScale. Courier New is monospaced, so the
                     ' space-padded names in tx line up their "=" signs.
-                    font = New Font() {New Font("courier new", 14 * (FontScale), FontStyle.Bold)}
+                    font = New Font() {New Font("courier new", 14 * (HeightScale), FontStyle.Bold)}
                     Dim str, col_car, col_scr As Object
                     str = New Int32() {1}
                     col_car = New Int32(0) {}
@@ -409,7 +409,7 @@ Module ExerciseLesson
                     tx = New String() {"Marmolada = 3342", "Ortles    = 3899", "Etna      = 3269", "Maiella   = 2795", "M.Bianco  = 4810", ""}
                     Dim t_r, font, lar As Object
                     t_r = calc_posx(50, 300, 3, 2) : lar = calc_posy(450, 28, 3, 2)
-                    font = New Font() {New Font("courier new", 14 * (FontScale), FontStyle.Bold)}
+                    font = New Font() {New Font("courier new", 14 * (HeightScale), FontStyle.Bold)}
                     Dim str, col_car, col_scr As Object
                     str = New Int32() {1}
                     col_car = New Int32(0) {}
@@ -527,7 +527,7 @@ Module ExerciseLesson
                     tx = New String() {"Peugeot     = 4", "Fiat        = 8", "Alfa Romeo  = 2", "Renault     = 3", "altre       = 5", ""}
                     Dim t_r, font, lar As Object
                     t_r = calc_posx(50, 300, 3, 2) : lar = calc_posy(450, 28, 3, 2)
-                    font = New Font() {New Font("courier new", 14 * (FontScale), FontStyle.Bold)}
+                    font = New Font() {New Font("courier new", 14 * (HeightScale), FontStyle.Bold)}
                     Dim str, col_car, col_scr As Object
                     str = New Int32() {1}
                     col_car = New Int32(0) {}
@@ -642,7 +642,7 @@ Module ExerciseLesson
                     Dim t_r, font, lar As Object
                     ' 2 × 2 = 4 matches the four entries in tx.
                     t_r = calc_posx(50, 300, 2, 2) : lar = calc_posy(450, 28, 2, 2)
-                    font = New Font() {New Font("courier new", 14 * (FontScale), FontStyle.Bold)}
+                    font = New Font() {New Font("courier new", 14 * (HeightScale), FontStyle.Bold)}
                     Dim str, col_car, col_scr As Object
                     str = New Int32() {1}
                     col_car = New Int32(0) {}
@@ -757,7 +757,7 @@ Module ExerciseLesson
                     tx = New String() {"Insegnante  = 50", "Medico      = 60", "Avvocato    = 30", "Giornalista = 15"}
                     Dim t_r, font, lar As Object
                     t_r = calc_posx(50, 300, 2, 2) : lar = calc_posy(450, 28, 2, 2)
-                    font = New Font() {New Font("courier new", 14 * (FontScale), FontStyle.Bold)}
+                    font = New Font() {New Font("courier new", 14 * (HeightScale), FontStyle.Bold)}
                     Dim str, col_car, col_scr As Object
                     str = New Int32() {1}
                     col_car = New Int32(0) {}

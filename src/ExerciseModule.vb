@@ -17,7 +17,7 @@ Module ExerciseModule
                             Dim tp = spieg_scrivi
                             p_cons8(tx, 90, 18, 12, 1, True, tp, 1)
                             Dim ddt = {Color.Black}
-                            Dim aax = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            Dim aax = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             Dim a = {95}
                             Dim b = {45}
                             Dim j = calc_posx(10, 105, 5, 5)
@@ -70,7 +70,7 @@ Module ExerciseModule
                             Dim tp = spieg_scrivi
                             p_cons8(tx, 90, 18, 12, 2, True, tp, 1)
                             Dim ddt = {Color.Black}
-                            Dim aax = {New Font("Arial", 18 * FontScale, FontStyle.Bold)}
+                            Dim aax = {New Font("Arial", 18 * HeightScale, FontStyle.Bold)}
                             Dim a = {95}
                             Dim b = {45}
                             Dim j = calc_posx(10, 105, 5, 5)
@@ -109,7 +109,7 @@ Module ExerciseModule
                             Dim tp = spieg_scrivi
                             p_cons8(tx, 90, 18, 12, 3, True, tp, 1)
                             Dim ddt = {Color.Black}
-                            Dim aax = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            Dim aax = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             Dim a = {95}
                             Dim b = {45}
                             Dim j = calc_posx(10, 105, 5, 5)
@@ -148,7 +148,7 @@ Module ExerciseModule
                             Dim tp = spieg_scrivi
                             p_cons8(tx, 90, 18, 12, 4, True, tp, 1)
                             Dim ddt = {Color.Black}
-                            Dim aax = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            Dim aax = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             Dim a = {95}
                             Dim b = {45}
                             Dim j = calc_posx(10, 105, 5, 5)
@@ -189,7 +189,7 @@ Module ExerciseModule
                             Dim tp = spieg_scrivi
                             p_cons8(tx, 90, 18, 12, 4, True, tp, 1)
                             Dim ddt = {Color.Black}
-                            Dim aax = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            Dim aax = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             Dim a = {95}
                             Dim b = {45}
                             Dim j = calc_posx(10, 105, 5, 5)
@@ -228,7 +228,7 @@ Module ExerciseModule
                             Dim tp = spieg_scrivi
                             p_cons8(tx, 90, 18, 12, 4, True, tp, 1)
                             Dim ddt = {Color.Black}
-                            Dim aax = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            Dim aax = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             Dim a = {95}
                             Dim b = {45}
                             Dim j = calc_posx(10, 105, 5, 5)

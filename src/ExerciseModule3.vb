@@ -55,8 +55,8 @@ Module ExerciseModule3
                         ' question texts.
                         posx_paralleo = calc_posx(5, 200, 4, 1)
                         posy_parallelo = calc_posy(210, 100, 4, 1)
-                        ' The base size of 10 points is multiplied by FontScale.
-                        Dim caratt_prob_11 As Font() = {New Font("Arial", 10 * FontScale, FontStyle.Bold)}
+                        ' The base size of 10 points is multiplied by HeightScale.
+                        Dim caratt_prob_11 As Font() = {New Font("Arial", 10 * HeightScale, FontStyle.Bold)}
                         Dim num_spaz_prob_11, dim_num_spaz_prob_11, liv_col As Integer()
                         Dim col_fonte_num_spaz_prob_11 As Color()
                         num_spaz_prob_11 = {1}
@@ -158,7 +158,7 @@ Module ExerciseModule3
                         Dim posx_paralleo, posy_parallelo As Object
                         posx_paralleo = calc_posx(5, 200, 4, 1)
                         posy_parallelo = calc_posy(210, 100, 4, 1)
-                        Dim caratt_prob_11 As Font() = {New Font("Arial", 10 * FontScale, FontStyle.Bold)}
+                        Dim caratt_prob_11 As Font() = {New Font("Arial", 10 * HeightScale, FontStyle.Bold)}
                         Dim num_spaz_prob_11, dim_num_spaz_prob_11, liv_col As Integer()
                         Dim col_fonte_num_spaz_prob_11 As Color()
                         num_spaz_prob_11 = {1}
@@ -248,7 +248,7 @@ Module ExerciseModule3
                         Dim posx_paralleo, posy_parallelo As Object
                         posx_paralleo = calc_posx(5, 200, 4, 1)
                         posy_parallelo = calc_posy(210, 100, 4, 1)
-                        Dim caratt_prob_11 As Font() = {New Font("Arial", 10 * FontScale, FontStyle.Bold)}
+                        Dim caratt_prob_11 As Font() = {New Font("Arial", 10 * HeightScale, FontStyle.Bold)}
                         Dim num_spaz_prob_11, dim_num_spaz_prob_11, liv_col As Integer()
                         Dim col_fonte_num_spaz_prob_11 As Color()
                         num_spaz_prob_11 = {1}
@@ -339,7 +339,7 @@ Module ExerciseModule3
                         posx_paralleo = calc_posx(5, 200, 2, 1)
                         ' 150 here against 100 with four questions.
                         posy_parallelo = calc_posy(250, 150, 2, 1)
-                        Dim caratt_prob_11 As Font() = {New Font("Arial", 10 * FontScale, FontStyle.Bold)}
+                        Dim caratt_prob_11 As Font() = {New Font("Arial", 10 * HeightScale, FontStyle.Bold)}
                         Dim num_spaz_prob_11, dim_num_spaz_prob_11, liv_col As Integer()
                         Dim col_fonte_num_spaz_prob_11 As Color()
                         num_spaz_prob_11 = {1}
@@ -425,7 +425,7 @@ Module ExerciseModule3
                         Dim posx_paralleo, posy_parallelo As Object
                         posx_paralleo = calc_posx(5, 200, 2, 1)
                         posy_parallelo = calc_posy(250, 150, 2, 1)
-                        Dim caratt_prob_11 As Font() = {New Font("Arial", 10 * FontScale, FontStyle.Bold)}
+                        Dim caratt_prob_11 As Font() = {New Font("Arial", 10 * HeightScale, FontStyle.Bold)}
                         Dim num_spaz_prob_11, dim_num_spaz_prob_11, liv_col As Integer()
                         Dim col_fonte_num_spaz_prob_11 As Color()
                         num_spaz_prob_11 = {1}
@@ -505,7 +505,7 @@ Module ExerciseModule3
                         Dim posx_paralleo, posy_parallelo As Object
                         posx_paralleo = calc_posx(5, 200, 2, 1)
                         posy_parallelo = calc_posy(250, 150, 2, 1)
-                        Dim caratt_prob_11 As Font() = {New Font("Arial", 10 * FontScale, FontStyle.Bold)}
+                        Dim caratt_prob_11 As Font() = {New Font("Arial", 10 * HeightScale, FontStyle.Bold)}
                         Dim num_spaz_prob_11, dim_num_spaz_prob_11, liv_col As Integer()
                         Dim col_fonte_num_spaz_prob_11 As Color()
                         num_spaz_prob_11 = {1}
@@ -586,7 +586,7 @@ Module ExerciseModule3
                         Dim posx_paralleo, posy_parallelo As Object
                         posx_paralleo = calc_posx(5, 200, 2, 1)
                         posy_parallelo = calc_posy(250, 150, 2, 1)
-                        Dim caratt_prob_11 As Font() = {New Font("Arial", 10 * FontScale, FontStyle.Bold)}
+                        Dim caratt_prob_11 As Font() = {New Font("Arial", 10 * HeightScale, FontStyle.Bold)}
                         Dim num_spaz_prob_11, dim_num_spaz_prob_11, liv_col As Integer()
                         Dim col_fonte_num_spaz_prob_11 As Color()
                         num_spaz_prob_11 = {1}
@@ -663,7 +663,7 @@ Module ExerciseModule3
                         Dim posx_paralleo, posy_parallelo As Object
                         posx_paralleo = calc_posx(5, 200, 2, 1)
                         posy_parallelo = calc_posy(250, 150, 2, 1)
-                        Dim caratt_prob_11 As Font() = {New Font("Arial", 10 * FontScale, FontStyle.Bold)}
+                        Dim caratt_prob_11 As Font() = {New Font("Arial", 10 * HeightScale, FontStyle.Bold)}
                         Dim num_spaz_prob_11, dim_num_spaz_prob_11, liv_col As Integer()
                         Dim col_fonte_num_spaz_prob_11 As Color()
                         num_spaz_prob_11 = {1}
@@ -740,7 +740,7 @@ Module ExerciseModule3
                         Dim posx_paralleo, posy_parallelo As Object
                         posx_paralleo = calc_posx(5, 200, 2, 1)
                         posy_parallelo = calc_posy(250, 150, 2, 1)
-                        Dim caratt_prob_11 As Font() = {New Font("Arial", 10 * FontScale, FontStyle.Bold)}
+                        Dim caratt_prob_11 As Font() = {New Font("Arial", 10 * HeightScale, FontStyle.Bold)}
                         Dim num_spaz_prob_11, dim_num_spaz_prob_11, liv_col As Integer()
                         Dim col_fonte_num_spaz_prob_11 As Color()
                         num_spaz_prob_11 = {1}

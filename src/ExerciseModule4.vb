@@ -98,8 +98,8 @@ Module ExerciseModule4
 
                                 Dim ltp_i = calc_posx(50, 300, 3, 2)
                                 Dim tpp_y = calc_posy(450, 28, 3, 2)
-                                ' The size is 14 points times FontScale.
-                                Dim cf_testo = New Font() {New Font("courier new", 14 * FontScale, FontStyle.Bold)}
+                                ' The size is 14 points times HeightScale.
+                                Dim cf_testo = New Font() {New Font("courier new", 14 * HeightScale, FontStyle.Bold)}
                                 Dim allineam_sx = New Integer() {1}
                                 Dim righe_inclin = New Integer() {0}
                                 Dim colori_caratt = New Color() {Color.Black}
@@ -285,7 +285,7 @@ Module ExerciseModule4
 
                                 Dim ltp_i = calc_posx(50, 300, 3, 2)
                                 Dim tpp_y = calc_posy(480, 28, 3, 2)
-                                Dim cf_testo = New Font() {New Font("courier new", 14 * FontScale, FontStyle.Bold)}
+                                Dim cf_testo = New Font() {New Font("courier new", 14 * HeightScale, FontStyle.Bold)}
                                 Dim allineam_sx = New Integer() {1}
                                 Dim righe_inclin = New Integer() {0}
                                 Dim colori_caratt = New Color() {Color.Black}
@@ -463,7 +463,7 @@ Module ExerciseModule4
 
                                 Dim ltp_i = calc_posx(50, 300, 3, 2)
                                 Dim tpp_y = calc_posy(480, 28, 3, 2)
-                                Dim cf_testo = New Font() {New Font("courier new", 14 * FontScale, FontStyle.Bold)}
+                                Dim cf_testo = New Font() {New Font("courier new", 14 * HeightScale, FontStyle.Bold)}
                                 Dim allineam_sx = New Integer() {1}
                                 Dim righe_inclin = New Integer() {0}
                                 Dim colori_caratt = New Color() {Color.Black}

@@ -13,7 +13,7 @@ Module ExercisePrep
         col_sfondo = {Color.Black}
         ' Font sizes are multiplied by RecordHeader, the same factor that scales heights and top
         ' positions elsewhere in this module.
-        font_intestaz = {New Font("Arial", variabili_public.FontScale * 18, FontStyle.Bold)}
+        font_intestaz = {New Font("Arial", variabili_public.HeightScale * 18, FontStyle.Bold)}
         larg_small = {larg}
         alt_small = {34}
         ' Positions for the text-box row come from ExerciseEngine; the same call pattern is used
@@ -30,7 +30,7 @@ Module ExercisePrep
         Pos_x = {180, 70, 70}
         Pos_y = {100, 150, 170}
         dati = {"Tatiera a video", "Cronometro", "0.0"}
-        font_piccolo = {New Font("arial", variabili_public.FontScale * 8, FontStyle.Bold), "arial", variabili_public.FontScale * 10, FontStyle.Bold, "arial", variabili_public.FontScale * 24, FontStyle.Bold}
+        font_piccolo = {New Font("arial", variabili_public.HeightScale * 8, FontStyle.Bold), "arial", variabili_public.HeightScale * 10, FontStyle.Bold, "arial", variabili_public.HeightScale * 24, FontStyle.Bold}
         prof_rilievo = {2}
         d_rilievo = {1}
         col_sfondo = {Color.DarkGray, Color.DarkGray, Color.White}
@@ -39,7 +39,7 @@ Module ExercisePrep
 
         ' The keypad reuses larg_small, alt_small and col_sfondo with single values, and dati is
         ' replaced by the ten digit captions, so the earlier text-box data is no longer held here.
-        font_piccolo = {New Font("arial", variabili_public.FontScale * 18, FontStyle.Bold)}
+        font_piccolo = {New Font("arial", variabili_public.HeightScale * 18, FontStyle.Bold)}
         larg_small = {100}
         alt_small = {42}
         Pos_x = ExerciseEngine.calc_posx(180, 42, 10, 1)
@@ -58,7 +58,7 @@ Module ExercisePrep
     Sub p_risposta_c_6(x, y, larg, alt, car, dati)
         Dim larg_small, alt_small, Pos_x, Pos_y, font_piccolo, col_sfondo
 
-        font_piccolo = {New Font("arial", variabili_public.FontScale * car, FontStyle.Bold)}
+        font_piccolo = {New Font("arial", variabili_public.HeightScale * car, FontStyle.Bold)}
         larg_small = {larg}
         alt_small = {alt}
         Pos_x = ExerciseEngine.calc_posx(x, 0, UBound(dati) + 1, 1)
@@ -82,11 +82,11 @@ Module ExercisePrep
     Sub p_schermo()
 
         With MainForm.BackButton
-            .Height = variabili_public.FontScale * 30
+            .Height = variabili_public.HeightScale * 30
             .Width = variabili_public.rs * 80
             .Left = variabili_public.rs * 720
-            .Top = variabili_public.FontScale * 570
-            .Font = New Font("arial", variabili_public.FontScale * 12, FontStyle.Bold)
+            .Top = variabili_public.HeightScale * 570
+            .Font = New Font("arial", variabili_public.HeightScale * 12, FontStyle.Bold)
             .Text = "Ritorno"
             .Visible = True
             .Enabled = True
@@ -94,11 +94,11 @@ Module ExercisePrep
 
 
         With MainForm.punti
-            .Height = variabili_public.FontScale * 30
+            .Height = variabili_public.HeightScale * 30
             .Width = variabili_public.rs * 50
             .Left = variabili_public.rs * 670
-            .Top = variabili_public.FontScale * 570
-            .Font = New Font("arial", variabili_public.FontScale * 14, FontStyle.Bold)
+            .Top = variabili_public.HeightScale * 570
+            .Font = New Font("arial", variabili_public.HeightScale * 14, FontStyle.Bold)
             ' The score always starts at 100 here; prep_intervento sets it to 100 again after
             ' calling this routine.
             .Text = 100
@@ -108,11 +108,11 @@ Module ExercisePrep
 
 
         With MainForm.inizio
-            .Height = variabili_public.FontScale * 30
+            .Height = variabili_public.HeightScale * 30
             .Width = variabili_public.rs * 110
             .Left = variabili_public.rs * 560
-            .Top = variabili_public.FontScale * 570
-            .Font = New Font("arial", variabili_public.FontScale * 9, FontStyle.Bold)
+            .Top = variabili_public.HeightScale * 570
+            .Font = New Font("arial", variabili_public.HeightScale * 9, FontStyle.Bold)
             .Text = "Inizio"
             .Visible = True
             .Enabled = True
@@ -120,31 +120,31 @@ Module ExercisePrep
 
 
         With MainForm.esatt
-            .Height = variabili_public.FontScale * 30
+            .Height = variabili_public.HeightScale * 30
             .Width = variabili_public.rs * 110
             .Left = variabili_public.rs * 560
-            .Top = variabili_public.FontScale * 540
-            .Font = New Font("arial", variabili_public.FontScale * 12, FontStyle.Bold)
+            .Top = variabili_public.HeightScale * 540
+            .Font = New Font("arial", variabili_public.HeightScale * 12, FontStyle.Bold)
             .Visible = True
             .Enabled = True
         End With
 
         With MainForm.val
-            .Height = variabili_public.FontScale * 30
+            .Height = variabili_public.HeightScale * 30
             .Width = variabili_public.rs * 50
             .Left = variabili_public.rs * 670
-            .Top = variabili_public.FontScale * 540
-            .Font = New Font("arial", variabili_public.FontScale * 12, FontStyle.Bold)
+            .Top = variabili_public.HeightScale * 540
+            .Font = New Font("arial", variabili_public.HeightScale * 12, FontStyle.Bold)
             .Text = ""
             .Visible = True
             .Enabled = True
         End With
         With MainForm.esercit
-            .Height = variabili_public.FontScale * 30
+            .Height = variabili_public.HeightScale * 30
             .Width = variabili_public.rs * 40
             .Left = variabili_public.rs * 720
-            .Top = variabili_public.FontScale * 540
-            .Font = New Font("arial", variabili_public.FontScale * 14, FontStyle.Bold)
+            .Top = variabili_public.HeightScale * 540
+            .Font = New Font("arial", variabili_public.HeightScale * 14, FontStyle.Bold)
             ' Shows n_intervento, which p_inizio later uses as the 1-based slot for this score in
             ' the grades file.
             .Text = variabili_public.n_intervento
@@ -153,33 +153,33 @@ Module ExercisePrep
         End With
 
         With MainForm.conta_es
-            .Height = variabili_public.FontScale * 30
+            .Height = variabili_public.HeightScale * 30
             .Width = variabili_public.rs * 40
             .Left = variabili_public.rs * 760
-            .Top = variabili_public.FontScale * 540
-            .Font = New Font("arial", variabili_public.FontScale * 14, FontStyle.Bold)
+            .Top = variabili_public.HeightScale * 540
+            .Font = New Font("arial", variabili_public.HeightScale * 14, FontStyle.Bold)
             .Text = variabili_public.ult_eserc
             .Visible = True
             .Enabled = True
         End With
 
         With MainForm.spieg
-            .Height = variabili_public.FontScale * 30
+            .Height = variabili_public.HeightScale * 30
             .Width = variabili_public.rs * 240
             .Left = variabili_public.rs * 560
-            .Top = variabili_public.FontScale * 0
-            .Font = New Font("arial", variabili_public.FontScale * 18, FontStyle.Bold)
+            .Top = variabili_public.HeightScale * 0
+            .Font = New Font("arial", variabili_public.HeightScale * 18, FontStyle.Bold)
             .Text = "Spiegazioni"
             .Visible = True
             .Enabled = True
         End With
 
         With MainForm.t_spieg
-            .Height = variabili_public.FontScale * 510
+            .Height = variabili_public.HeightScale * 510
             .Width = variabili_public.rs * 240
             .Left = variabili_public.rs * 560
-            .Top = variabili_public.FontScale * 30
-            .Font = New Font("arial", variabili_public.FontScale * 8, FontStyle.Bold)
+            .Top = variabili_public.HeightScale * 30
+            .Font = New Font("arial", variabili_public.HeightScale * 8, FontStyle.Bold)
             ' The explanation panel starts with prep_testo.spieg_iniz and runs from top 30 down to
             ' 540, meeting the status row.
             .Text = prep_testo.spieg_iniz
@@ -188,11 +188,11 @@ Module ExercisePrep
         End With
 
         With MainForm.porta_cons
-            .Height = variabili_public.FontScale * 50
+            .Height = variabili_public.HeightScale * 50
             .Width = variabili_public.rs * 560
             .Left = variabili_public.rs * 0
-            .Top = variabili_public.FontScale * 0
-            .Font = New Font("arial", variabili_public.FontScale * 18, FontStyle.Bold)
+            .Top = variabili_public.HeightScale * 0
+            .Font = New Font("arial", variabili_public.HeightScale * 18, FontStyle.Bold)
             .Text = "Premi il pulsante 'Inizio' per cominciare"
             .BackColor = Color.DarkGray
             .BorderStyle = BorderStyle.FixedSingle
@@ -201,11 +201,11 @@ Module ExercisePrep
         End With
 
         With MainForm.OkButton
-            .Height = variabili_public.FontScale * 40
+            .Height = variabili_public.HeightScale * 40
             .Width = variabili_public.rs * 40
             .Left = variabili_public.rs * 540
-            .Top = variabili_public.FontScale * 660
-            .Font = New Font("arial", variabili_public.FontScale * 16, FontStyle.Bold)
+            .Top = variabili_public.HeightScale * 660
+            .Font = New Font("arial", variabili_public.HeightScale * 16, FontStyle.Bold)
             .Text = "ok"
             .Enabled = True
             .Visible = True

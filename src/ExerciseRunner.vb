@@ -28,8 +28,8 @@ Module ExerciseRunner
                      Dim cc
                      Dim x, y As Object
                      Dim coloreT() As Color = {Color.Black}
-                     ' The font size follows FontScale, so a scale of 1.5 gives 36 points.
-                     Dim carT() As Font = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                     ' The font size follows HeightScale, so a scale of 1.5 gives 36 points.
+                     Dim carT() As Font = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                      r = {95}
                      posto = {45}
                      'x e y is the begin
@@ -94,7 +94,7 @@ Module ExerciseRunner
                      Dim cc
                      Dim x, y As Object
                      Dim coloreT() As Color = {Color.Black}
-                     Dim carT() As Font = {New Font("Arial", 24 * FontScale, FontStyle.Bold)}
+                     Dim carT() As Font = {New Font("Arial", 24 * HeightScale, FontStyle.Bold)}
                      r = {95}
                      posto = {45}
                      'x e y is the begin
@@ -147,7 +147,7 @@ Module ExerciseRunner
                      Dim cc
                      Dim x, y As Object
                      Dim coloreT() As Color = {Color.Black}
-                     Dim carT() As Font = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                     Dim carT() As Font = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                      r = {95}
                      posto = {45}
                      'x e y is the begin
@@ -200,7 +200,7 @@ Module ExerciseRunner
                      Dim cc
                      Dim x, y As Object
                      Dim coloreT() As Color = {Color.Black}
-                     Dim carT() As Font = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                     Dim carT() As Font = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                      r = {95}
                      posto = {45}
                      'x e y is the begin
@@ -250,7 +250,7 @@ Module ExerciseRunner
                      Dim cc
                      Dim x, y As Object
                      Dim coloreT() As Color = {Color.Black}
-                     Dim carT() As Font = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                     Dim carT() As Font = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                      r = {95}
                      posto = {45}
                      'x e y is the begin
@@ -302,7 +302,7 @@ Module ExerciseRunner
                      Dim cc
                      Dim x, y As Object
                      Dim coloreT() As Color = {Color.Black}
-                     Dim carT() As Font = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                     Dim carT() As Font = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                      r = {95}
                      posto = {45}
                      'x e y is the begin

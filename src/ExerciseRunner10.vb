@@ -144,7 +144,7 @@ Module ExerciseRunner10
                     Dim pos = calc_posx(410, 68, 6, 1)
                     Dim rN = calc_posy(123, 80, 6, 1)
                     Dim nom = nomi
-                    Dim fonts = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                    Dim fonts = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                     Dim cF = {Color.Yellow}
                     Dim cT = {Color.Black}
                     PrepareLabels5To10(alt, larg, nom, pos, rN, cF, cT, fonts)
@@ -197,7 +197,7 @@ Module ExerciseRunner10
                     Dim pos = calc_posx(410, 68, 6, 1)
                     Dim rN = calc_posy(123, 80, 6, 1)
                     Dim nom = nomi
-                    Dim fonts = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                    Dim fonts = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                     Dim cF = {Color.Yellow}
                     Dim cT = {Color.Black}
                     PrepareLabels5To10(alt, larg, nom, pos, rN, cF, cT, fonts)
@@ -253,7 +253,7 @@ Module ExerciseRunner10
                     Dim t_sopra = {"7", "3", "2", "6", "3", "2"}
                     Dim px2 = calc_posx(60, 70, 6, 1)
                     Dim rn2 = calc_posy(151, 70, 6, 1)
-                    Dim font2 = {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                    Dim font2 = {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
                     Dim acapoX1 = {2}
                     Dim acapoY1(0) As Integer
                     Dim colF2 = {Color.Black}
@@ -264,7 +264,7 @@ Module ExerciseRunner10
                     Dim t_sotto = {"10", "10", "3", "8", "4", "5"}
                     Dim px3 = calc_posx(60, 70, 6, 1)
                     Dim rn3 = calc_posy(174, 70, 6, 1)
-                    Dim font3 = {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                    Dim font3 = {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
                     Dim acapoX3 = {2}
                     Dim acapoY3(0) As Integer
                     Dim colF3 = {Color.Black}
@@ -321,7 +321,7 @@ Module ExerciseRunner10
                     ' placed: 6×3 for 18 choices, 8×1 for 8 labels.
                     Dim px0 = calc_posx(60, 280, 6, 2)
                     Dim rn0 = calc_posy(152, 70, 6, 2)
-                    Dim font0 = {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                    Dim font0 = {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
                     Dim acapoX0 = {2}
                     Dim acapoY0(0) As Integer
                     Dim colF0 = {Color.Black}
@@ -332,7 +332,7 @@ Module ExerciseRunner10
                     t_sotto = {"3", "5", "4", "7", "2", "6", "7", "10", "9", "9", "10", "9"}
                     px0 = calc_posx(60, 280, 6, 2)
                     rn0 = calc_posy(174, 70, 6, 2)
-                    font0 = {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                    font0 = {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
                     acapoX0 = {2}
                     ReDim acapoY0(0)
                     colF0 = {Color.Black}
@@ -402,7 +402,7 @@ Module ExerciseRunner10
                     Dim rN = calc_posy(104, 60, 8, 1)
                     ' The numerator of strip 1 is given as the example; strip 1 is 2 of 3 parts.
                     Dim nome = {"2", "", "", "", "", "", "", ""}
-                    Dim fonts = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                    Dim fonts = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                     Dim colF = {Color.Yellow}
                     Dim colT = {Color.Black}
                     PrepareLabels7(alt, larg, nome, pos, rN, colF, colT, fonts)
@@ -411,7 +411,7 @@ Module ExerciseRunner10
                     pos = calc_posx(515, 68, 8, 1)
                     rN = calc_posy(130, 60, 8, 1)
                     nome = {"3", "", "", "", "", "", "", ""}
-                    fonts = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                    fonts = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                     colF = {Color.Yellow}
                     colT = {Color.Black}
                     PrepareLabels7(alt, larg, nome, pos, rN, colF, colT, fonts)
@@ -428,7 +428,7 @@ Module ExerciseRunner10
                     posX = calc_posx(511, 70, 8, 1)
                     posY = calc_posy(100, 60, 8, 1)
                     Dim nome1 = {"", "", "", "", "", "", "", ""}
-                    Dim font1 = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                    Dim font1 = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                     Dim mes = {2}
                     Dim rsp = {1}
                     Dim colF1 = {Color.Yellow}
@@ -496,7 +496,7 @@ Module ExerciseRunner10
                     ' Numerator shown for this step; it must equal somma in the "ok" check.
                     Dim posz = Choose(ActivityStep, 2, 4, 3, 3, 1, 2)
                     Dim nom() = {posz}
-                    Dim fonts = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                    Dim fonts = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                     Dim cF = {Color.Yellow}
                     Dim cT = {Color.Black}
                     PrepareLabels7(alt, larg, nom, pos, rN, cF, cT, fonts)
@@ -508,7 +508,7 @@ Module ExerciseRunner10
                     ' selects. Step 1 uses 10, matching strip 5.
                     posz = Choose(ActivityStep, 10, 7, 5, 4, 2, 3)
                     nom = {posz}
-                    fonts = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                    fonts = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                     cF = {Color.Yellow}
                     cT = {Color.Black}
                     PrepareLabels7(alt, larg, nom, pos, rN, cF, cT, fonts)
@@ -525,7 +525,7 @@ Module ExerciseRunner10
                     pos = calc_posx(461, 70, 1, 1)
                     rN = calc_posy(300, 60, 1, 1)
                     Dim nome1 = {""}
-                    Dim font1 = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                    Dim font1 = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                     Dim mes = {2}
                     Dim rsp = {1}
                     Dim colF1 = {Color.Yellow}
@@ -633,7 +633,7 @@ Module ExerciseRunner10
                     Dim rN = calc_posy(304, 60, 1, 1)
                     Dim posz = Choose(ActivityStep, 5, 5, 2, 7, 3, 3)
                     Dim nom() = {posz}
-                    Dim fonts = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                    Dim fonts = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                     Dim cF = {Color.Yellow}
                     Dim cT = {Color.Black}
                     PrepareLabels7(alt, larg, nom, pos, rN, cF, cT, fonts)
@@ -643,7 +643,7 @@ Module ExerciseRunner10
                     rN = calc_posy(330, 60, 1, 1)
                     posz = Choose(ActivityStep, 5, 6, 9, 7, 4, 8)
                     nom = {posz}
-                    fonts = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                    fonts = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                     cF = {Color.Yellow}
                     cT = {Color.Black}
                     PrepareLabels7(alt, larg, nom, pos, rN, cF, cT, fonts)
@@ -660,7 +660,7 @@ Module ExerciseRunner10
                     pos = calc_posx(461, 70, 1, 1)
                     rN = calc_posy(300, 60, 1, 1)
                     Dim nome1 = {""}
-                    Dim font1 = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                    Dim font1 = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                     Dim mes = {2}
                     Dim rsp = {1}
                     Dim colF1 = {Color.Yellow}

@@ -30,7 +30,7 @@ Module ExerciseRunner11
                                 Dim testo1 As Object = Choose(ActivityStep, "f.i.n.e.21", "f.i.n.e.22", "f.i.n.e.23", "f.i.n.e.24", "f.i.n.e.25", "f.i.n.e.26", "f.i.n.e.27", "f.i.n.e.28")
                                 Call p_rtb(120, 560, 0, 100, Color.Yellow, item, testo1)
                                 Dim tipo_caratt(0) As Font
-                                tipo_caratt(0) = New Font("arial", 14 * FontScale, Drawing.FontStyle.Bold)
+                                tipo_caratt(0) = New Font("arial", 14 * HeightScale, Drawing.FontStyle.Bold)
                                 ' The 5 passed to calc_posx and calc_posy equals the number of
                                 ' labels, so adding or removing an operation means changing both
                                 ' counts along with the label list.

@@ -162,7 +162,7 @@ Module ExerciseRunner15
                             dim_cx = 50
                             dim_cy = 30
                             Dim colore_tasto As Color = Color.Yellow
-                            Dim altezza = New Font("arial", 18 * FontScale, FontStyle.Bold)
+                            Dim altezza = New Font("arial", 18 * HeightScale, FontStyle.Bold)
                             Dim coloreb As Color = Color.Black
                             p_fraz_t7(off_x, off_y, dim_cx, dim_cy, "", "", colore_tasto, altezza, coloreb)
                             ' The expected answer is the uncoloured sectors over the total.
@@ -238,7 +238,7 @@ Module ExerciseRunner15
                             tes1 = lati
                             tes2 = quadri
                             Dim colore_tasto As Color = Color.Yellow
-                            Dim altezza = New Font("courier new", 14 * FontScale, FontStyle.Bold)
+                            Dim altezza = New Font("courier new", 14 * HeightScale, FontStyle.Bold)
                             Dim coloreb As Color = Color.Black
                             p_fraz_t7_2(off_x, off_y, dim_cx, dim_cy, tes1, tes2, colore_tasto, altezza, coloreb)
 
@@ -249,7 +249,7 @@ Module ExerciseRunner15
                             tes1 = ""
                             tes2 = ""
                             colore_tasto = Color.Yellow
-                            altezza = New Font("courier new", 14 * FontScale, FontStyle.Bold)
+                            altezza = New Font("courier new", 14 * HeightScale, FontStyle.Bold)
                             coloreb = Color.Black
                             p_fraz_t7_2(off_x, off_y, dim_cx, dim_cy, tes1, tes2, colore_tasto, altezza, coloreb)
 
@@ -264,7 +264,7 @@ Module ExerciseRunner15
                             ' over this label. The cells are brought to front below so the
                             ' label does not cover them.
                             Dim labels = {"   +   = 1", ""}
-                            Dim altezza1 = {New Font("courier new", 20 * FontScale, FontStyle.Bold)}
+                            Dim altezza1 = {New Font("courier new", 20 * HeightScale, FontStyle.Bold)}
                             Dim font_lab = {2}
                             Dim con_linea = {0, 1}
                             Dim colore_fondo As Color() = {Color.Yellow}
@@ -335,12 +335,12 @@ Module ExerciseRunner15
                                 off_y = calc_posy(124, 70, 6, 1)
                                 ' calc_posx and calc_posy are indexed from 0, hence b − 1;
                                 ' they must yield at least 6 entries.
-                                p_fraz_t7_2(off_x(b - 1), off_y(b - 1), 40, 25, num, den, Color.Yellow, New Font("courier new", 12 * FontScale, FontStyle.Bold), Color.Black)
+                                p_fraz_t7_2(off_x(b - 1), off_y(b - 1), 40, 25, num, den, Color.Yellow, New Font("courier new", 12 * HeightScale, FontStyle.Bold), Color.Black)
                             Next b
                             For c = 1 To 6 'cartellini senza risposte
                                 off_x = calc_posx(210, 68, 6, 1)
                                 off_y = calc_posy(124, 70, 6, 1)
-                                p_fraz_t7_2(off_x(c - 1), off_y(c - 1), 40, 25, "", "", Color.Yellow, New Font("courier new", 12 * FontScale, FontStyle.Bold), Color.Black)
+                                p_fraz_t7_2(off_x(c - 1), off_y(c - 1), 40, 25, "", "", Color.Yellow, New Font("courier new", 12 * HeightScale, FontStyle.Bold), Color.Black)
                             Next c
 
                             Dim a_or = {40}
@@ -349,7 +349,7 @@ Module ExerciseRunner15
                             off_x = calc_posx(121, 68, 6, 1)
                             off_y = calc_posy(130, 70, 6, 1)
                             Dim labels = {"   +   = 1", "   +   = 1", "   +   = 1", "   +   = 1", "   +   = 1", "   +   = 1"}
-                            Dim altezza1 = {New Font("courier new", 20 * FontScale, FontStyle.Bold)}
+                            Dim altezza1 = {New Font("courier new", 20 * HeightScale, FontStyle.Bold)}
                             Dim font_lab = {2}
                             Dim con_linea = {0}
                             Dim coloreb1 As Color() = {Color.Black}
@@ -363,7 +363,7 @@ Module ExerciseRunner15
                             off_x = calc_posx(120, 68, 6, 1)
                             off_y = calc_posy(120, 70, 6, 1)
                             labels = {""}
-                            altezza1 = {New Font("courier new", 20 * FontScale, FontStyle.Bold)}
+                            altezza1 = {New Font("courier new", 20 * HeightScale, FontStyle.Bold)}
                             font_lab = {2}
                             con_linea = {1}
                             coloreb1 = {Color.Black}
@@ -451,7 +451,7 @@ Module ExerciseRunner15
                             n_l = {1}
                             n_c = {0}
                             cb = {Color.Black}
-                            lab_font = {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                            lab_font = {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
                             pos_y = {450}
                             pos_x = {40}
                             labels = {Qd1, Qd2, Qd3, Qd4, Qd5, Qd6, Qd7, Qd8}
@@ -464,7 +464,7 @@ Module ExerciseRunner15
                             For b = 1 To 8 'numeri
                                 off_x = calc_posx(460, 68, 8, 1)
                                 off_y = calc_posy(100, 62, 8, 1)
-                                alt = New Font("arial", 14 * FontScale, FontStyle.Bold)
+                                alt = New Font("arial", 14 * HeightScale, FontStyle.Bold)
                                 p_fraz_t7(off_x(b - 1), off_y(b - 1), 46, 25, "", "", Color.Yellow, alt, Color.Black)
 
                             Next

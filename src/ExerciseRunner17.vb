@@ -39,8 +39,8 @@ Module ExerciseRunner17
                             ' operations, listed row by row so each swapped pair shares a row.
                             posxlista = calc_posx(60, 200, 4, 2)
                             posylista = calc_posy(179, 60, 4, 2)
-                            ' Sizes scale with FontScale; 24 at a FontScale of 1.5 gives 36.
-                            attribtestolista = New Font() {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            ' Sizes scale with HeightScale; 24 at a HeightScale of 1.5 gives 36.
+                            attribtestolista = New Font() {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             ll = {1}
                             iniziotempo = New Integer(0) {}
                             coloremax = {Color.Black}
@@ -50,7 +50,7 @@ Module ExerciseRunner17
 
                             ' The labels are already built, so the same variables are reused for
                             ' the answer buttons.
-                            attribtestolista = New Font() {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            attribtestolista = New Font() {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             v_b = {100}
                             h_b = {30}
                             ' 2 x 1 gives the two positions for "Sì" and "No".
@@ -94,7 +94,7 @@ Module ExerciseRunner17
                             listanumscelte = New String() {"3+16", "16+3", "2+9", "9+2", "25+3", "3+25", "100+1", "1+100"}
                             posxlista = calc_posx(60, 200, 4, 2)
                             posylista = calc_posy(179, 60, 4, 2)
-                            attribtestolista = New Font() {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            attribtestolista = New Font() {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             ll = {1}
                             iniziotempo = New Integer(0) {}
                             coloremax = {Color.Black}
@@ -102,7 +102,7 @@ Module ExerciseRunner17
 
                             ApplyCompactLabelLayout(h_b, v_b, listanumscelte, posxlista, posylista, attribtestolista, ll, iniziotempo, coloremax, colorex)
 
-                            attribtestolista = New Font() {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            attribtestolista = New Font() {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             v_b = {100}
                             h_b = {30}
                             posxlista = calc_posx(150, 70, 2, 1)
@@ -143,7 +143,7 @@ Module ExerciseRunner17
                             listanumscelte = New String() {"9-3", "3-9", "10-2", "2-10", "20-10", "10-20", "100-30", "30-100"}
                             posxlista = calc_posx(60, 200, 4, 2)
                             posylista = calc_posy(179, 60, 4, 2)
-                            attribtestolista = New Font() {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            attribtestolista = New Font() {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             ll = {1}
                             iniziotempo = New Integer(0) {}
                             coloremax = {Color.Black}
@@ -151,7 +151,7 @@ Module ExerciseRunner17
 
                             ApplyCompactLabelLayout(h_b, v_b, listanumscelte, posxlista, posylista, attribtestolista, ll, iniziotempo, coloremax, colorex)
 
-                            attribtestolista = New Font() {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            attribtestolista = New Font() {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             v_b = {100}
                             h_b = {30}
                             posxlista = calc_posx(150, 70, 2, 1)
@@ -192,7 +192,7 @@ Module ExerciseRunner17
                             listanumscelte = New String() {"8:2", "2:8", "10:2", "2:10", "15:3", "3:15", "6:2", "2:6"}
                             posxlista = calc_posx(60, 200, 4, 2)
                             posylista = calc_posy(179, 60, 4, 2)
-                            attribtestolista = New Font() {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            attribtestolista = New Font() {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             ll = {1}
                             iniziotempo = New Integer(0) {}
                             coloremax = {Color.Black}
@@ -200,7 +200,7 @@ Module ExerciseRunner17
 
                             ApplyCompactLabelLayout(h_b, v_b, listanumscelte, posxlista, posylista, attribtestolista, ll, iniziotempo, coloremax, colorex)
 
-                            attribtestolista = New Font() {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            attribtestolista = New Font() {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             v_b = {100}
                             h_b = {30}
                             posxlista = calc_posx(150, 70, 2, 1)
@@ -242,7 +242,7 @@ Module ExerciseRunner17
                             ' Four questions in one column, 4 x 1.
                             posxlista = calc_posx(5, 200, 4, 1)
                             posylista = calc_posy(150, 100, 4, 1)
-                            attribtestolista = New Font() {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                            attribtestolista = New Font() {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
                             ll = {2}
                             iniziotempo = New Integer(0) {}
                             coloremax = {Color.Black}
@@ -250,7 +250,7 @@ Module ExerciseRunner17
 
                             ApplyCompactLabelLayout(h_b, v_b, listanumscelte, posxlista, posylista, attribtestolista, ll, iniziotempo, coloremax, colorex)
 
-                            attribtestolista = New Font() {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                            attribtestolista = New Font() {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
                             v_b = {50}
                             h_b = {30}
                             ' 4 x 2 = 8 buttons: row k holds button 2k-1 ("Sì") and 2k ("No"). The
@@ -292,7 +292,7 @@ Module ExerciseRunner17
                             p_cons8(testo_7, 100, 16, 12, 1, True, tab_t_3, 1)
 
                             col_txt = New Color() {Color.Black}
-                            lista_fnt_t = New Font() {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            lista_fnt_t = New Font() {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             h_t = {240}
                             v_t = {40}
                             ' 5 x 1: five expressions in one column; the first cell is a solved
@@ -333,7 +333,7 @@ Module ExerciseRunner17
                             p_cons8(testo_7, 100, 16, 12, 1, True, tab_t_3, 1)
 
                             col_txt = New Color() {Color.Black}
-                            lista_fnt_t = New Font() {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            lista_fnt_t = New Font() {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             h_t = {280}
                             v_t = {40}
                             l_m = calc_posx(150, 220, 5, 1)
@@ -369,7 +369,7 @@ Module ExerciseRunner17
                             p_cons8(testo_7, 100, 16, 12, 1, True, tab_t_3, 1)
 
                             col_txt = New Color() {Color.Black}
-                            lista_fnt_t = New Font() {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            lista_fnt_t = New Font() {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             h_t = {280}
                             v_t = {40}
                             l_m = calc_posx(150, 220, 5, 1)
@@ -406,7 +406,7 @@ Module ExerciseRunner17
                             p_cons8(testo_7, 100, 16, 12, 1, True, tab_t_3, 1)
 
                             col_txt = New Color() {Color.Black}
-                            lista_fnt_t = New Font() {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            lista_fnt_t = New Font() {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             h_t = {280}
                             v_t = {40}
                             l_m = calc_posx(150, 220, 5, 1)
@@ -443,7 +443,7 @@ Module ExerciseRunner17
                             p_cons8(testo_7, 100, 16, 12, 6, True, tab_t_3, 1)
 
                             col_txt = New Color() {Color.Black}
-                            lista_fnt_t = New Font() {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            lista_fnt_t = New Font() {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             h_t = {250}
                             v_t = {50}
                             ' 1 x 2: the two expressions side by side, bracket form on the left,
@@ -646,7 +646,7 @@ Module ExerciseRunner17
                             p_cons8(testo_7, 100, 12, 12, 1, True, tab_t_3, 1)
 
                             col_txt = New Color() {Color.Black}
-                            lista_fnt_t = New Font() {New Font("arial", 16 * FontScale, FontStyle.Bold)}
+                            lista_fnt_t = New Font() {New Font("arial", 16 * HeightScale, FontStyle.Bold)}
                             h_t = {200}
                             v_t = {40}
                             ' 5 x 2 listed row by row: odd cells hold the bracket form, even cells
@@ -672,7 +672,7 @@ Module ExerciseRunner17
                             ' the table rows so each hint stays with its row.
                             l_m = calc_posx(281, 200, 4, 1)
                             h_m = calc_posy(250, 90, 4, 1)
-                            lista_fnt_t = New Font() {New Font("arial", 8 * FontScale, FontStyle.Bold)}
+                            lista_fnt_t = New Font() {New Font("arial", 8 * HeightScale, FontStyle.Bold)}
                             ll = {1}
                             iniziotempo = New Integer(0) {}
                             coloremax = {Color.Yellow}
@@ -714,7 +714,7 @@ Module ExerciseRunner17
                             p_cons8(testo_7, 100, 12, 12, 1, True, tab_t_3, 1)
 
                             col_txt = New Color() {Color.Black}
-                            lista_fnt_t = New Font() {New Font("arial", 16 * FontScale, FontStyle.Bold)}
+                            lista_fnt_t = New Font() {New Font("arial", 16 * HeightScale, FontStyle.Bold)}
                             h_t = {200}
                             v_t = {40}
                             l_m = calc_posx(30, 250, 5, 2)
@@ -749,7 +749,7 @@ Module ExerciseRunner17
                             p_cons8(testo_7, 100, 14, 12, 1, True, tab_t_3, 1)
 
                             col_txt = New Color() {Color.Black}
-                            lista_fnt_t = New Font() {New Font("arial", 16 * FontScale, FontStyle.Bold)}
+                            lista_fnt_t = New Font() {New Font("arial", 16 * HeightScale, FontStyle.Bold)}
                             h_t = {200}
                             v_t = {40}
                             l_m = calc_posx(30, 250, 5, 2)
@@ -786,7 +786,7 @@ Module ExerciseRunner17
                             p_cons8(testo_7, 100, 14, 12, 1, True, tab_t_3, 1)
 
                             col_txt = New Color() {Color.Black}
-                            lista_fnt_t = New Font() {New Font("arial", 16 * FontScale, FontStyle.Bold)}
+                            lista_fnt_t = New Font() {New Font("arial", 16 * HeightScale, FontStyle.Bold)}
                             h_t = {200}
                             v_t = {40}
                             l_m = calc_posx(30, 250, 5, 2)
@@ -822,7 +822,7 @@ Module ExerciseRunner17
                             p_cons8(testo_7, 100, 14, 12, 1, True, tab_t_3, 1)
 
                             col_txt = New Color() {Color.Black}
-                            lista_fnt_t = New Font() {New Font("arial", 16 * FontScale, FontStyle.Bold)}
+                            lista_fnt_t = New Font() {New Font("arial", 16 * HeightScale, FontStyle.Bold)}
                             h_t = {200}
                             v_t = {40}
                             l_m = calc_posx(30, 250, 5, 2)

@@ -30,7 +30,7 @@ Module ExerciseRunner19
                                 test(3) = "Pagine del 2^ album = "
                                 test(4) = "In tutto possiedo ....... figurine."
                                 test_col(0) = Color.Black
-                                test_size(0) = New Font("arial", 12 * FontScale, FontStyle.Bold)
+                                test_size(0) = New Font("arial", 12 * HeightScale, FontStyle.Bold)
                                 ' Entry i of each array describes text row i. The last row is the
                                 ' answer line completed at the end of the problem.
                                 PrepareTable({28}, {320, 320, 320, 320, 550}, test, {1, 1, 1, 1, 1}, {250, 280, 310, 340, 540}, {Color.Yellow}, test_col, test_size) 'testo
@@ -419,7 +419,7 @@ Module ExerciseRunner19
                                 test(3) = "Tifosi per ogni automobile = "
                                 test(4) = "I tifosi che hanno accompagnato la squadra sono ....."
                                 test_col(0) = Color.Black
-                                test_size(0) = New Font("arial", 12 * FontScale, FontStyle.Bold)
+                                test_size(0) = New Font("arial", 12 * HeightScale, FontStyle.Bold)
                                 PrepareTable({28}, {320, 360, 320, 320, 550}, test, {1, 1, 1, 1, 1}, {250, 280, 310, 340, 540}, {Color.Yellow}, test_col, test_size) 'testo
                                 p_t2_7({220}, {30}, {1, 1, 1}, {419, 454, 489}, {Color.White}, {"", "", ""}, 14)
                                 ApplyDefaultLabelLayout({20}, {100}, {1, 1, 1}, {230, 400, 520}, {"Dati", "Operazioni", "Risposta"}, 10, {Color.LightCyan}) 'etichetta
@@ -602,7 +602,7 @@ Module ExerciseRunner19
                                 test(2) = "Tulipani per mazzo = "
                                 test(3) = "Nell'aiuola sono rimasti ....... tulipani."
                                 test_col(0) = Color.Black
-                                test_size(0) = New Font("arial", 12 * FontScale, FontStyle.Bold)
+                                test_size(0) = New Font("arial", 12 * HeightScale, FontStyle.Bold)
                                 PrepareTable({28}, {320, 320, 320, 550}, test, {1, 1, 1, 1}, {250, 280, 310, 540}, {Color.Yellow}, test_col, test_size) 'testo
                                 ' Two cards because this problem has two operations. t2_t(1) and
                                 ' t2_t(2) are filled in steps 5 and 7.
@@ -638,7 +638,7 @@ Module ExerciseRunner19
                                 testo = "Scrivi nel cartellino bianco la prima operazione senza risultato e poi premi 'Invio'."
                                 ' Set here before p_cons1 writes the prompt. It is the only step
                                 ' in this module that sets this font.
-                                MainForm.porta_cons.Font = New Font("arial", 14 * FontScale, FontStyle.Bold)
+                                MainForm.porta_cons.Font = New Font("arial", 14 * HeightScale, FontStyle.Bold)
                                 p_cons1(testo)
                                 att_scrivi_etich_mult_t2_3({"25x13", "25x13=", "13x25", "13x25="}, 1, True)
                         End Select

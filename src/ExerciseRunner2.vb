@@ -81,9 +81,9 @@ Module ExerciseRunner2
                     p_cons8(testo, 90, 18, 12, 6, True, spiegazione, 1)
                     Dim altezze, larghezze, testi, caratteri, sfondi As Object
                     Dim colori As Object = New Color() {Color.Black}
-                    ' The Font size is a Single, hence CSng. With a FontScale of 1.5, the 18-point
+                    ' The Font size is a Single, hence CSng. With a HeightScale of 1.5, the 18-point
                     ' base becomes 27.
-                    caratteri = New Font() {New Font("arial", CSng(18 * FontScale), FontStyle.Bold)}
+                    caratteri = New Font() {New Font("arial", CSng(18 * HeightScale), FontStyle.Bold)}
                     larghezze = New Integer() {400}
                     altezze = New Integer() {34}
                     Dim pos_x As Object = calc_posx(80, 105, 10, 1)
@@ -183,7 +183,7 @@ Module ExerciseRunner2
                     p_cons8(testo, 90, 18, 12, 6, True, spiegazione, 1)
                     Dim altezze, larghezze, testi, caratteri, sfondi As Object
                     Dim colori As Object = New Color() {Color.Black}
-                    caratteri = New Font() {New Font("arial", CSng(18 * FontScale), FontStyle.Bold)}
+                    caratteri = New Font() {New Font("arial", CSng(18 * HeightScale), FontStyle.Bold)}
                     larghezze = New Integer() {400}
                     altezze = New Integer() {34}
                     Dim pos_x As Object = calc_posx(80, 105, 10, 1)

@@ -98,7 +98,7 @@ Module ExerciseRunner20
                             ' The three row labels, the three answers and the three suffixes pair
                             ' up by position. calc_posy gets 3 x 1 rows, matching the three
                             ' labels.
-                            PrepareTable({30}, {550}, {"Risp 1      Il suo guadagno è di .. per ogni quaderno.", "Risp 2      Il suo guadagno è di .. l'hg.", "Risp 3      Il suo guadagno è di .. il litro."}, calc_posx(5, 68, 3, 1), calc_posy(380, 38, 3, 1), {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * FontScale, FontStyle.Bold)})
+                            PrepareTable({30}, {550}, {"Risp 1      Il suo guadagno è di .. per ogni quaderno.", "Risp 2      Il suo guadagno è di .. l'hg.", "Risp 3      Il suo guadagno è di .. il litro."}, calc_posx(5, 68, 3, 1), calc_posy(380, 38, 3, 1), {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * HeightScale, FontStyle.Bold)})
                             ' Answers include the euro sign, and each suffix repeats the end of
                             ' its row label. Row 1 expects "0,2 €" before " per ogni quaderno.".
                             att_scrivi_tab_mezzo_t_6({"0,2 €", "0,4 €", "0,1 €"}, {1, 2, 3}, ResultTable, {" per ogni quaderno.", " l'hg.", " il litro."}, {2, 2, 2}, True)
@@ -117,7 +117,7 @@ Module ExerciseRunner20
                             p_cons8("Quale operazione devi fare per calcolare il guadagno? Per ogni problema scrivi l'operazione con il risultato (non mettere le marche nel calcolo).", 80, 14, 12, 1, True, spieg_scrivi_tab_mezzo_t_6, 3)
                             p_rtb(220, 560, 0, 80, Color.Yellow, "probl_84", "f.i.n.e.84")
                             ApplyDefaultLabelLayout({20}, {100}, {200}, {230}, {"Operazioni"}, 10, {Color.LightCyan})
-                            PrepareTable({30}, {550}, {"Probl. N°1       ", "Probl. N°2       ", "Probl. N°3       "}, calc_posx(5, 68, 3, 1), calc_posy(380, 38, 3, 1), {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * FontScale, FontStyle.Bold)})
+                            PrepareTable({30}, {550}, {"Probl. N°1       ", "Probl. N°2       ", "Probl. N°3       "}, calc_posx(5, 68, 3, 1), calc_posy(380, 38, 3, 1), {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * HeightScale, FontStyle.Bold)})
                             ' No units are expected here, as the prompt asks. Each entry is sale -
                             ' cost = gain, with the same results esercizio02 asks for.
                             att_scrivi_tab_t_3({"0,7-0,5=0,2", "2,4-2=0,4", "1,1-1=0,1"}, {1, 2, 3}, ResultTable, True)
@@ -199,7 +199,7 @@ Module ExerciseRunner20
                             p_rtb(110, 560, 0, 80, Color.Yellow, "probl_86", "f.i.n.e.86")
                             ' Rows are Ricavo, Spesa, Guadagno in that order, and the answers
                             ' below follow the same order.
-                            PrepareTable({30}, {300}, {" Ricavo          =     ", " Spesa           =     ", " Guadagno   =     "}, calc_posx(130, 68, 3, 1), calc_posy(280, 38, 3, 1), {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * FontScale, FontStyle.Bold)})
+                            PrepareTable({30}, {300}, {" Ricavo          =     ", " Spesa           =     ", " Guadagno   =     "}, calc_posx(130, 68, 3, 1), calc_posy(280, 38, 3, 1), {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * HeightScale, FontStyle.Bold)})
                             ' Ricavo - Spesa = Guadagno: 1,2 - 1 = 0,2.
                             att_scrivi_tab_t_3({"1,2€", "1€", "0,2€"}, {1, 2, 3}, ResultTable, True)
                         End If
@@ -217,7 +217,7 @@ Module ExerciseRunner20
                         If memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
                             p_cons8("Risolvi questo problema indicando spesa, guadagno e ricavo.", 80, 14, 12, 1, True, spieg_scrivi_tab_mezzo_t_6, 3)
                             p_rtb(110, 560, 0, 80, Color.Yellow, "probl_87", "f.i.n.e.87")
-                            PrepareTable({30}, {300}, {" Ricavo          =     ", " Spesa           =     ", " Guadagno   =     "}, calc_posx(130, 68, 3, 1), calc_posy(280, 38, 3, 1), {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * FontScale, FontStyle.Bold)})
+                            PrepareTable({30}, {300}, {" Ricavo          =     ", " Spesa           =     ", " Guadagno   =     "}, calc_posx(130, 68, 3, 1), calc_posy(280, 38, 3, 1), {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * HeightScale, FontStyle.Bold)})
                             ' 0,4 - 0,3 = 0,1, in row order Ricavo, Spesa, Guadagno.
                             att_scrivi_tab_t_3({"0,4€", "0,3€", "0,1€"}, {1, 2, 3}, ResultTable, True)
                         End If
@@ -235,7 +235,7 @@ Module ExerciseRunner20
                         If memorizza(Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, True, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing) = "inizio" Then
                             p_cons8("Risolvi questo problema indicando spesa, guadagno e ricavo.", 80, 14, 12, 1, True, spieg_scrivi_tab_mezzo_t_6, 3)
                             p_rtb(180, 560, 0, 80, Color.Yellow, "probl_88", "f.i.n.e.88")
-                            PrepareTable({30}, {300}, {" Ricavo          =     ", " Spesa           =     ", " Guadagno   =     "}, calc_posx(130, 68, 3, 1), calc_posy(280, 38, 3, 1), {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * FontScale, FontStyle.Bold)})
+                            PrepareTable({30}, {300}, {" Ricavo          =     ", " Spesa           =     ", " Guadagno   =     "}, calc_posx(130, 68, 3, 1), calc_posy(280, 38, 3, 1), {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * HeightScale, FontStyle.Bold)})
                             ' 0,8 - 0,6 = 0,2, in row order Ricavo, Spesa, Guadagno.
                             att_scrivi_tab_t_3({"0,8€", "0,6€", "0,2€"}, {1, 2, 3}, ResultTable, True)
                         End If

@@ -26,7 +26,7 @@ Module ExerciseRunner3
                             ' The data rows at 280, 315 and 350 are 35 apart. The answer sentence
                             ' sits alone at 540.
                             Dim ap2() As Object = {"Costo di una poltrona = ", "Poltrone acquistate = ", "Soldi posseduti dal sig. Rossi =", "Al signor Rossi dopo aver pagato gli rimangono .... euro."}
-                            Dim ff As Object = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                            Dim ff As Object = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                             Dim nro As Object = {350, 350, 350, 550}
                             Dim x As Object = {28, 28, 28, 28}
                             Dim b As Object = {1, 1, 1, 1}
@@ -177,7 +177,7 @@ Module ExerciseRunner3
                             p_rtb(120, 560, 0, 110, Color.Yellow, "probl_02", "f.i.n.e.02")
                             Dim ap2() As Object = {"Femmine = ", "Maschi = ", "Ammalati =", "In classe ci sono .... bambini."}
 
-                            Dim ff As Object = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                            Dim ff As Object = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                             Dim nro As Object = {350, 350, 350, 550}
                             Dim x As Object = {28, 28, 28, 28}
                             Dim b As Object = {1, 1, 1, 1}
@@ -327,7 +327,7 @@ Module ExerciseRunner3
                         Dim vr As Object = Choose(ActivityStep, "probl_03", "probl_04", "probl_05", "probl_06", "probl_07", "probl_08", "probl_09", "probl_10", "probl_11", "probl_12")
                         Dim vk As Object = Choose(ActivityStep, "f.i.n.e.03", "f.i.n.e.04", "f.i.n.e.05", "f.i.n.e.06", "f.i.n.e.07", "f.i.n.e.08", "f.i.n.e.09", "f.i.n.e.10", "f.i.n.e.11", "f.i.n.e.12")
                         p_rtb(120, 560, 0, 110, Color.Yellow, vr, vk)
-                        Dim ff As Object = {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                        Dim ff As Object = {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
                         Dim nrc As Object = {250}
                         Dim xc As Object = {40}
                         Dim posx As Object = calc_posx(150, 70, 5)

@@ -21,7 +21,7 @@ Module ExerciseRunner4
                                 Dim v, ff, cc, rr, nn, xx, c, vv As Object
 
                                 v = {Color.Black}
-                                ff = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                                ff = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
 
                                 ' The four entries of cc, rr, nn and xx describe the three data
                                 ' rows plus the answer sentence, in the same order as scrittura.
@@ -98,7 +98,7 @@ Module ExerciseRunner4
                         Select Case ExerciseEngine.memorizza(, , , , , , , , , , , True)
 
                             Case "inizio"
-                                MainForm.porta_cons.Font = New Font("arial", 14 * FontScale, FontStyle.Bold)
+                                MainForm.porta_cons.Font = New Font("arial", 14 * HeightScale, FontStyle.Bold)
                                 prep_cons.p_cons1("Scrivi nel primo " &
                                 "cartellino bianco la prima operazione senza il risultato e " &
                                 "poi premi 'Invio'. Siccome ci sono due modi " &
@@ -345,7 +345,7 @@ Module ExerciseRunner4
                                 Dim v, ff, cc, rr, nn, xx, c, vv As Object
 
                                 v = {Color.Black}
-                                ff = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                                ff = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
 
                                 cc = {350, 350, 350, 550}
                                 rr = {30, 30, 30, 30}
@@ -413,7 +413,7 @@ Module ExerciseRunner4
                         Select Case ExerciseEngine.memorizza(, , , , , , , , , , , True)
 
                             Case "inizio"
-                                MainForm.porta_cons.Font = New Font("arial", 14 * FontScale, FontStyle.Bold)
+                                MainForm.porta_cons.Font = New Font("arial", 14 * HeightScale, FontStyle.Bold)
                                 prep_cons.p_cons1("Scrivi nel primo " &
                                 "cartellino bianco la prima operazione senza il risultato e " &
                                 "poi premi 'Invio'. Siccome ci sono due modi " &

@@ -54,7 +54,7 @@ Module ExerciseRunner6
                             la5 = {2}
                             la4 = {1}
                             la2 = {Color.Black}
-                            la1 = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            la1 = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             lac = {120}
                             lab = {50}
                             lap = {120}
@@ -69,7 +69,7 @@ Module ExerciseRunner6
                             lap = {250}
                             laa = {450}
                             lat = {""}
-                            la1 = {New Font("arial", 20 * FontScale, FontStyle.Bold)}
+                            la1 = {New Font("arial", 20 * HeightScale, FontStyle.Bold)}
                             las = {Color.Yellow}
                             la2 = {Color.Black}
                             ' This empty yellow box is the "cartellino giallo" that the next, even
@@ -198,7 +198,7 @@ Module ExerciseRunner6
                             la5 = {2}
                             la4 = {1}
                             la2 = {Color.Black}
-                            la1 = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            la1 = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             lac = {120}
                             lab = {50}
                             lap = {120}
@@ -211,7 +211,7 @@ Module ExerciseRunner6
                             lap = {250}
                             laa = {450}
                             lat = {""}
-                            la1 = {New Font("arial", 20 * FontScale, FontStyle.Bold)}
+                            la1 = {New Font("arial", 20 * HeightScale, FontStyle.Bold)}
                             las = {Color.Yellow}
                             la2 = {Color.Black}
                             p_t8(lab, lac, lat, lap, laa, las, la2, la1)
@@ -326,7 +326,7 @@ Module ExerciseRunner6
                             la5 = {2}
                             la4 = {1}
                             la2 = {Color.Black}
-                            la1 = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            la1 = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             lac = {120}
                             lab = {50}
                             lap = {120}
@@ -339,7 +339,7 @@ Module ExerciseRunner6
                             lap = {250}
                             laa = {450}
                             lat = {""}
-                            la1 = {New Font("arial", 20 * FontScale, FontStyle.Bold)}
+                            la1 = {New Font("arial", 20 * HeightScale, FontStyle.Bold)}
                             las = {Color.Yellow}
                             la2 = {Color.Black}
                             p_t8(lab, lac, lat, lap, laa, las, la2, la1)
@@ -448,7 +448,7 @@ Module ExerciseRunner6
                             la5 = {2}
                             la4 = {1}
                             la2 = {Color.Black}
-                            la1 = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            la1 = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             lac = {120}
                             lab = {50}
                             lap = {120}
@@ -461,7 +461,7 @@ Module ExerciseRunner6
                             lap = {250}
                             laa = {450}
                             lat = {""}
-                            la1 = {New Font("arial", 20 * FontScale, FontStyle.Bold)}
+                            la1 = {New Font("arial", 20 * HeightScale, FontStyle.Bold)}
                             las = {Color.Yellow}
                             la2 = {Color.Black}
                             p_t8(lab, lac, lat, lap, laa, las, la2, la1)
@@ -567,7 +567,7 @@ Module ExerciseRunner6
                             la5 = {2}
                             la4 = {1}
                             la2 = {Color.Black}
-                            la1 = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            la1 = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             lac = {120}
                             lab = {50}
                             lap = {120}
@@ -580,7 +580,7 @@ Module ExerciseRunner6
                             lap = {250}
                             laa = {450}
                             lat = {""}
-                            la1 = {New Font("arial", 20 * FontScale, FontStyle.Bold)}
+                            la1 = {New Font("arial", 20 * HeightScale, FontStyle.Bold)}
                             las = {Color.Yellow}
                             la2 = {Color.Black}
                             p_t8(lab, lac, lat, lap, laa, las, la2, la1)
@@ -692,7 +692,7 @@ Module ExerciseRunner6
                             la5 = {2}
                             la4 = {1}
                             la2 = {Color.Black}
-                            la1 = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            la1 = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             lac = {120}
                             lab = {50}
                             lap = {120}
@@ -705,7 +705,7 @@ Module ExerciseRunner6
                             lap = {250}
                             laa = {450}
                             lat = {""}
-                            la1 = {New Font("arial", 20 * FontScale, FontStyle.Bold)}
+                            la1 = {New Font("arial", 20 * HeightScale, FontStyle.Bold)}
                             las = {Color.Yellow}
                             la2 = {Color.Black}
                             p_t8(lab, lac, lat, lap, laa, las, la2, la1)

@@ -29,7 +29,7 @@ Module ExerciseRunner8
                                 ' The four captions sit at y 280, 315, 350 and 540. The last one
                                 ' is the answer sentence that step 7 completes.
                                 PrepareTable({30, 30, 30, 30}, {350, 350, 350, 550}, New Object() {didas5, didas6, didas7, didas8},
-                                        {1, 1, 1, 1}, {280, 315, 350, 540}, {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * FontScale, FontStyle.Bold)})
+                                        {1, 1, 1, 1}, {280, 315, 350, 540}, {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * HeightScale, FontStyle.Bold)})
                                 ' Two white tags, one per operation. Steps 3 and 5 target them as
                                 ' 1 and 2, and steps 5 and 7 write the finished operations into
                                 ' t2_t(1) and t2_t(2).
@@ -69,7 +69,7 @@ Module ExerciseRunner8
                         Select Case memorizza(, , , , , , , , , , , True)
 
                             Case "inizio"
-                                MainForm.porta_cons.Font = New Font("arial", 14 * FontScale, FontStyle.Bold)
+                                MainForm.porta_cons.Font = New Font("arial", 14 * HeightScale, FontStyle.Bold)
                                 p_cons1("Scrivi nel primo cartellino bianco la prima operazione senza il risultato e poi premi 'Invio'. Siccome ci sono due modi di risolvere il problema, scegli quello in cui la prima operazione è un'addizione.")
                                 ' Both operand orders are accepted, with or without the trailing
                                 ' "=", because multiplication is commutative.
@@ -230,7 +230,7 @@ Module ExerciseRunner8
                                 Dim didas7 As String = "Peso totale della merce        = "
                                 Dim didas8 As String = " Il peso della merce rimasta sul furgoncino è di .... kg."
                                 PrepareTable({30, 30, 30, 30}, {350, 350, 350, 550}, New Object() {didas5, didas6, didas7, didas8},
-                                        {1, 1, 1, 1}, {280, 315, 350, 540}, {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * FontScale, FontStyle.Bold)})
+                                        {1, 1, 1, 1}, {280, 315, 350, 540}, {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * HeightScale, FontStyle.Bold)})
                                 p_t2_7({230}, {40}, {1, 1}, {419, 464}, {Color.White}, {"", ""}, 18)
 
                                 ApplyDefaultLabelLayout({20}, {100}, {1, 1, 1}, {260, 400, 520}, {"Dati", "Operazioni", "Risposta"}, 10, {Color.LightCyan})
@@ -265,7 +265,7 @@ Module ExerciseRunner8
                         Select Case memorizza(, , , , , , , , , , , True)
 
                             Case "inizio"
-                                MainForm.porta_cons.Font = New Font("arial", 14 * FontScale, FontStyle.Bold)
+                                MainForm.porta_cons.Font = New Font("arial", 14 * HeightScale, FontStyle.Bold)
                                 p_cons1("Scrivi nel primo cartellino bianco la prima operazione senza il risultato e poi premi 'Invio'. Siccome ci sono due modi di risolvere il problema, scegli quello in cui la prima operazione è un'addizione.")
                                 att_scrivi_etich_mult_t2_3({"18x14", "18x14=", "14x18", "14x18="}, 1, True)
 

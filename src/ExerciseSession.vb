@@ -27,9 +27,9 @@ Module ExerciseSession
                             ' lrisp. The Sì/No buttons below use 2 × 1 for their two entries.
                             Dim mx = calc_posx(60, 200, 4, 2)
                             Dim my = calc_posy(179, 60, 4, 2)
-                            ' Font sizes are multiplied by FontScale, so 24 is the size at scale
+                            ' Font sizes are multiplied by HeightScale, so 24 is the size at scale
                             ' 1.
-                            Dim fb = {New Font("Arial", 24 * FontScale, FontStyle.Bold)}
+                            Dim fb = {New Font("Arial", 24 * HeightScale, FontStyle.Bold)}
                             Dim tt = {1}
                             Dim nv_soluz = {0}
                             Dim col_txt = {Color.Black}
@@ -38,7 +38,7 @@ Module ExerciseSession
 
                             ' fb, labtit, p, mx and my get new arrays for the buttons. The label
                             ' layout was already applied with the previous ones.
-                            fb = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            fb = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             labtit = {100}
                             p = {30}
                             mx = calc_posx(150, 70, 2, 1)
@@ -77,14 +77,14 @@ Module ExerciseSession
                             Dim lrisp = {"9-3", "3-9", "10-2", "2-10", "20-10", "10-20", "100-30", "30-100"}
                             Dim mx = calc_posx(60, 200, 4, 2)
                             Dim my = calc_posy(179, 60, 4, 2)
-                            Dim fb = {New Font("Arial", 24 * FontScale, FontStyle.Bold)}
+                            Dim fb = {New Font("Arial", 24 * HeightScale, FontStyle.Bold)}
                             Dim tt = {1}
                             Dim nv_soluz = {0}
                             Dim col_txt = {Color.Black}
                             Dim col_sf = {Color.Transparent}
                             ApplyCompactLabelLayout(p, labtit, lrisp, mx, my, fb, tt, nv_soluz, col_txt, col_sf)
 
-                            fb = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            fb = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             labtit = {100}
                             p = {30}
                             mx = calc_posx(150, 70, 2, 1)
@@ -119,14 +119,14 @@ Module ExerciseSession
                             Dim lrisp = {"3+16", "16+3", "2+9", "9+2", "25+3", "3+25", "100+1", "1+100"}
                             Dim mx = calc_posx(60, 200, 4, 2)
                             Dim my = calc_posy(179, 60, 4, 2)
-                            Dim fb = {New Font("Arial", 24 * FontScale, FontStyle.Bold)}
+                            Dim fb = {New Font("Arial", 24 * HeightScale, FontStyle.Bold)}
                             Dim tt = {1}
                             Dim nv_soluz = {0}
                             Dim col_txt = {Color.Black}
                             Dim col_sf = {Color.Transparent}
                             ApplyCompactLabelLayout(p, labtit, lrisp, mx, my, fb, tt, nv_soluz, col_txt, col_sf)
 
-                            fb = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            fb = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             labtit = {100}
                             p = {30}
                             mx = calc_posx(150, 70, 2, 1)
@@ -161,14 +161,14 @@ Module ExerciseSession
                             Dim lrisp = {"9-3", "3-9", "10-2", "2-10", "20-10", "10-20", "100-30", "30-100"}
                             Dim mx = calc_posx(60, 200, 4, 2)
                             Dim my = calc_posy(179, 60, 4, 2)
-                            Dim fb = {New Font("Arial", 24 * FontScale, FontStyle.Bold)}
+                            Dim fb = {New Font("Arial", 24 * HeightScale, FontStyle.Bold)}
                             Dim tt = {1}
                             Dim nv_soluz = {0}
                             Dim col_txt = {Color.Black}
                             Dim col_sf = {Color.Transparent}
                             ApplyCompactLabelLayout(p, labtit, lrisp, mx, my, fb, tt, nv_soluz, col_txt, col_sf)
 
-                            fb = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            fb = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             labtit = {100}
                             p = {30}
                             mx = calc_posx(150, 70, 2, 1)
@@ -199,7 +199,7 @@ Module ExerciseSession
                             ' is easier, which is the rule the expected answers follow.
                             p_cons8(tes1, 90, 14, 12, 6, True, tes2, 1)
                             '  disegna bottoni
-                            Dim fb = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            Dim fb = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             Dim labtit = {150}
                             Dim p = {30}
                             Dim mx = calc_posx(150, 150, 6, 2)
@@ -234,7 +234,7 @@ Module ExerciseSession
                             Dim tes2 = "Quando si sommano mentalmente due numeri è più facile aggiungere il più piccolo al più grande che non viceversa."""
                             p_cons8(tes1, 120, 14, 12, 7, True, tes2, 1)
                             '  disegna bottoni
-                            Dim fb = {New Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            Dim fb = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             Dim labtit = {150}
                             Dim p = {30}
                             Dim mx = calc_posx(150, 150, 8, 1)
@@ -354,7 +354,7 @@ Module ExerciseSession
                             Dim pass_opacc = {2}
                             Dim lch_opacc = {1}
                             Dim col_txt_opacc = {Color.Black}
-                            Dim fb_opacc = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            Dim fb_opacc = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             Dim bcx_opacc = {234}
                             Dim bcy_opacc = {50}
                             Dim blch_opacc = {180}
@@ -431,7 +431,7 @@ Module ExerciseSession
                             Dim pass_opacc = {2}
                             Dim lch_opacc = {1}
                             Dim col_txt_opacc = {Color.Black}
-                            Dim fb_opacc = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            Dim fb_opacc = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             Dim bcx_opacc = {234}
                             Dim bcy_opacc = {50}
                             Dim blch_opacc = {180}
@@ -491,7 +491,7 @@ Module ExerciseSession
                             Dim pass_opacc = {2}
                             Dim lch_opacc = {1}
                             Dim col_txt_opacc = {Color.Black}
-                            Dim fb_opacc = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            Dim fb_opacc = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             Dim bcx_opacc = {273}
                             Dim bcy_opacc = {50}
                             Dim blch_opacc = {180}
@@ -553,7 +553,7 @@ Module ExerciseSession
                             Dim pass_opacc = {2}
                             Dim lch_opacc = {1}
                             Dim col_txt_opacc = {Color.Black}
-                            Dim fb_opacc = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            Dim fb_opacc = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             Dim bcx_opacc = {273}
                             Dim bcy_opacc = {50}
                             Dim blch_opacc = {180}
@@ -613,7 +613,7 @@ Module ExerciseSession
                             Dim pass_opacc = {2}
                             Dim lch_opacc = {1}
                             Dim col_txt_opacc = {Color.Black}
-                            Dim fb_opacc = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            Dim fb_opacc = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             Dim bcx_opacc = {273}
                             Dim bcy_opacc = {50}
                             Dim blch_opacc = {180}
@@ -676,7 +676,7 @@ Module ExerciseSession
                             Dim pass_opacc = {2}
                             Dim lch_opacc = {1}
                             Dim col_txt_opacc = {Color.Black}
-                            Dim fb_opacc = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            Dim fb_opacc = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             Dim bcx_opacc = {273}
                             Dim bcy_opacc = {50}
                             Dim blch_opacc = {140}
@@ -742,7 +742,7 @@ Module ExerciseSession
                             Dim pass_opacc = {2}
                             Dim lch_opacc = {1}
                             Dim col_txt_opacc = {Color.Black}
-                            Dim fb_opacc = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            Dim fb_opacc = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             Dim bcx_opacc = {273}
                             Dim bcy_opacc = {50}
                             Dim blch_opacc = {140}
@@ -803,7 +803,7 @@ Module ExerciseSession
                             Dim pass_opacc = {2}
                             Dim lch_opacc = {1}
                             Dim col_txt_opacc = {Color.Black}
-                            Dim fb_opacc = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                            Dim fb_opacc = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                             Dim bcx_opacc = {273}
                             Dim bcy_opacc = {50}
                             Dim blch_opacc = {140}

@@ -24,7 +24,7 @@ Module ExerciseSet
                                 Dim rg4 As String = "Contenuto di una damigiana grande = "
                                 Dim rg5 As String = "In tutte le damigiane ci sono .... litri di vino."
                                 Dim coloriF234 As Color() = {Color.Black}
-                                Dim fontJJJ2 As Font() = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                                Dim fontJJJ2 As Font() = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                                 Dim piantx8 As Integer() = {360, 360, 360, 360, 550}
                                 Dim alteam5 As Integer() = {28}
                                 Dim corneretto As Integer() = {1, 1, 1, 1, 1}
@@ -269,7 +269,7 @@ Module ExerciseSet
                                 Dim rg4 As String = "Mesi = "
                                 Dim rg5 As String = " Dopo nove mesi la scuola avrà speso .... euro."
                                 Dim coloriF234 As Color() = {Color.Black}
-                                Dim fontJJJ2 As Font() = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                                Dim fontJJJ2 As Font() = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                                 Dim piantx8 As Integer() = {360, 360, 360, 360, 550}
                                 Dim alteam5 As Integer() = {28}
                                 Dim corneretto As Integer() = {1, 1, 1, 1, 1}
@@ -498,7 +498,7 @@ Module ExerciseSet
                                 Dim rg4 As String = "Per allestire i laboratori si spenderanno in tutto ....... euro."
 
                                 Dim coloriF234 As Color() = {Color.Black}
-                                Dim fontJJJ2 As Font() = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                                Dim fontJJJ2 As Font() = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                                 Dim piantx8 As Integer() = {350, 350, 350, 550}
                                 Dim alteam5 As Integer() = {28, 28, 28, 28}
                                 Dim corneretto As Integer() = {1, 1, 1, 1}

@@ -26,7 +26,7 @@ Module Exercises
                         Dim arr_color(0) As Color
                         arr_color(0) = Color.Black
                         Dim arr_font(0) As Font
-                        arr_font(0) = New Font("arial", 14 * FontScale, FontStyle.Bold)
+                        arr_font(0) = New Font("arial", 14 * HeightScale, FontStyle.Bold)
                         Dim arr_mis_x(0) As Integer, arr_mis_y(0) As Integer
                         arr_mis_x(0) = 50 : arr_mis_y(0) = 30
                         ' There is one empty card for each of the eight pictures. This list,
@@ -495,7 +495,7 @@ Module Exercises
                         Dim num_pos(0) As Integer
                         num_pos(0) = 1
                         arr_pos_l = New Color() {Color.Red}
-                        arr_poss = New Font() {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                        arr_poss = New Font() {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                         arr_mis_x(0) = 170
                         arr_mis_y(0) = 30
                         Dim pos_x_l, pos_y_l As Object
@@ -526,7 +526,7 @@ Module Exercises
                         arr_im(0) = 321 : arr_im(1) = 324 : arr_im(2) = 328 : arr_im(3) = 329 : arr_im(4) = 338 : arr_im(5) = 339
                         p_im2(pos_x_l, pos_y_l, arr_im, num_im, num_pos)
                         arr_pos_l = New Color() {Color.Black}
-                        arr_poss = New Font() {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                        arr_poss = New Font() {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
 
                         arr_mis_x = New Integer() {150}
                         arr_mis_y = New Integer() {30}

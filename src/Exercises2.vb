@@ -553,7 +553,7 @@ Module Exercises2
 
                             p_cons8("Finora sono state enunciate due importanti proprietà delle operazioni: la proprietà COMMUTATIVA e la proprietà INVARIANTIVA. Leggi le domande scritte in rosso e scegli la giusta ridposta.", 120, 14, 12, 2, True, "", 1)
                             ApplyCompactLabelLayout({20}, {550}, New Object() {"Che cosa dice la proprietà COMMUTATIVA?", "Che cosa dice la proprietà INVARIANTIVA?", "Per quale operazione vale la proprietà COMMUTATIVA vista sopra?", "Per quale operazione vale la proprietà INVARIANTIVA vista sopra?"},
-                                     ExerciseEngine.calc_posx(5, 200, 4, 1), ExerciseEngine.calc_posy(140, 120, 4, 1), {New Font("Arial", 10 * FontScale, FontStyle.Bold)}, {1}, {1}, {Color.Red}, {Color.Transparent})
+                                     ExerciseEngine.calc_posx(5, 200, 4, 1), ExerciseEngine.calc_posy(140, 120, 4, 1), {New Font("Arial", 10 * HeightScale, FontStyle.Bold)}, {1}, {1}, {Color.Red}, {Color.Transparent})
                             ' The first four boxes are 60 high because they hold the long
                             ' statements. The last four hold single words and take 30.
                             PrepareChoices({60, 60, 60, 60, 30, 30, 30, 30}, {270}, ExerciseEngine.calc_posx(10, 270, 4, 2), ExerciseEngine.calc_posy(170, 120, 4, 2), 10, New Object() {"Se si scambiano di posto i termini di un'operazione il risultato non cambia.", "Se si aggiunge o si toglie lo stesso numero ai termini di un'operazione il risultato non cambia.",

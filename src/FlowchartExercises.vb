@@ -55,7 +55,7 @@ Module FlowchartExercises
                             uaa_coord_x = calc_posx(26, 200, 5, 1)
                             uaa_coord_y = calc_posy(130, 95, 5, 1)
                             ' caratteristiche del testo
-                            uaa_font = New Font() {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                            uaa_font = New Font() {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                             uaa_max_char_line = New Integer() {2}
                             uaa_alfa = New Integer() {0}
                             uaa_fore_color = New Color() {Color.Black}
@@ -174,7 +174,7 @@ Module FlowchartExercises
                             uaa_ar_txt = New String() {"inizio", "Luca si alza", "fa colazione", "piove?", "va a scuola", "fine", "prende l'ombrello"}
                             uaa_coord_x = calc_posx(36, 200, 7, 1)
                             uaa_coord_y = calc_posy(119, 86, 7, 1)
-                            uaa_font = New Font() {New Font("arial", 9 * FontScale, FontStyle.Bold)}
+                            uaa_font = New Font() {New Font("arial", 9 * HeightScale, FontStyle.Bold)}
                             uaa_max_char_line = New Integer() {2}
                             uaa_alfa = New Integer() {0}
                             uaa_fore_color = New Color() {Color.Black}
@@ -184,8 +184,8 @@ Module FlowchartExercises
                                 l1_t(SharedIndex).BringToFront()
                             Next
                             ' Label 7 is placed by hand, overriding the computed position. Top is
-                            ' scaled by FontScale, and Left and width by rs.
-                            l1_t(7).Top = 376 * FontScale
+                            ' scaled by HeightScale, and Left and width by rs.
+                            l1_t(7).Top = 376 * HeightScale
                             l1_t(7).Left = 205 * rs
                             l1_t(7).width = 115 * rs
                             attiva.att_niente()
@@ -293,7 +293,7 @@ Module FlowchartExercises
                             uaa_coord_x = calc_posx(76, 200, 8, 1)
                             uaa_coord_y = calc_posy(110, 64, 8, 1)
                             ' caratteristiche del testo
-                            uaa_font = New Font() {New Font("arial", 6 * FontScale, FontStyle.Bold)}
+                            uaa_font = New Font() {New Font("arial", 6 * HeightScale, FontStyle.Bold)}
                             uaa_max_char_line = New Integer() {2}
                             uaa_alfa = New Integer() {0}
                             uaa_fore_color = New Color() {Color.Black}
@@ -439,7 +439,7 @@ Module FlowchartExercises
                             uaa_ar_txt = New String() {"inizio", "la mamma pesa la pasta", "è giusta la quantità?", "la mette a cuocere", "la mescola di tanto in tanto", "è cotta la pasta?", "la condisce e la porta in tavola", "fine"}
                             uaa_coord_x = calc_posx(76, 200, 8, 1)
                             uaa_coord_y = calc_posy(110, 64, 8, 1)
-                            uaa_font = New Font() {New Font("arial", 6 * FontScale, FontStyle.Bold)}
+                            uaa_font = New Font() {New Font("arial", 6 * HeightScale, FontStyle.Bold)}
                             uaa_max_char_line = New Integer() {2}
                             ' This first layout only provides the target positions for the check.
                             ' Its labels are hidden once the shuffled set exists.
@@ -465,7 +465,7 @@ Module FlowchartExercises
                             ' between a target row and its shuffled counterpart.
                             uaa_coord_x = calc_posx(400, 200, 8, 1)
                             uaa_coord_y = calc_posy(110, 64, 8, 1)
-                            uaa_font = New Font() {New Font("arial", 6 * FontScale, FontStyle.Bold)}
+                            uaa_font = New Font() {New Font("arial", 6 * HeightScale, FontStyle.Bold)}
                             uaa_max_char_line = New Integer() {2}
                             uaa_alfa = New Integer() {0}
                             uaa_fore_color = New Color() {Color.Black}
@@ -593,7 +593,7 @@ Module FlowchartExercises
                             uaa_ar_txt = New Object() {a_txt1, a_txt2, a_txt3, a_txt4, a_txt5, a_txt6, a_txt7}
                             uaa_coord_x = calc_posx(30, 200, 7, 1)
                             uaa_coord_y = calc_posy(114, 86, 7, 1)
-                            uaa_font = New Font() {New Font("arial", 6 * FontScale, FontStyle.Bold)}
+                            uaa_font = New Font() {New Font("arial", 6 * HeightScale, FontStyle.Bold)}
                             uaa_max_char_line = New Integer() {2}
                             uaa_alfa = New Integer() {1}
                             ' With the text colour equal to the form background, the target
@@ -604,7 +604,7 @@ Module FlowchartExercises
                             prep_la.ApplyCompactLabelLayout(uaa_pos_x, uaa_pos_y, uaa_ar_txt, uaa_coord_x, uaa_coord_y, uaa_font, uaa_max_char_line, uaa_alfa, uaa_fore_color, uaa_back_color)
                             ' Label 7, "prende un'altra chiave", is placed by hand, overriding the
                             ' position from calc_posx and calc_posy.
-                            l1_t(7).Top = 369 * FontScale
+                            l1_t(7).Top = 369 * HeightScale
                             l1_t(7).Left = 185 * rs
                             l1_t(2).bringtofront()
                             ' Target 2 is shown in black as a phrase already in place. All the
@@ -625,7 +625,7 @@ Module FlowchartExercises
                             uaa_ar_txt = New Object() {a_txt3, a_txt7, a_txt1, a_txt5, a_txt4, a_txt6, a_txt2}
                             uaa_coord_x = calc_posx(400, 200, 7, 1)
                             uaa_coord_y = calc_posy(114, 86, 7, 1)
-                            uaa_font = New Font() {New Font("arial", 6 * FontScale, FontStyle.Bold)}
+                            uaa_font = New Font() {New Font("arial", 6 * HeightScale, FontStyle.Bold)}
                             uaa_max_char_line = New Integer() {2}
                             uaa_alfa = New Integer() {0}
                             uaa_fore_color = New Color() {Color.Black}
@@ -732,14 +732,14 @@ Module FlowchartExercises
                             uaa_ar_txt = New Object() {a_txt1, a_txt2, a_txt3, a_txt4, a_txt5, a_txt6, a_txt7, a_txt8, a_txt9, a_txt10, a_txt11, a_txt12}
                             uaa_coord_x = calc_posx(70, 200, 12, 1)
                             uaa_coord_y = calc_posy(106, 46, 12, 1)
-                            uaa_font = New Font() {New Font("arial", 6 * FontScale, FontStyle.Bold)}
+                            uaa_font = New Font() {New Font("arial", 6 * HeightScale, FontStyle.Bold)}
                             uaa_max_char_line = New Integer() {2}
                             uaa_alfa = New Integer() {1}
                             uaa_fore_color = New Color() {MainForm.BackColor}
                             uaa_back_color = New Color() {Color.Transparent}
                             prep_la.ApplyCompactLabelLayout(uaa_pos_x, uaa_pos_y, uaa_ar_txt, uaa_coord_x, uaa_coord_y, uaa_font, uaa_max_char_line, uaa_alfa, uaa_fore_color, uaa_back_color)
                             ' Label 12 is placed by hand, overriding the computed position.
-                            l1_t(12).Top = 428 * FontScale
+                            l1_t(12).Top = 428 * HeightScale
                             l1_t(12).Left = 220 * rs
                             For SharedIndex = 1 To 12
                                 l1_t(SharedIndex).bringtofront()
@@ -764,7 +764,7 @@ Module FlowchartExercises
                             uaa_ar_txt = New Object() {a_txt3, a_txt7, a_txt1, a_txt5, a_txt8, a_txt11, a_txt4, a_txt6, a_txt9, a_txt10, a_txt2, a_txt12}
                             uaa_coord_x = calc_posx(400, 200, 12, 1)
                             uaa_coord_y = calc_posy(104, 46, 12, 1)
-                            uaa_font = New Font() {New Font("arial", 6 * FontScale, FontStyle.Bold)}
+                            uaa_font = New Font() {New Font("arial", 6 * HeightScale, FontStyle.Bold)}
                             uaa_max_char_line = New Integer() {2}
                             uaa_alfa = New Integer() {0}
                             uaa_fore_color = New Color() {Color.Black}
@@ -874,7 +874,7 @@ Module FlowchartExercises
                             uaa_ar_txt = New Object() {a_txt1, a_txt2, a_txt3, a_txt4, a_txt5, a_txt6, a_txt7, a_txt8, a_txt9, a_txt10, a_txt11, a_txt12, a_txt13}
                             uaa_coord_x = calc_posx(40, 200, 13, 1)
                             uaa_coord_y = calc_posy(106, 46, 13, 1)
-                            uaa_font = New Font() {New Font("arial", 6 * FontScale, FontStyle.Bold)}
+                            uaa_font = New Font() {New Font("arial", 6 * HeightScale, FontStyle.Bold)}
                             uaa_max_char_line = New Integer() {2}
                             uaa_alfa = New Integer() {1}
                             uaa_fore_color = New Color() {MainForm.BackColor}
@@ -882,9 +882,9 @@ Module FlowchartExercises
                             prep_la.ApplyCompactLabelLayout(uaa_pos_x, uaa_pos_y, uaa_ar_txt, uaa_coord_x, uaa_coord_y, uaa_font, uaa_max_char_line, uaa_alfa, uaa_fore_color, uaa_back_color)
                             ' Labels 12 and 13 are placed by hand, overriding the computed
                             ' position.
-                            l1_t(12).Top = 338 * FontScale
+                            l1_t(12).Top = 338 * HeightScale
                             l1_t(12).Left = 215 * rs
-                            l1_t(13).Top = 472 * FontScale
+                            l1_t(13).Top = 472 * HeightScale
                             l1_t(13).Left = 215 * rs
                             For SharedIndex = 1 To 13
                                 l1_t(SharedIndex).bringtofront()
@@ -912,7 +912,7 @@ Module FlowchartExercises
                             uaa_ar_txt = New Object() {a_txt3, a_txt7, a_txt1, a_txt5, a_txt8, a_txt11, a_txt4, a_txt6, a_txt10, a_txt2, a_txt9, a_txt12, a_txt13}
                             uaa_coord_x = calc_posx(400, 200, 13, 1)
                             uaa_coord_y = calc_posy(104, 46, 13, 1)
-                            uaa_font = New Font() {New Font("arial", 6 * FontScale, FontStyle.Bold)}
+                            uaa_font = New Font() {New Font("arial", 6 * HeightScale, FontStyle.Bold)}
                             uaa_max_char_line = New Integer() {2}
                             uaa_alfa = New Integer() {0}
                             uaa_fore_color = New Color() {Color.Black}

@@ -719,7 +719,7 @@ Module FractionExercises
 
                             Dim col_frazione As Object = Color.Yellow
 
-                            Dim font_fraz As Object = New Font("arial", 24 * FontScale, FontStyle.Bold)
+                            Dim font_fraz As Object = New Font("arial", 24 * HeightScale, FontStyle.Bold)
                             Dim col_fonte As Object = Color.Black
                             ' xcent and ycent fill the slots where esercizio08 passes num_t7 and
                             ' den_t7, so here they are the card's numerator and denominator.
@@ -781,7 +781,7 @@ Module FractionExercises
                                 Dim num_t7 = {"3", "5", "7", "9", "14", "21", "6", "9", "1", "7", "1", "3", "9", "9", "9", "25", "1", "2"}
                                 Dim den_t7 = {"4", "4", "6", "11", "1", "12", "5", "10", "4", "4", "7", "9", "7", "8", "16", "26", "3", "100"}
                                 Dim col1 As Object = Color.Yellow
-                                Dim fonte_t7 = New Font("arial", 12 * FontScale, FontStyle.Bold)
+                                Dim fonte_t7 = New Font("arial", 12 * HeightScale, FontStyle.Bold)
                                 Dim col_f_t7 = Color.Black
                                 prep_fraz.p_fraz_t7(sx_t7(b), sy_t7(b), xc_t7, yc_t7, num_t7(b), den_t7(b), col1, fonte_t7, col_f_t7)
                             Next
@@ -1600,7 +1600,7 @@ Module FractionExercises
 
                             Dim col_frazione As Object = Color.Yellow
 
-                            Dim font_fraz As Object = New Font("arial", 24 * FontScale, FontStyle.Bold)
+                            Dim font_fraz As Object = New Font("arial", 24 * HeightScale, FontStyle.Bold)
                             Dim col_fonte As Object = Color.Black
                             prep_fraz.p_fraz_t7(xsfondo, ysfondo, yc, xc, xcent, ycent, col_frazione, font_fraz, col_fonte)
 
@@ -1660,7 +1660,7 @@ Module FractionExercises
                                 Dim num_t7 = {"2", "6", "5", "7", "4", "16", "3", "21", "12", "3", "20", "15", "3", "6", "8", "3", "12", "27"}
                                 Dim den_t7 = {"3", "3", "3", "8", "8", "8", "7", "7", "7", "10", "10", "10", "6", "6", "6", "9", "9", "9"}
                                 Dim col1 As Object = Color.Yellow
-                                Dim fonte_t7 = New Font("arial", 12 * FontScale, FontStyle.Bold)
+                                Dim fonte_t7 = New Font("arial", 12 * HeightScale, FontStyle.Bold)
                                 Dim col_f_t7 = Color.Black
                                 prep_fraz.p_fraz_t7(sx_t7(b), sy_t7(b), xc_t7, yc_t7, num_t7(b), den_t7(b), col1, fonte_t7, col_f_t7)
                             Next

@@ -51,9 +51,9 @@ Module ExerciseFlow3
                             dx = {130, 250, 370}
                             dy = {300, 73, 300}
                             Dim testo() As String = {"A", "B", "C"}
-                            ' Both label and tag font sizes are multiplied by FontScale, so the 18
+                            ' Both label and tag font sizes are multiplied by HeightScale, so the 18
                             ' and 12 here are unscaled sizes.
-                            Dim carattere() As Font = {New System.Drawing.Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            Dim carattere() As Font = {New System.Drawing.Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             Dim col_c() As Brush = {Brushes.Black}
                             prep_disegno.p_testo3_7(dx, dy, testo, carattere, col_c)
                             Dim dimx() As Integer = {120}, dimy() As Integer = {30}
@@ -65,7 +65,7 @@ Module ExerciseFlow3
                             ' The order of the tags fixes the r_c_tab1 indexes used in later
                             ' steps: 1 = AB, 2 = BC, 3 = AC, 4 = P.
                             Dim colore3() As System.Drawing.Color = {Color.Yellow}, col_bordo() As System.Drawing.Color = {Color.Black}, testo_tab() As String = {"AB = .. cm", "BC = .. cm", "AC = .. cm", "P = .. cm"}
-                            Dim carattere1() As Font = {New System.Drawing.Font("arial", 12 * FontScale, FontStyle.Bold)}
+                            Dim carattere1() As Font = {New System.Drawing.Font("arial", 12 * HeightScale, FontStyle.Bold)}
                             ' dimy is passed before dimx in this call.
                             prep_tx.p_t8(dimy, dimx, testo_tab, dx, dy, colore3, col_bordo, carattere1)
                             ' Step 1 only draws; after att_niente there is nothing to type until
@@ -188,7 +188,7 @@ Module ExerciseFlow3
                             dx = {x1, x2, x3, x4}
                             dy = {y1, y2, y3, y4}
                             Dim testo() As String = {"A", "B", "C", "D"}
-                            Dim carattere() As Font = {New System.Drawing.Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            Dim carattere() As Font = {New System.Drawing.Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             Dim col_c() As Brush = {Brushes.Black}
                             prep_disegno.p_testo3_7(dx, dy, testo, carattere, col_c)
                             Dim dimx() As Integer = {105}, dimy() As Integer = {30}
@@ -199,7 +199,7 @@ Module ExerciseFlow3
                             ' The order of the tags fixes the r_c_tab1 indexes used in later
                             ' steps: 1 = AB, 2 = BC, 3 = CD, 4 = AD, 5 = P.
                             Dim colore3() As System.Drawing.Color = {Color.Yellow}, col_bordo() As System.Drawing.Color = {Color.Black}, testo_tab() As String = {"AB = .. cm", "BC = .. cm", "CD = .. cm", "AD = .. cm", "P = .. cm"}
-                            Dim carattere1() As Font = {New System.Drawing.Font("arial", 12 * FontScale, FontStyle.Bold)}
+                            Dim carattere1() As Font = {New System.Drawing.Font("arial", 12 * HeightScale, FontStyle.Bold)}
                             prep_tx.p_t8(dimy, dimx, testo_tab, dx, dy, colore3, col_bordo, carattere1)
                             attiva.att_niente()
                         End If
@@ -321,14 +321,14 @@ Module ExerciseFlow3
                             dx = {x1, x2, x3}
                             dy = {y1, y2, y3}
                             Dim testo() As String = {"A", "B", "C"}
-                            Dim carattere() As Font = {New System.Drawing.Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            Dim carattere() As Font = {New System.Drawing.Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             Dim col_c() As Brush = {Brushes.Black}
                             prep_disegno.p_testo3_7(dx, dy, testo, carattere, col_c)
                             Dim dimx() As Integer = {120}, dimy() As Integer = {30}
                             dx = ExerciseEngine.calc_posx(1, 130, 1, 4)
                             dy = ExerciseEngine.calc_posy(500, 38, 1, 4)
                             Dim colore3() As System.Drawing.Color = {Color.Yellow}, col_bordo() As System.Drawing.Color = {Color.Black}, testo_tab() As String = {"AB = .. cm", "BC = .. cm", "AC = .. cm", "P = .. cm"}
-                            Dim carattere1() As Font = {New System.Drawing.Font("arial", 12 * FontScale, FontStyle.Bold)}
+                            Dim carattere1() As Font = {New System.Drawing.Font("arial", 12 * HeightScale, FontStyle.Bold)}
                             prep_tx.p_t8(dimy, dimx, testo_tab, dx, dy, colore3, col_bordo, carattere1)
                             attiva.att_niente()
                         End If
@@ -434,14 +434,14 @@ Module ExerciseFlow3
                             dx = {x1, x2, x3, x4}
                             dy = {y1, y2, y3, y4}
                             Dim testo() As String = {"A", "B", "C", "D"}
-                            Dim carattere() As Font = {New System.Drawing.Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            Dim carattere() As Font = {New System.Drawing.Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             Dim col_c() As Brush = {Brushes.Black}
                             prep_disegno.p_testo3_7(dx, dy, testo, carattere, col_c)
                             Dim dimx() As Integer = {105}, dimy() As Integer = {30}
                             dx = ExerciseEngine.calc_posx(1, 110, 1, 5)
                             dy = ExerciseEngine.calc_posy(500, 38, 1, 5)
                             Dim colore3() As System.Drawing.Color = {Color.Yellow}, col_bordo() As System.Drawing.Color = {Color.Black}, testo_tab() As String = {"AB = .. cm", "BC = .. cm", "CD = .. cm", "AD = .. cm", "P = .. cm"}
-                            Dim carattere1() As Font = {New System.Drawing.Font("arial", 12 * FontScale, FontStyle.Bold)}
+                            Dim carattere1() As Font = {New System.Drawing.Font("arial", 12 * HeightScale, FontStyle.Bold)}
                             prep_tx.p_t8(dimy, dimx, testo_tab, dx, dy, colore3, col_bordo, carattere1)
                             attiva.att_niente()
                         End If
@@ -560,14 +560,14 @@ Module ExerciseFlow3
                             dx = {x1, x2, x3, x4}
                             dy = {y1, y2, y3, y4}
                             Dim testo() As String = {"A", "B", "C", "D"}
-                            Dim carattere() As Font = {New System.Drawing.Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            Dim carattere() As Font = {New System.Drawing.Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             Dim col_c() As Brush = {Brushes.Black}
                             prep_disegno.p_testo3_7(dx, dy, testo, carattere, col_c)
                             Dim dimx() As Integer = {105}, dimy() As Integer = {30}
                             dx = ExerciseEngine.calc_posx(1, 110, 1, 5)
                             dy = ExerciseEngine.calc_posy(500, 38, 1, 5)
                             Dim colore3() As System.Drawing.Color = {Color.Yellow}, col_bordo() As System.Drawing.Color = {Color.Black}, testo_tab() As String = {"AB = .. cm", "BC = .. cm", "CD = .. cm", "AD = .. cm", "P = .. cm"}
-                            Dim carattere1() As Font = {New System.Drawing.Font("arial", 12 * FontScale, FontStyle.Bold)}
+                            Dim carattere1() As Font = {New System.Drawing.Font("arial", 12 * HeightScale, FontStyle.Bold)}
                             prep_tx.p_t8(dimy, dimx, testo_tab, dx, dy, colore3, col_bordo, carattere1)
                             attiva.att_niente()
                         End If
@@ -686,7 +686,7 @@ Module ExerciseFlow3
                             dx = {x1, x2, x3}
                             dy = {y1, y2, y3}
                             Dim testo() As String = {"A", "B", "C"}
-                            Dim carattere() As Font = {New System.Drawing.Font("arial", 18 * FontScale, FontStyle.Bold)}
+                            Dim carattere() As Font = {New System.Drawing.Font("arial", 18 * HeightScale, FontStyle.Bold)}
                             Dim col_c() As Brush = {Brushes.Black}
                             prep_disegno.p_testo3_7(dx, dy, testo, carattere, col_c)
                             ' The tag width is 105 even though there are only four tags; the
@@ -695,7 +695,7 @@ Module ExerciseFlow3
                             dx = ExerciseEngine.calc_posx(1, 130, 1, 4)
                             dy = ExerciseEngine.calc_posy(500, 38, 1, 4)
                             Dim colore3() As System.Drawing.Color = {Color.Yellow}, col_bordo() As System.Drawing.Color = {Color.Black}, testo_tab() As String = {"AB = .. cm", "BC = .. cm", "AC = .. cm", "P = .. cm"}
-                            Dim carattere1() As Font = {New System.Drawing.Font("arial", 12 * FontScale, FontStyle.Bold)}
+                            Dim carattere1() As Font = {New System.Drawing.Font("arial", 12 * HeightScale, FontStyle.Bold)}
                             prep_tx.p_t8(dimy, dimx, testo_tab, dx, dy, colore3, col_bordo, carattere1)
                             attiva.att_niente()
                         End If

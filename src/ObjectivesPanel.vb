@@ -87,8 +87,8 @@ Module int_ob
         ' Widths and left offsets scale by rs, while heights and top offsets scale by
         ' RecordHeader.
         My.Forms.MainForm.rtb.Width = 700 * rs
-        My.Forms.MainForm.rtb.Height = 580 * FontScale
-        My.Forms.MainForm.rtb.Top = 10 * FontScale
+        My.Forms.MainForm.rtb.Height = 580 * HeightScale
+        My.Forms.MainForm.rtb.Top = 10 * HeightScale
         My.Forms.MainForm.rtb.Left = 10 * rs
         My.Forms.MainForm.rtb.BackColor = Color.White
 
@@ -111,18 +111,18 @@ Module int_ob
         My.Forms.MainForm.rtb.Enabled = True
 
         ' x interventi dove sono presenti spiegazione e bottone ritorno
-        My.Forms.MainForm.BackButton.Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
+        My.Forms.MainForm.BackButton.Font = New Font("arial", 12 * HeightScale, FontStyle.Bold)
         My.Forms.MainForm.BackButton.Width = 80 * rs
-        My.Forms.MainForm.BackButton.Height = 28 * FontScale
+        My.Forms.MainForm.BackButton.Height = 28 * HeightScale
         My.Forms.MainForm.BackButton.Left = 720 * rs
-        My.Forms.MainForm.BackButton.Top = 571 * FontScale
+        My.Forms.MainForm.BackButton.Top = 571 * HeightScale
         My.Forms.MainForm.BackButton.BackColor = Color.LightGray
         My.Forms.MainForm.BackButton.ForeColor = Color.Black
         My.Forms.MainForm.BackButton.Text = "Ritorno"
         My.Forms.MainForm.BackButton.Visible = True
         My.Forms.MainForm.BackButton.Enabled = True
         ' stampa prints the objectives (PrintDocument1's page for -2).
-        My.Forms.MainForm.stampa.Bounds = New Rectangle(720 * rs, 535 * FontScale, 80 * rs, 28 * FontScale)
+        My.Forms.MainForm.stampa.Bounds = New Rectangle(720 * rs, 535 * HeightScale, 80 * rs, 28 * HeightScale)
         My.Forms.MainForm.stampa.Font = My.Forms.MainForm.BackButton.Font
         My.Forms.MainForm.stampa.Visible = True
 

@@ -41,7 +41,7 @@ Module PerimeterExercises
 
 
                     '*** preparo il testo
-                    p_testo3_8({200, 110}, {70 * RPV, 145 * RPV}, {"10 cm", "8 cm"}, {New System.Drawing.Font("arial", 18 * FontScale, FontStyle.Bold)}, {Brushes.Black})
+                    p_testo3_8({200, 110}, {70 * RPV, 145 * RPV}, {"10 cm", "8 cm"}, {New System.Drawing.Font("arial", 18 * HeightScale, FontStyle.Bold)}, {Brushes.Black})
 
 
                     '*** preparo le spiegazioni
@@ -87,7 +87,7 @@ Module PerimeterExercises
                     '*** preparo i pezzi
                     p_pol_reg(250, 120, Color.Black, Color.Cyan, 3, 150, 4, 0)
                     '*** preparo il testo
-                    p_testo3_8({210}, {230 * RPV}, {"9 cm"}, {New System.Drawing.Font("arial", 18 * FontScale, FontStyle.Bold)}, {Brushes.Black})
+                    p_testo3_8({210}, {230 * RPV}, {"9 cm"}, {New System.Drawing.Font("arial", 18 * HeightScale, FontStyle.Bold)}, {Brushes.Black})
 
                     p_t_7({40}, {150}, {200}, {500}, New String() {"P = .. cm"}, 18, New Color() {Color.Yellow})
 
@@ -131,7 +131,7 @@ Module PerimeterExercises
                     p_pol_reg(250, 150, Color.Black, Color.Yellow, 3, 120, 3, 0)
 
                     '*** preparo il testo
-                    p_testo3_8({210}, {210 * RPV}, {"7 cm"}, {New System.Drawing.Font("arial", 18 * FontScale, FontStyle.Bold)}, {Brushes.Black})
+                    p_testo3_8({210}, {210 * RPV}, {"7 cm"}, {New System.Drawing.Font("arial", 18 * HeightScale, FontStyle.Bold)}, {Brushes.Black})
 
 
                     '*** preparo le spiegazioni
@@ -178,7 +178,7 @@ Module PerimeterExercises
                     p_pol_reg(250, 150, Color.Black, Color.Cyan, 3, 80, 5, 0)
 
                     '*** preparo il testo
-                    p_testo3_8({210}, {210 * RPV}, {"5 cm"}, {New System.Drawing.Font("arial", 18 * FontScale, FontStyle.Bold)}, {Brushes.Black})
+                    p_testo3_8({210}, {210 * RPV}, {"5 cm"}, {New System.Drawing.Font("arial", 18 * HeightScale, FontStyle.Bold)}, {Brushes.Black})
 
                     p_t_7({40}, {150}, {200}, {500}, New String() {"P = .. cm"}, 18, New Color() {Color.Yellow})
 
@@ -223,7 +223,7 @@ Module PerimeterExercises
                     p_pol_reg(250, 150, Color.Black, Color.Cyan, 3, 80, 4, 0)
 
                     '*** preparo il testo
-                    p_testo3_8({210}, {210 * RPV}, {"P = 28 cm"}, {New System.Drawing.Font("arial", 18 * FontScale, FontStyle.Bold)}, {Brushes.Black})
+                    p_testo3_8({210}, {210 * RPV}, {"P = 28 cm"}, {New System.Drawing.Font("arial", 18 * HeightScale, FontStyle.Bold)}, {Brushes.Black})
 
 
                     '*** preparo le spiegazioni
@@ -268,7 +268,7 @@ Module PerimeterExercises
                     p_pol_reg(250, 150, Color.Black, Color.Orange, 3, 85, 3, 0)
 
                     '*** preparo il testo
-                    p_testo3_8({210}, {210 * RPV}, {"P = 27 cm"}, {New System.Drawing.Font("arial", 18 * FontScale, FontStyle.Bold)}, {Brushes.Black})
+                    p_testo3_8({210}, {210 * RPV}, {"P = 27 cm"}, {New System.Drawing.Font("arial", 18 * HeightScale, FontStyle.Bold)}, {Brushes.Black})
 
 
                     '*** preparo le spiegazioni
@@ -313,7 +313,7 @@ Module PerimeterExercises
                     p_pol_reg(250, 150, Color.Black, Color.Orange, 3, 85, 5, 0)
 
                     '*** preparo il testo
-                    p_testo3_8({180}, {240 * RPV}, {"P = 30 cm"}, {New System.Drawing.Font("arial", 18 * FontScale, FontStyle.Bold)}, {Brushes.Black})
+                    p_testo3_8({180}, {240 * RPV}, {"P = 30 cm"}, {New System.Drawing.Font("arial", 18 * HeightScale, FontStyle.Bold)}, {Brushes.Black})
 
 
                     '*** preparo le spiegazioni
@@ -365,7 +365,7 @@ Module PerimeterExercises
                     p_sett_circ_pol({30, 230, 230, 30}, {20 * RPV, 20 * RPV, 180 * RPV, 180 * RPV}, 160 * rs, 1, Color.GreenYellow, -1)
 
                     '*** preparo il testo
-                    p_testo3_8({90, 10}, {15 * RPV, 85 * RPV}, {"85 m", "65 m"}, {New System.Drawing.Font("arial", 18 * FontScale, FontStyle.Bold)}, {Brushes.Black})
+                    p_testo3_8({90, 10}, {15 * RPV, 85 * RPV}, {"85 m", "65 m"}, {New System.Drawing.Font("arial", 18 * HeightScale, FontStyle.Bold)}, {Brushes.Black})
 
                     p_t2_7({250}, {40}, {60}, {500}, New Color() {Color.White}, New String() {""}, 18)
 
@@ -486,7 +486,7 @@ Module PerimeterExercises
 
 
                     '*** preparo il testo
-                    p_testo3_8({90}, {320 * RPV}, {"44,5 m"}, {New System.Drawing.Font("arial", 18 * FontScale, FontStyle.Bold)}, {Brushes.Black})
+                    p_testo3_8({90}, {320 * RPV}, {"44,5 m"}, {New System.Drawing.Font("arial", 18 * HeightScale, FontStyle.Bold)}, {Brushes.Black})
 
                     p_t2_7({250}, {40}, {60}, {500}, New Color() {Color.White}, New String() {""}, 18)
 
@@ -600,7 +600,7 @@ Module PerimeterExercises
 
 
                     '*** preparo il testo
-                    p_testo3_8({90}, {320 * RPV}, {"56,5 cm"}, {New System.Drawing.Font("arial", 18 * FontScale, FontStyle.Bold)}, {Brushes.Black})
+                    p_testo3_8({90}, {320 * RPV}, {"56,5 cm"}, {New System.Drawing.Font("arial", 18 * HeightScale, FontStyle.Bold)}, {Brushes.Black})
 
                     p_t2_7({250}, {40}, {60}, {500}, New Color() {Color.White}, New String() {""}, 18)
 
@@ -709,7 +709,7 @@ Module PerimeterExercises
                     p_pol_reg(150, 110, Color.Black, Color.Green, 3, 100, 3, 0)
 
                     '*** preparo il testo
-                    p_testo3_8({90}, {320 * RPV}, {"P = 68,4 cm"}, {New System.Drawing.Font("arial", 18 * FontScale, FontStyle.Bold)}, {Brushes.Black})
+                    p_testo3_8({90}, {320 * RPV}, {"P = 68,4 cm"}, {New System.Drawing.Font("arial", 18 * HeightScale, FontStyle.Bold)}, {Brushes.Black})
 
                     p_t2_7({250}, {40}, {60}, {500}, New Color() {Color.White}, New String() {""}, 18)
 
@@ -821,7 +821,7 @@ Module PerimeterExercises
                     p_pol_reg_vuoto(150, 110, Color.Black, Color.Green, 3, 100, 6, 0)
 
                     '*** preparo il testo
-                    p_testo3_8({90}, {320 * RPV}, {"P = 140,4 cm"}, {New System.Drawing.Font("arial", 18 * FontScale, FontStyle.Bold)}, {Brushes.Black})
+                    p_testo3_8({90}, {320 * RPV}, {"P = 140,4 cm"}, {New System.Drawing.Font("arial", 18 * HeightScale, FontStyle.Bold)}, {Brushes.Black})
 
 
                     p_t2_7({250}, {40}, {60}, {500}, New Color() {Color.White}, New String() {""}, 18)

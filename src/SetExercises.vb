@@ -30,7 +30,7 @@ Module SetExercises
                             ' checking calls below is a 1-based position in this list, and here
                             ' position and printed number coincide. The last two arguments of
                             ' calc_posx and calc_posy multiply to the label count: 2 x 8 = 16.
-                            prep_la.ApplyCompactLabelLayout({30}, {44}, {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14", "15", "16"}, ExerciseEngine.calc_posx(1, 70, 2, 8), ExerciseEngine.calc_posy(400, 60, 2, 8), New Font() {New Font("arial", 18 * FontScale, FontStyle.Bold)}, {2}, {0}, {Color.Black}, {Color.Transparent})
+                            prep_la.ApplyCompactLabelLayout({30}, {44}, {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14", "15", "16"}, ExerciseEngine.calc_posx(1, 70, 2, 8), ExerciseEngine.calc_posy(400, 60, 2, 8), New Font() {New Font("arial", 18 * HeightScale, FontStyle.Bold)}, {2}, {0}, {Color.Black}, {Color.Transparent})
 
                             ' The first list is set A, numbers less than 12 (1 to 11). The second
                             ' is set B, numbers greater than 7 (8 to 16). 8 to 11 are in both
@@ -233,7 +233,7 @@ Module SetExercises
                             prep_ins.p_nome_ins(30, 140, 500, 140, Color.Cyan)
                             ' Labels 1 to 24 fill a 3 x 8 layout. The positions used below equal
                             ' the printed numbers.
-                            prep_la.ApplyCompactLabelLayout({30}, {44}, {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14", "15", "16", "17", "18", "19", "20", "21", "22", "23", "24"}, ExerciseEngine.calc_posx(1, 70, 3, 8), ExerciseEngine.calc_posy(400, 60, 3, 8), New Font() {New Font("arial", 18 * FontScale, FontStyle.Bold)}, {2}, {0}, {Color.Black}, {Color.Transparent})
+                            prep_la.ApplyCompactLabelLayout({30}, {44}, {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14", "15", "16", "17", "18", "19", "20", "21", "22", "23", "24"}, ExerciseEngine.calc_posx(1, 70, 3, 8), ExerciseEngine.calc_posy(400, 60, 3, 8), New Font() {New Font("arial", 18 * HeightScale, FontStyle.Bold)}, {2}, {0}, {Color.Black}, {Color.Transparent})
                             ' A holds the 12 multiples of 2 up to 24, and B the 8 multiples of 3.
                             ' 1, 5, 7, 11, 13, 17, 19 and 23 belong to neither set.
                             attiva.att_spost_cart_ins1_ins2_ok({2, 4, 6, 8, 10, 12, 14, 16, 18, 20, 22, 24}, {3, 6, 9, 12, 15, 18, 21, 24}, True)
@@ -320,7 +320,7 @@ Module SetExercises
                                                 {PictureBoxSizeMode.StretchImage}, {1}, {Color.Transparent}, {94})
                             ' nomi degli insiemi_ cartonini
                             prep_ins.p_nome_ins(30, 140, 500, 140, Color.Cyan)
-                            prep_la.ApplyCompactLabelLayout({30}, {44}, {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14", "15", "16", "17", "18", "19", "20", "21", "22", "23", "24"}, ExerciseEngine.calc_posx(1, 70, 3, 8), ExerciseEngine.calc_posy(400, 60, 3, 8), New Font() {New Font("arial", 18 * FontScale, FontStyle.Bold)}, {2}, {0}, {Color.Black}, {Color.Transparent})
+                            prep_la.ApplyCompactLabelLayout({30}, {44}, {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14", "15", "16", "17", "18", "19", "20", "21", "22", "23", "24"}, ExerciseEngine.calc_posx(1, 70, 3, 8), ExerciseEngine.calc_posy(400, 60, 3, 8), New Font() {New Font("arial", 18 * HeightScale, FontStyle.Bold)}, {2}, {0}, {Color.Black}, {Color.Transparent})
                             ' 6 is in neither list, being neither less than nor greater than 6.
                             ' The two lists share no position, so the sets are disjoint.
                             attiva.att_spost_cart_ins1_ins2_ok({1, 2, 3, 4, 5}, {7, 8, 9, 10, 11, 12, 13, 14, 15, 16, 17, 18, 19, 20, 21, 22, 23, 24}, True)
@@ -361,7 +361,7 @@ Module SetExercises
                             prep_ins.p_nome_ins(30, 140, 500, 140, Color.Cyan)
                             ' Positions: delfino 1, mucca 2, squalo 3, coniglio 4, rana 5, lupo 6,
                             ' balena 7, rospo 8. 2 x 4 = 8 slots, one per word.
-                            prep_la.ApplyCompactLabelLayout({40}, {130}, {"delfino", "mucca", "squalo", "coniglio", "rana", "lupo", "balena", "rospo"}, ExerciseEngine.calc_posx(1, 140, 2, 4), ExerciseEngine.calc_posy(400, 60, 2, 4), New Font() {New Font("arial", 24 * FontScale, FontStyle.Bold)}, {2}, {0}, {Color.Black}, {Color.Transparent})
+                            prep_la.ApplyCompactLabelLayout({40}, {130}, {"delfino", "mucca", "squalo", "coniglio", "rana", "lupo", "balena", "rospo"}, ExerciseEngine.calc_posx(1, 140, 2, 4), ExerciseEngine.calc_posy(400, 60, 2, 4), New Font() {New Font("arial", 24 * HeightScale, FontStyle.Bold)}, {2}, {0}, {Color.Black}, {Color.Transparent})
                             ' A holds the water animals (1, 3, 5, 7, 8) and B the land animals (2,
                             ' 4, 5, 6, 8). rana and rospo are in both.
                             attiva.att_spost_cart_ins1_ins2_ok({1, 3, 5, 7, 8}, {2, 4, 5, 6, 8}, True)
@@ -421,7 +421,7 @@ Module SetExercises
                                                 {PictureBoxSizeMode.StretchImage}, {1}, {Color.Transparent}, {94})
                             ' nomi degli insiemi_ cartonini
                             prep_ins.p_nome_ins(30, 140, 500, 140, Color.Cyan)
-                            prep_la.ApplyCompactLabelLayout({30}, {44}, {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14", "15", "16"}, ExerciseEngine.calc_posx(1, 70, 2, 8), ExerciseEngine.calc_posy(400, 60, 2, 8), New Font() {New Font("arial", 18 * FontScale, FontStyle.Bold)}, {2}, {0}, {Color.Black}, {Color.Transparent})
+                            prep_la.ApplyCompactLabelLayout({30}, {44}, {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10", "11", "12", "13", "14", "15", "16"}, ExerciseEngine.calc_posx(1, 70, 2, 8), ExerciseEngine.calc_posy(400, 60, 2, 8), New Font() {New Font("arial", 18 * HeightScale, FontStyle.Bold)}, {2}, {0}, {Color.Black}, {Color.Transparent})
                             ' Odd positions go in A and even positions in B. Since position equals
                             ' the printed number, no element is in both sets.
                             attiva.att_spost_cart_ins1_ins2_ok({1, 3, 5, 7, 9, 11, 13, 15}, {2, 4, 6, 8, 10, 12, 14, 16}, True)
@@ -486,7 +486,7 @@ Module SetExercises
                             prep_ins.p_nome_ins(30, 140, 500, 140, Color.Cyan)
                             ' Positions: cane 1, sole 2, uva 3, penna 4, oca 5, gatto 6, pepe 7,
                             ' pino 8, sale 9, gomma 10, ponte 11, piede 12. 2 x 6 = 12 slots.
-                            prep_la.ApplyCompactLabelLayout({35}, {90}, {"cane", "sole", "uva", "penna", "oca", "gatto", "pepe", "pino", "sale", "gomma", "ponte", "piede"}, ExerciseEngine.calc_posx(1, 95, 2, 6), ExerciseEngine.calc_posy(400, 60, 2, 6), New Font() {New Font("arial", 14 * FontScale, FontStyle.Bold)}, {2}, {0}, {Color.Black}, {Color.Transparent})
+                            prep_la.ApplyCompactLabelLayout({35}, {90}, {"cane", "sole", "uva", "penna", "oca", "gatto", "pepe", "pino", "sale", "gomma", "ponte", "piede"}, ExerciseEngine.calc_posx(1, 95, 2, 6), ExerciseEngine.calc_posy(400, 60, 2, 6), New Font() {New Font("arial", 14 * HeightScale, FontStyle.Bold)}, {2}, {0}, {Color.Black}, {Color.Transparent})
                             ' A holds the words with an "a" and B the words with an "o". oca,
                             ' gatto and gomma are in both, while pepe and piede are in neither.
                             attiva.att_spost_cart_ins1_ins2_ok({1, 3, 4, 5, 6, 9, 10}, {2, 5, 6, 8, 10, 11}, True)
@@ -510,7 +510,7 @@ Module SetExercises
                             '    ############################################################## CONSEGNA
 
                             prep_cons.p_cons8("L'insieme A e l'insieme B hanno degli elementi che appartengono a tutti e due gli insiemi? Scegli la giusta risposta.", 90, 14, 12, 2, True, prep_testo.spieg_scrivi_tab_t_3, 3)
-                            Dim f1 As Font() = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                            Dim f1 As Font() = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
 
                             ' This creates the two choice controls ct(1) and ct(2). Steps 3, 4 and
                             ' 5 only recolour and relabel them and create none of their own, so
@@ -649,7 +649,7 @@ Module SetExercises
                             ' Positions run singular then plural: quaderno 1, quaderni 2, penna 3,
                             ' penne 4, gomma 5, gomme 6, astuccio 7, astucci 8, colore 9, colori
                             ' 10, libro 11, libri 12.
-                            prep_la.ApplyCompactLabelLayout({30}, {90}, {"quaderno", "quaderni", "penna", "penne", "gomma", "gomme", "astuccio", "astucci", "colore", "colori", "libro", "libri"}, ExerciseEngine.calc_posx(1, 95, 2, 6), ExerciseEngine.calc_posy(400, 60, 2, 6), New Font() {New Font("arial", 12 * FontScale, FontStyle.Bold)}, {2}, {0}, {Color.Black}, {Color.Transparent})
+                            prep_la.ApplyCompactLabelLayout({30}, {90}, {"quaderno", "quaderni", "penna", "penne", "gomma", "gomme", "astuccio", "astucci", "colore", "colori", "libro", "libri"}, ExerciseEngine.calc_posx(1, 95, 2, 6), ExerciseEngine.calc_posy(400, 60, 2, 6), New Font() {New Font("arial", 12 * HeightScale, FontStyle.Bold)}, {2}, {0}, {Color.Black}, {Color.Transparent})
                             ' A holds the masculine nouns (1, 2, 7 to 12) and B the plurals (even
                             ' positions). quaderni, astucci, colori and libri are in both, while
                             ' penna and gomma are in neither.
@@ -675,7 +675,7 @@ Module SetExercises
                             '    ############################################################## CONSEGNA
 
                             prep_cons.p_cons8("L'insieme A e l'insieme B sono insiemi congiunti o disgiunti? Scegli la giusta risposta.", 90, 14, 12, 2, True, prep_testo.spieg_scrivi_tab_t_3, 3)
-                            Dim f1 As Font() = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                            Dim f1 As Font() = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
 
                             ' "Congiunti" is choice 1, the expected answer, because four words
                             ' belong to both sets.
@@ -722,7 +722,7 @@ Module SetExercises
                             prep_ins.p_nome_ins(30, 140, 500, 140, Color.Cyan)
                             ' Positions: delfino 1, tigre 2, leone 3, trota 4, squalo 5, gatto 6,
                             ' salmone 7, anguilla 8, pecora 9, puma 10, leopardo 11, agnello 12.
-                            prep_la.ApplyCompactLabelLayout({35}, {90}, {"delfino", "tigre", "leone", "trota", "squalo", "gatto", "salmone", "anguilla", "pecora", "puma", "leopardo", "agnello"}, ExerciseEngine.calc_posx(1, 95, 2, 6), ExerciseEngine.calc_posy(400, 60, 2, 6), New Font() {New Font("arial", 12 * FontScale, FontStyle.Bold)}, {2}, {0}, {Color.Black}, {Color.Transparent})
+                            prep_la.ApplyCompactLabelLayout({35}, {90}, {"delfino", "tigre", "leone", "trota", "squalo", "gatto", "salmone", "anguilla", "pecora", "puma", "leopardo", "agnello"}, ExerciseEngine.calc_posx(1, 95, 2, 6), ExerciseEngine.calc_posy(400, 60, 2, 6), New Font() {New Font("arial", 12 * HeightScale, FontStyle.Bold)}, {2}, {0}, {Color.Black}, {Color.Transparent})
                             ' A holds the water animals and B the fierce ones. squalo (5) is in
                             ' both, while gatto, pecora and agnello are in neither.
                             attiva.att_spost_cart_ins1_ins2_ok({1, 4, 5, 7, 8}, {2, 3, 5, 10, 11}, True)
@@ -747,7 +747,7 @@ Module SetExercises
                             '    ############################################################## CONSEGNA
 
                             prep_cons.p_cons8("L'insieme A e l'insieme B hanno degli elementi che appartengono a tutti e due gli insiemi? Scegli la giusta risposta.", 90, 14, 12, 2, True, prep_testo.spieg_scrivi_tab_t_3, 3)
-                            Dim f1 As Font() = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                            Dim f1 As Font() = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
 
                             ' "Sì" is choice 1, the expected answer, because squalo belongs to
                             ' both sets.

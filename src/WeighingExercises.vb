@@ -41,7 +41,7 @@ Module WeighingExercises
                                 p_im2(x, y, tipo_im, tipo_costr, txt_et)
 
                                 Dim fonte As Font() = New Font() _
-                        {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                        {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
                                 l_rtb = {130}
                                 h_rtb = {40}
 
@@ -94,7 +94,7 @@ Module WeighingExercises
 
 
                                 Dim fonte As Font() = New Font() _
-                       {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                       {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
                                 l_rtb = {130}
                                 h_rtb = {40}
 
@@ -140,7 +140,7 @@ Module WeighingExercises
 
 
                                 Dim fonte As Font() = New Font() _
-                       {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                       {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
                                 l_rtb = {130}
                                 h_rtb = {40}
 
@@ -193,7 +193,7 @@ Module WeighingExercises
                                 p_im2(x, y, tipo_im, tipo_costr, txt_et)
 
                                 Dim fonte As Font() = New Font() _
-                        {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                        {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
                                 l_rtb = {130}
                                 h_rtb = {40}
 
@@ -240,7 +240,7 @@ Module WeighingExercises
 
 
                                 Dim fonte As Font() = New Font() _
-                       {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                       {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
                                 l_rtb = {130}
                                 h_rtb = {40}
 
@@ -287,7 +287,7 @@ Module WeighingExercises
 
 
                                 Dim fonte As Font() = New Font() _
-                       {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                       {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
                                 l_rtb = {130}
                                 h_rtb = {40}
 
@@ -339,7 +339,7 @@ Module WeighingExercises
                                 p_im2(x, y, tipo_im, tipo_costr, txt_et)
 
                                 Dim fonte As Font() = New Font() _
-                        {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                        {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
                                 l_rtb = {130}
                                 h_rtb = {40}
 
@@ -385,7 +385,7 @@ Module WeighingExercises
 
 
                                 Dim fonte As Font() = New Font() _
-                       {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                       {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
                                 l_rtb = {130}
                                 h_rtb = {40}
 
@@ -431,7 +431,7 @@ Module WeighingExercises
 
 
                                 Dim fonte As Font() = New Font() _
-                       {New Font("arial", 14 * FontScale, FontStyle.Bold)}
+                       {New Font("arial", 14 * HeightScale, FontStyle.Bold)}
                                 l_rtb = {130}
                                 h_rtb = {40}
 
@@ -490,7 +490,7 @@ Module WeighingExercises
                                 y = calc_posy(120, 120, 3, 1)
 
                                 Dim fonte() As Font = New Font() _
-                       {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                       {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                                 Dim dim_testo() As Integer = {1}
                                 Dim txt_et1(0) As Integer
                                 Dim colore() As Color = {Color.Black}
@@ -507,7 +507,7 @@ Module WeighingExercises
                                 y = calc_posy(160, 120, 3, 1)
 
                                 fonte = New Font() _
-                        {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                        {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                                 dim_testo = {1}
                                 ' A fresh one-element array, not the one already handed to the
                                 ' heading call.
@@ -517,7 +517,7 @@ Module WeighingExercises
                                 prep_la.ApplyCompactLabelLayout(h_lab, l_lab, txt2_2, x, y, fonte, dim_testo, txt_et1, colore, sfondo)
 
                                 fonte = New Font() _
-                        {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                        {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
 
                                 ' Wider than the headings (550 against 270) so a whole sentence
                                 ' fits on each panel.
@@ -575,7 +575,7 @@ Module WeighingExercises
                                 y = calc_posy(120, 120, 3, 1)
 
                                 Dim fonte() As Font = New Font() _
-                       {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                       {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                                 Dim dim_testo() As Integer = {1}
                                 Dim txt_et1(0) As Integer
                                 Dim colore() As Color = {Color.Black}
@@ -589,7 +589,7 @@ Module WeighingExercises
                                 y = calc_posy(160, 120, 3, 1)
 
                                 fonte = New Font() _
-                        {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                        {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                                 dim_testo = {1}
                                 txt_et1 = New Integer(0) {}
                                 colore = {Color.Yellow}
@@ -597,7 +597,7 @@ Module WeighingExercises
                                 prep_la.ApplyCompactLabelLayout(h_lab, l_lab, txt2_2, x, y, fonte, dim_testo, txt_et1, colore, sfondo)
 
                                 fonte = New Font() _
-                        {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                        {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
 
                                 l_lab = {550}
                                 h_lab = {40}
@@ -648,7 +648,7 @@ Module WeighingExercises
                                 y = calc_posy(120, 120, 3, 1)
 
                                 Dim fonte() As Font = New Font() _
-                       {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+                       {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
                                 Dim dim_testo() As Integer = {1}
                                 Dim txt_et1(0) As Integer
                                 Dim colore() As Color = {Color.Black}
@@ -662,7 +662,7 @@ Module WeighingExercises
                                 y = calc_posy(160, 120, 3, 1)
 
                                 fonte = New Font() _
-                        {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                        {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
                                 dim_testo = {1}
                                 txt_et1 = New Integer(0) {}
                                 colore = {Color.Yellow}
@@ -670,7 +670,7 @@ Module WeighingExercises
                                 prep_la.ApplyCompactLabelLayout(h_lab, l_lab, txt2_2, x, y, fonte, dim_testo, txt_et1, colore, sfondo)
 
                                 fonte = New Font() _
-                        {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+                        {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
 
                                 l_lab = {550}
                                 h_lab = {40}

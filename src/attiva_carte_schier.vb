@@ -32,9 +32,9 @@ Module attiva_carte_schier
                         ' With x_p = 10, rs = 1, larg_c_p = 20 and ci_x = 55: Int(45 / 20) + 1 =
                         ' 3. A click left of the grid gives 0 or less, which hides every card.
                         col_cliccata = Int((ci_x - x_p * rs) / (larg_c_p * rs)) + 1
-                        ' Rows count upward from y_p, the bottom edge. With y_p = 200, FontScale =
+                        ' Rows count upward from y_p, the bottom edge. With y_p = 200, HeightScale =
                         ' 1, alt_c_p = 30 and ci_y = 130: Int(70 / 30) + 1 = 3.
-                        rig_cliccata = Int((y_p * FontScale - ci_y) / (alt_c_p * FontScale)) + 1
+                        rig_cliccata = Int((y_p * HeightScale - ci_y) / (alt_c_p * HeightScale)) + 1
 
                         For b = 0 To col_ret_p - 1
                             For SharedIndex = 1 To rig_ret_p
@@ -111,7 +111,7 @@ Module attiva_carte_schier
 
                     If butto = "mouseup" Then
                         col_cliccata = Int((ci_x - x_p * rs) / (larg_c_p * rs)) + 1
-                        rig_cliccata = Int((y_p * FontScale - ci_y) / (alt_c_p * FontScale)) + 1
+                        rig_cliccata = Int((y_p * HeightScale - ci_y) / (alt_c_p * HeightScale)) + 1
 
                         For b = 0 To col_ret_p - 1
                             For SharedIndex = 1 To rig_ret_p

@@ -1,7 +1,7 @@
 Module attiva_disegno
     ''' <summary>
     ''' Draws one line on the panel only when the stored values are "p", "keydown" and key 32.
-    ''' Coordinates and the end point are multiplied by FontScale. Returns "esatto" only then;
+    ''' Coordinates and the end point are multiplied by HeightScale. Returns "esatto" only then;
     ''' otherwise the result is Nothing.
     ''' </summary>
     Public Function att_linea(ByVal x, ByVal y, ByVal x1, ByVal y1, ByVal spess, ByVal colo)
@@ -23,7 +23,7 @@ Module attiva_disegno
                     Dim gr As Graphics
                     gr = MainForm.p.CreateGraphics
                     Dim penna = New Pen(colore, spess)
-                    gr.DrawLine(penna, x * FontScale, y * FontScale, x1 * FontScale, y1 * FontScale)
+                    gr.DrawLine(penna, x * HeightScale, y * HeightScale, x1 * HeightScale, y1 * HeightScale)
                     penna.Dispose()
                     gr.Dispose()
 
@@ -252,8 +252,8 @@ Module attiva_disegno
             MainForm.l.Left = MainForm.p.Left
             MainForm.l.Top = MainForm.p.Top
 
-            ' The font size is multiplied by FontScale to match the scaled drawing.
-            MainForm.l.Font = New Font("arial", 16 * FontScale, FontStyle.Bold)
+            ' The font size is multiplied by HeightScale to match the scaled drawing.
+            MainForm.l.Font = New Font("arial", 16 * HeightScale, FontStyle.Bold)
             MainForm.l.AutoSize = True
             MainForm.l.Visible = True
             MainForm.l.BringToFront()
@@ -987,11 +987,11 @@ Module attiva_disegno
                         xs(SharedIndex) = -1
                     Next
 
-                    ' The hit test scales centre and length by FontScale; the start and amplitude
+                    ' The hit test scales centre and length by HeightScale; the start and amplitude
                     ' angles are passed unscaled.
                     For SharedIndex = 0 To UBound(xs, 1)
 
-                        xs(SharedIndex) = val_p_int_ang2_nuova(x_c(SharedIndex) * FontScale, y_c(SharedIndex) * FontScale, ini_c(SharedIndex), fin_c(SharedIndex), xxx, yyy, l_anPcirc(SharedIndex) * FontScale)
+                        xs(SharedIndex) = val_p_int_ang2_nuova(x_c(SharedIndex) * HeightScale, y_c(SharedIndex) * HeightScale, ini_c(SharedIndex), fin_c(SharedIndex), xxx, yyy, l_anPcirc(SharedIndex) * HeightScale)
 
                     Next
 
@@ -1111,7 +1111,7 @@ Module attiva_disegno
                 If es = "mousedown" Then
 
 
-                    premuto = val_p_int_ang2_nuova(x_c * FontScale, y_c * FontScale, ini_c, fin_c, xxx, yyy, l_anPcirc * FontScale)
+                    premuto = val_p_int_ang2_nuova(x_c * HeightScale, y_c * HeightScale, ini_c, fin_c, xxx, yyy, l_anPcirc * HeightScale)
 
 
                     If premuto = True Then

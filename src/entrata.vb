@@ -256,13 +256,13 @@ Module entrata
         ' layout. A 1920-pixel-wide screen gives rs = 2.4.
         rs = GetSystemMetrics(0) / 800
         ' GetSystemMetrics(1) is the screen height, taken against a 600-pixel base. A
-        ' 1080-pixel-high screen gives FontScale = 1.8.
-        FontScale = GetSystemMetrics(1) / 600
+        ' 1080-pixel-high screen gives HeightScale = 1.8.
+        HeightScale = GetSystemMetrics(1) / 600
         ' rst is the mean of the two factors, for sizes that should follow neither axis alone.
         ' With 2.4 and 1.8 it is 2.1.
-        rst = (rs + FontScale) / 2
+        rst = (rs + HeightScale) / 2
         pigreco = 3.14159265358979
-        ' This reads the primary screen's bounds through Windows Forms, while rs and FontScale
+        ' This reads the primary screen's bounds through Windows Forms, while rs and HeightScale
         ' above come from GetSystemMetrics. On a multi-monitor setup both describe the primary
         ' screen.
         Dim larghezza As Integer = Screen.PrimaryScreen.Bounds.Width

@@ -410,11 +410,11 @@ Module int_codice
         MainForm.Show()
         MainForm.WindowState = FormWindowState.Maximized
 
-        ' Horizontal sizes scale by rs and vertical ones by FontScale. Example: with rs = 1.5 the
+        ' Horizontal sizes scale by rs and vertical ones by HeightScale. Example: with rs = 1.5 the
         ' box is 700 * 1.5 = 1050 wide.
         MainForm.rtb.Width = 700 * rs
-        MainForm.rtb.Height = 330 * FontScale
-        MainForm.rtb.Top = 40 * FontScale
+        MainForm.rtb.Height = 330 * HeightScale
+        MainForm.rtb.Top = 40 * HeightScale
         MainForm.rtb.Left = 43 * rs
         MainForm.rtb.BackColor = Color.Yellow
 
@@ -440,7 +440,7 @@ Module int_codice
         bgrd_cb = {Color.LightGray}
 
         txt_cb = {"Chiudi", "Istruzioni"}
-        ft_cb = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+        ft_cb = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
         lft_cb = {70, 100}
         top_cb = {30, 30}
         bglf_cb = {729, 699}
@@ -455,9 +455,9 @@ Module int_codice
         l_tt = {25, 25, 40}
         l_lt = {200, 200, 200}
         l_tx = {"Identificativo", "Codice di accesso", n_identificativo_vero}
-        l_ft = {New Font("arial", 12 * FontScale, FontStyle.Bold),
-                        New Font("arial", 12 * FontScale, FontStyle.Bold),
-            New Font("arial", 24 * FontScale, FontStyle.Bold)}
+        l_ft = {New Font("arial", 12 * HeightScale, FontStyle.Bold),
+                        New Font("arial", 12 * HeightScale, FontStyle.Bold),
+            New Font("arial", 24 * HeightScale, FontStyle.Bold)}
         l_lf = {200, 450, 200}
         l_tp = {400, 400, 425}
         l_ks = {2}
@@ -467,7 +467,7 @@ Module int_codice
         prep_la.p_l_trasp(l_tt, l_lt, l_tx, l_lf, l_tp, l_ft, l_ks, l_kt, l_bg, l_clrtx)
 
         l_clrtx = {Color.Black}
-        l_ft = {New Font("arial", 24 * FontScale, FontStyle.Bold)}
+        l_ft = {New Font("arial", 24 * HeightScale, FontStyle.Bold)}
         ' The entry box sits at top 425 beside the identifier value and at left 450 under the
         ' "Codice di accesso" label. Esercizio01 reads it as t1_t(1).
         Dim t_10_tx, t_10_bg
@@ -481,11 +481,11 @@ Module int_codice
         ' Focus goes to the entry box so the pupil can type straight away.
         TextSlotGroup1(1).Focus()
 
-        MainForm.OkButton.Height = 40 * FontScale
+        MainForm.OkButton.Height = 40 * HeightScale
         MainForm.OkButton.Width = 40 * rs
         MainForm.OkButton.Left = 0 * rs
-        MainForm.OkButton.Top = 660 * FontScale
-        MainForm.OkButton.Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
+        MainForm.OkButton.Top = 660 * HeightScale
+        MainForm.OkButton.Font = New Font("arial", 12 * HeightScale, FontStyle.Bold)
         MainForm.OkButton.Text = "ok"
         MainForm.OkButton.Enabled = True
         MainForm.OkButton.Visible = True

@@ -133,8 +133,8 @@ Module int_istr
         Dim top(1) As Integer
         Dim col(0) As Color
         Dim scr(1) As String
-        fo(0) = New Font("arial", 12 * FontScale, FontStyle.Bold)
-        fo(1) = New Font("arial", 10 * FontScale, FontStyle.Bold)
+        fo(0) = New Font("arial", 12 * HeightScale, FontStyle.Bold)
+        fo(1) = New Font("arial", 10 * HeightScale, FontStyle.Bold)
         alt(0) = 80
         alt(1) = 80
 

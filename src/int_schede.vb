@@ -67,8 +67,8 @@ Module int_schede
         Dim rapph As Object = st.image.Height / 29700
         ' Width is 600*210/297, which gives the view an A4 portrait shape. Rectangle takes width
         ' before height.
-        Dim ph As Object = 424.24242424242425 * FontScale
-        Dim pl As Object = 600 * FontScale
+        Dim ph As Object = 424.24242424242425 * HeightScale
+        Dim pl As Object = 600 * HeightScale
         Dim left As Object = 0
         Dim top As Object = 0
         pt(1).Bounds = New Rectangle(left, top, ph, pl)
@@ -100,45 +100,45 @@ Module int_schede
     End Sub
     Private Sub prep_intervento()
         MainForm.Show()
-        MainForm.BackButton.Height = 30 * FontScale
+        MainForm.BackButton.Height = 30 * HeightScale
         MainForm.BackButton.Width = 80 * rs
         MainForm.BackButton.Left = 720 * rs
-        MainForm.BackButton.Top = 570 * FontScale
-        MainForm.BackButton.Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
+        MainForm.BackButton.Top = 570 * HeightScale
+        MainForm.BackButton.Font = New Font("arial", 12 * HeightScale, FontStyle.Bold)
         MainForm.BackButton.Text = "Ritorno"
         MainForm.BackButton.Visible = True
         MainForm.BackButton.Enabled = True
-        MainForm.spieg.Height = 20 * FontScale
+        MainForm.spieg.Height = 20 * HeightScale
         MainForm.spieg.Width = 220 * rs
         MainForm.spieg.Left = 580 * rs
-        MainForm.spieg.Top = 0 * FontScale
-        MainForm.spieg.Font = New Font("arial", 10 * FontScale, FontStyle.Bold)
+        MainForm.spieg.Top = 0 * HeightScale
+        MainForm.spieg.Font = New Font("arial", 10 * HeightScale, FontStyle.Bold)
         MainForm.spieg.Text = "Spiegazioni"
         MainForm.spieg.Visible = True
         MainForm.spieg.Enabled = True
-        MainForm.t_spieg.Height = 330 * FontScale
+        MainForm.t_spieg.Height = 330 * HeightScale
         MainForm.t_spieg.Width = 220 * rs
         MainForm.t_spieg.Left = 580 * rs
-        MainForm.t_spieg.Top = 20 * FontScale
-        MainForm.t_spieg.Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
+        MainForm.t_spieg.Top = 20 * HeightScale
+        MainForm.t_spieg.Font = New Font("arial", 12 * HeightScale, FontStyle.Bold)
         MainForm.t_spieg.Text = spieg_stampa
         MainForm.t_spieg.Visible = True
         MainForm.t_spieg.Enabled = True
-        p_c({30}, {215, 215}, {"precedente", "successiva"}, {580, 580}, {420, 450}, {Color.LightGray}, {New Font("arial", 12 * FontScale, FontStyle.Bold)})
+        p_c({30}, {215, 215}, {"precedente", "successiva"}, {580, 580}, {420, 450}, {Color.LightGray}, {New Font("arial", 12 * HeightScale, FontStyle.Bold)})
         MainForm.c.Left = 580 * rs
-        MainForm.c.Top = 480 * FontScale
+        MainForm.c.Top = 480 * HeightScale
         MainForm.c.Width = 215 * rs
-        MainForm.c.Height = 30 * FontScale
-        MainForm.c.Font = New Font("arial", 12 * FontScale, FontStyle.Bold)
+        MainForm.c.Height = 30 * HeightScale
+        MainForm.c.Font = New Font("arial", 12 * HeightScale, FontStyle.Bold)
         MainForm.c.Text = "stampa"
         MainForm.c.Visible = True
         MainForm.c.Enabled = True
         MainForm.c.BringToFront()
         ' anteprima shows the page PrintDocument1 prints for -7.
-        MainForm.anteprima.Bounds = New Rectangle(580 * rs, 515 * FontScale, 215 * rs, 30 * FontScale)
+        MainForm.anteprima.Bounds = New Rectangle(580 * rs, 515 * HeightScale, 215 * rs, 30 * HeightScale)
         MainForm.anteprima.Font = MainForm.c.Font
         MainForm.anteprima.Visible = True
-        ApplyLabelLayout({30}, {50}, {"2", "4"}, {620, 700}, {390}, {Color.GreenYellow, Color.Yellow}, {New Font("arial", 18 * FontScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
+        ApplyLabelLayout({30}, {50}, {"2", "4"}, {620, 700}, {390}, {Color.GreenYellow, Color.Yellow}, {New Font("arial", 18 * HeightScale, FontStyle.Bold)}, {2}, {1}, {Color.Black})
         ' pt(1) must exist before pag_succ sets its bounds and image.
         p_im({600}, {400}, {0}, {0}, {sch_ar_picturebox(1).image}, {PictureBoxSizeMode.StretchImage}, {0})
         MainForm.BackColor = Color.White

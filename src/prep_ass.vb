@@ -10,7 +10,7 @@ Module prep_ass
         larg = New Object() {larg1}
         x1 = ExerciseEngine.calc_posx(x, dist_vert, UBound(dati2) + 1, 1)
         y1 = ExerciseEngine.calc_posy(y, dist_vert, UBound(dati2) + 1, 1)
-        prep_la.ApplyLabelLayoutWithText(num_vert_3, larg, dati1, x1, y1, New Font() {New Font("arial", car * FontScale, FontStyle.Bold)}, New Integer() {2}, New Integer() {1}, sf1, New Color() {Color.Black})
+        prep_la.ApplyLabelLayoutWithText(num_vert_3, larg, dati1, x1, y1, New Font() {New Font("arial", car * HeightScale, FontStyle.Bold)}, New Integer() {2}, New Integer() {1}, sf1, New Color() {Color.Black})
         ' This runs after the first layout, so the first column is built with dati1's real text.
         ' The blanked array then supplies empty cells for the answer column. The loop is bounded
         ' by dati2, so dati1 needs at least as many entries.
@@ -23,13 +23,13 @@ Module prep_ass
         y1 = ExerciseEngine.calc_posy(y, dist_vert, UBound(dati2) + 1, 1)
         ' A fixed DarkGray background, instead of a colour from the caller, is what sets the
         ' answer column apart.
-        prep_la.ApplyLabelLayoutWithText(num_vert_3, larg, dati1, x1, y1, New Font() {New Font("arial", car * FontScale, FontStyle.Bold)}, New Integer() {2}, New Integer() {1}, New Color() {Color.DarkGray}, New Color() {Color.Black})
+        prep_la.ApplyLabelLayoutWithText(num_vert_3, larg, dati1, x1, y1, New Font() {New Font("arial", car * HeightScale, FontStyle.Bold)}, New Integer() {2}, New Integer() {1}, New Color() {Color.DarkGray}, New Color() {Color.Black})
 
         num_vert_3 = New Object() {alt}
         larg = New Object() {larg2}
         x1 = ExerciseEngine.calc_posx(x + dist_or, dist_vert, UBound(dati2) + 1, 1)
         y1 = ExerciseEngine.calc_posy(y, dist_vert, UBound(dati2) + 1, 1)
-        prep_la.ApplyLabelLayoutWithText(num_vert_3, larg, dati2, x1, y1, New Font() {New Font("arial", car * FontScale, FontStyle.Bold)}, New Integer() {2}, New Integer() {1}, sf2, New Color() {Color.Black})
+        prep_la.ApplyLabelLayoutWithText(num_vert_3, larg, dati2, x1, y1, New Font() {New Font("arial", car * HeightScale, FontStyle.Bold)}, New Integer() {2}, New Integer() {1}, sf2, New Color() {Color.Black})
         ' Tags the third block of n slots. With 4 rows, indices 9 to 12 get "no".
         For CurrentIndex = 1 To UBound(dati2) + 1
             Line2Cells(((UBound(dati2) + 1) * 2) + CurrentIndex).Tag = "no"
@@ -46,7 +46,7 @@ Module prep_ass
         larg = New Object() {larg1}
         x1 = ExerciseEngine.calc_posx(x, dist_vert, UBound(dati1) + 1, 1)
         y1 = ExerciseEngine.calc_posy(y, dist_vert, UBound(dati1) + 1, 1)
-        prep_la.ApplyLabelLayoutWithText(num_vert_3, larg, dati1, x1, y1, New Font() {New Font("arial", car * FontScale, FontStyle.Bold)}, New Integer() {2}, New Integer() {1}, sf1, New Color() {Color.Black})
+        prep_la.ApplyLabelLayoutWithText(num_vert_3, larg, dati1, x1, y1, New Font() {New Font("arial", car * HeightScale, FontStyle.Bold)}, New Integer() {2}, New Integer() {1}, sf1, New Color() {Color.Black})
         ' This clear must come after the first layout. The emptied array becomes the text of the
         ' grey answer column.
         For CurrentIndex = 0 To UBound(dati1)
@@ -57,7 +57,7 @@ Module prep_ass
         larg = New Object() {larg2}
         x1 = ExerciseEngine.calc_posx(x + larg1, dist_vert, UBound(dati1) + 1, 1)
         y1 = ExerciseEngine.calc_posy(y, dist_vert, UBound(dati1) + 1, 1)
-        prep_la.ApplyLabelLayoutWithText(num_vert_3, larg, dati1, x1, y1, New Font() {New Font("arial", car * FontScale, FontStyle.Bold)}, New Integer() {2}, New Integer() {1}, New Color() {Color.DarkGray}, New Color() {Color.Black})
+        prep_la.ApplyLabelLayoutWithText(num_vert_3, larg, dati1, x1, y1, New Font() {New Font("arial", car * HeightScale, FontStyle.Bold)}, New Integer() {2}, New Integer() {1}, New Color() {Color.DarkGray}, New Color() {Color.Black})
 
         Dim sf(0) As Integer
         x1 = ExerciseEngine.calc_posx(x + dist_or, dist_vert, UBound(imm) + 1, 1)

@@ -89,7 +89,7 @@ Public Sub p_abaco(larg, alt, x, y, aste_int, aste_d, num)
     Dim ds = {2}
     Dim rot = {1}
     Dim dc As Color() = {Color.Black}
-    Dim dif As Font() = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+    Dim dif As Font() = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
     Dim lab = {lmax}
     Dim dist_lab = {dist_l}
 
@@ -181,7 +181,7 @@ Public Sub p_abaco(larg, alt, x, y, aste_int, aste_d, num)
     Dim rot1 = {1}
 
     Dim dc1 As Color() = {Color.Black}
-    Dim dif1 As Font() = {New Font("courier", 12 * FontScale, FontStyle.Bold)}
+    Dim dif1 As Font() = {New Font("courier", 12 * HeightScale, FontStyle.Bold)}
     ' The number label widens by 22 per rod and sits at the top of the rods.
     Dim lab1 = {(aste_int + aste_d) * 22}
     Dim dist_lab1 = {30}
@@ -511,7 +511,7 @@ Public Sub p_schier(x, y, larg_c, alt_c, rig_ret, col_ret, rig, col, imm, grand_
     ' visible.
     Dim c As Color = Nothing, coll As Pen = New Pen(If(color_a Is Nothing, c, CType(color_a, Color)), 2)
 
-    Dim x_im = x + dx + rs, y_im = y - dy * FontScale
+    Dim x_im = x + dx + rs, y_im = y - dy * HeightScale
     Dim imnumx = {0}
     Dim x_pos = ExerciseEngine.calc2_posx(x_im, larg_c, rig_ret, col_ret), y_pos = ExerciseEngine.calc2_posy(y_im, alt_c, rig_ret, col_ret)
     Dim di = {grand_imm}, fc = {num_immagine}, vidrag = {True}
@@ -540,14 +540,14 @@ Public Sub p_schier(x, y, larg_c, alt_c, rig_ret, col_ret, rig, col, imm, grand_
     ' Draw the grid
     For SharedIndex = 0 To rig_ret
         Dim x1 = x, y1 = y - alt_c * SharedIndex, x2 = x + larg, y2 = y1
-        griglia.DrawLine(coll, CInt(x1 * rs), CInt(y1 * FontScale), CInt(x2 * rs), CInt(y2 * FontScale))
+        griglia.DrawLine(coll, CInt(x1 * rs), CInt(y1 * HeightScale), CInt(x2 * rs), CInt(y2 * HeightScale))
 
     Next
 
     Dim alt = alt_c * rig_ret
     For SharedIndex = 0 To col_ret
         Dim x1 = x + larg_c * SharedIndex, y1 = y, x2 = x1, y2 = y - alt
-        griglia.DrawLine(coll, CInt(x1 * rs), CInt(y1 * FontScale), CInt(x2 * rs), CInt(y2 * FontScale))
+        griglia.DrawLine(coll, CInt(x1 * rs), CInt(y1 * HeightScale), CInt(x2 * rs), CInt(y2 * HeightScale))
     Next
     coll.Dispose()
     griglia.Dispose()
@@ -563,7 +563,7 @@ Public Sub p_schier(x, y, larg_c, alt_c, rig_ret, col_ret, rig, col, imm, grand_
     For SharedIndex = 0 To UBound(iot)
         iot(SharedIndex) = SharedIndex
     Next
-    prep_disegno.p_testo2_7(rio, cia, iot, {New Font("arial", 18 * FontScale, FontStyle.Bold)}, {Brushes_c})
+    prep_disegno.p_testo2_7(rio, cia, iot, {New Font("arial", 18 * HeightScale, FontStyle.Bold)}, {Brushes_c})
     Dim ria(rig_ret), cio(rig_ret), ri(rig_ret)
     For SharedIndex = 0 To UBound(ria)
         ria(SharedIndex) = x - 28
@@ -574,7 +574,7 @@ Public Sub p_schier(x, y, larg_c, alt_c, rig_ret, col_ret, rig, col, imm, grand_
     For SharedIndex = 0 To UBound(ri)
         ri(SharedIndex) = SharedIndex
     Next
-    prep_disegno.p_testo2_7(ria, cio, ri, {New Font("arial", 18 * FontScale, FontStyle.Bold)}, {Brushes_c})
+    prep_disegno.p_testo2_7(ria, cio, ri, {New Font("arial", 18 * HeightScale, FontStyle.Bold)}, {Brushes_c})
 
     MainForm.p.Image = imm.image
 
@@ -589,7 +589,7 @@ Public Sub p_schier_2(x, y, larg_c, alt_c, rig_ret, col_ret, rig, col, imm, gran
     Dim griglia As Object = frm.CreateGraphics
     Dim c As Color = Nothing, coll As Pen = New Pen(If(color_a Is Nothing, c, CType(color_a, Color)), 2)
 
-    Dim x_im = x + dx + rs, y_im = y - dy * FontScale
+    Dim x_im = x + dx + rs, y_im = y - dy * HeightScale
     Dim imnumx = {0}
     Dim x_pos = ExerciseEngine.calc2_posx(x_im, larg_c, rig_ret, col_ret), y_pos = ExerciseEngine.calc2_posy(y_im, alt_c, rig_ret, col_ret)
     Dim di = {grand_imm}, fc = {num_immagine}, vidrag = {True}
@@ -615,14 +615,14 @@ Public Sub p_schier_2(x, y, larg_c, alt_c, rig_ret, col_ret, rig, col, imm, gran
     ' Draw the grid
     For SharedIndex = 0 To rig_ret
         Dim x1 = x, y1 = y - alt_c * SharedIndex, x2 = x + larg, y2 = y1
-        griglia.DrawLine(coll, CInt(x1 * rs), CInt(y1 * FontScale), CInt(x2 * rs), CInt(y2 * FontScale))
+        griglia.DrawLine(coll, CInt(x1 * rs), CInt(y1 * HeightScale), CInt(x2 * rs), CInt(y2 * HeightScale))
 
     Next
 
     Dim alt = alt_c * rig_ret
     For SharedIndex = 0 To col_ret
         Dim x1 = x + larg_c * SharedIndex, y1 = y, x2 = x1, y2 = y1 - alt
-        griglia.DrawLine(coll, CInt(x1 * rs), CInt(y1 * FontScale), CInt(x2 * rs), CInt(y2 * FontScale))
+        griglia.DrawLine(coll, CInt(x1 * rs), CInt(y1 * HeightScale), CInt(x2 * rs), CInt(y2 * HeightScale))
     Next
     coll.Dispose()
     griglia.Dispose()
@@ -637,7 +637,7 @@ Public Sub p_schier_2(x, y, larg_c, alt_c, rig_ret, col_ret, rig, col, imm, gran
     For SharedIndex = 0 To UBound(iot)
         iot(SharedIndex) = SharedIndex
     Next
-    prep_disegno.p_testo2_7(rio, cia, iot, {New Font("arial", 18 * FontScale, FontStyle.Bold)}, {Brushes_c})
+    prep_disegno.p_testo2_7(rio, cia, iot, {New Font("arial", 18 * HeightScale, FontStyle.Bold)}, {Brushes_c})
     Dim ria(rig_ret), cio(rig_ret), ri(rig_ret)
     For SharedIndex = 0 To UBound(ria)
         ria(SharedIndex) = x - 28
@@ -648,7 +648,7 @@ Public Sub p_schier_2(x, y, larg_c, alt_c, rig_ret, col_ret, rig, col, imm, gran
     For SharedIndex = 0 To UBound(ri)
         ri(SharedIndex) = SharedIndex
     Next
-    prep_disegno.p_testo2_7(ria, cio, ri, {New Font("arial", 18 * FontScale, FontStyle.Bold)}, {Brushes_c})
+    prep_disegno.p_testo2_7(ria, cio, ri, {New Font("arial", 18 * HeightScale, FontStyle.Bold)}, {Brushes_c})
 
     MainForm.p.Image = imm.image
 
@@ -660,7 +660,7 @@ End Sub
 Public Sub p_abaco_or2(x, y, alt, larg, color_a, num, grand_pall)
 
 
-    Dim fc = {2}, rot = {1}, dc As Color() = {Color.Black}, dif As Font() = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+    Dim fc = {2}, rot = {1}, dc As Color() = {Color.Black}, dif As Font() = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
     ' The second box starts at x + larg - 1, so the two boxes overlap by one pixel.
     Dim H = {larg}, V = {alt}, c = {x, x + H(0) - 1}, d = {y, y}, col = {color_a}
     Dim t As String() = {"", ""}
@@ -700,7 +700,7 @@ End Sub
 ''' </summary>
 Public Sub p_abaco_or3(x, y, alt, larg, color_a, num, grand_pall)
 
-    Dim fc = {2}, rot = {1}, dc As Color() = {Color.Black}, dif As Font() = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+    Dim fc = {2}, rot = {1}, dc As Color() = {Color.Black}, dif As Font() = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
     Dim H = {larg}, V = {alt}, c = {x, x + H(0) - 1, x + H(0) * 2 - 2}, d = {y, y, y}, col = {color_a}
     Dim t As String() = {"", "", ""}
     prep_la.ApplyLabelLayout(V, H, t, c, d, col, dif, fc, rot, dc)

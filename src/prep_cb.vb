@@ -19,12 +19,12 @@ Module prep_cb
         ' ini; any other length gives every box element 0.
         If UBound(alt) = UBound(x) Then
             For CurrentIndex = ini To fine
-                Cells(CurrentIndex).Height = alt(CurrentIndex - ini) * FontScale
+                Cells(CurrentIndex).Height = alt(CurrentIndex - ini) * HeightScale
             Next
         End If
         If UBound(alt) <> UBound(x) Then
             For CurrentIndex = ini To fine
-                Cells(CurrentIndex).Height = alt(0) * FontScale
+                Cells(CurrentIndex).Height = alt(0) * HeightScale
             Next
         End If
         If UBound(larg) = UBound(x) Then
@@ -42,12 +42,12 @@ Module prep_cb
         Next
         If UBound(y) = UBound(x) Then
             For CurrentIndex = ini To fine
-                Cells(CurrentIndex).Top = y(CurrentIndex - ini) * FontScale
+                Cells(CurrentIndex).Top = y(CurrentIndex - ini) * HeightScale
             Next
         End If
         If UBound(y) <> UBound(x) Then
             For CurrentIndex = ini To fine
-                Cells(CurrentIndex).Top = y(0) * FontScale
+                Cells(CurrentIndex).Top = y(0) * HeightScale
             Next
         End If
         ' Colours, fonts and texts are copied unscaled.
@@ -93,7 +93,7 @@ Module prep_cb
         'per sottoprogramma trovaprimosuf e variante (create per raccoglitore)
         Dim caratt(0) As Font, colorito(0) As Color
         ' For example, car 2 with RecordHeader 10 gives 20-point text.
-        caratt(0) = New Font("arial", car * FontScale, FontStyle.Bold)
+        caratt(0) = New Font("arial", car * HeightScale, FontStyle.Bold)
         colorito(0) = Color.DarkGray
         p_c(alt, larg, dati, x, y, colorito, caratt)
     End Sub

@@ -35,12 +35,12 @@ Module prep_cons
     Sub p_cons8(ByVal cons, ByVal alt, ByVal car1, ByVal car2, ByVal sf, ByVal scr, ByVal spieg, Optional ByVal sba = 0)
         'anche il parametro sf per lo sfondo e scr per scorrimento
         Dim porta As Object = MainForm.porta_cons
-        porta.Height = alt * FontScale : porta.font = New Font("arial", car1 * FontScale)
+        porta.Height = alt * HeightScale : porta.font = New Font("arial", car1 * HeightScale)
         porta.text = cons
         If scr = True Then porta.Left = -porta.Width
         If scr = 2 Then porta.Left = -porta.Width / 2
         porta = MainForm.t_spieg
-        porta.Font = New Font("arial", car2 * FontScale) : porta.text = spieg
+        porta.Font = New Font("arial", car2 * HeightScale) : porta.text = spieg
         porta = MainForm
         ' sf 1 to 9 take the matching MagnifierForm1 picture box image, and values above 10 go to
         ' ExerciseEngine.sfondo_panel. Ten or negative values leave the background as it was.
@@ -65,7 +65,7 @@ Module prep_cons
         Dim porta = MainForm.porta_cons
         ' Height here is scaled by RecordSet, while the font uses RecordHeader.
         porta.Height = alt * rs : porta.Left = -porta.Width
-        porta.Font = New Font("arial", car1 * FontScale)
+        porta.Font = New Font("arial", car1 * HeightScale)
         porta.text = cons
         MainForm.temporizz.Enabled = True
     End Sub

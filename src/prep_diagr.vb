@@ -36,9 +36,9 @@ Module prep_diagr
         Dim dati_alfa(0) As Color
         Dim font_alfa(0) As Font
         dati_alfa(0) = Color.Black
-        ' The Font constructor throws ArgumentException when car * FontScale is not a positive
+        ' The Font constructor throws ArgumentException when car * HeightScale is not a positive
         ' finite size.
-        font_alfa(0) = New Font("arial", car * FontScale, FontStyle.Bold)
+        font_alfa(0) = New Font("arial", car * HeightScale, FontStyle.Bold)
         ' Index k of w and h sizes the box at index k of x and y. All four arrays must keep the
         ' same length and order.
         Dim w(6)
@@ -99,7 +99,7 @@ Module prep_diagr
         Dim dati_alfa(0) As Color
         Dim font_alfa(0) As Font
         dati_alfa(0) = Color.Black
-        font_alfa(0) = New Font("arial", car * FontScale, FontStyle.Bold)
+        font_alfa(0) = New Font("arial", car * HeightScale, FontStyle.Bold)
         Dim w(6)
         Dim h(6)
         w(0) = dx
@@ -162,7 +162,7 @@ Module prep_diagr
         Dim dati_alfa(0) As Color
         Dim font_alfa(0) As Font
         dati_alfa(0) = Color.Black
-        font_alfa(0) = New Font("arial", car * FontScale, FontStyle.Bold)
+        font_alfa(0) = New Font("arial", car * HeightScale, FontStyle.Bold)
         Dim w(9)
         Dim h(9)
         w(0) = dx
@@ -232,7 +232,7 @@ Module prep_diagr
         Dim dati_alfa(0) As Color
         Dim font_alfa(0) As Font
         dati_alfa(0) = Color.Black
-        font_alfa(0) = New Font("arial", car * FontScale, FontStyle.Bold)
+        font_alfa(0) = New Font("arial", car * HeightScale, FontStyle.Bold)
         Dim w(9)
         Dim h(9)
         w(0) = dx

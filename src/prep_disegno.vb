@@ -23,7 +23,7 @@ Module prep_disegno
 
             ' (x, y) is the top-left of the dot's bounding box, not its centre. The diameter spess
             ' is in pixels and is not scaled.
-            myGraphics.FillEllipse(myBrush_a, CInt(x(SharedIndex) * FontScale), CInt(y(SharedIndex) * FontScale), spess, spess)
+            myGraphics.FillEllipse(myBrush_a, CInt(x(SharedIndex) * HeightScale), CInt(y(SharedIndex) * HeightScale), spess, spess)
 
         Next
         myBrush_a.Dispose()
@@ -106,8 +106,8 @@ Module prep_disegno
 
 
         Dim dis As Graphics = MainForm.p.CreateGraphics
-        Dim x_1 As Single = CInt(x * FontScale)
-        Dim y_1 As Single = CInt(y * FontScale)
+        Dim x_1 As Single = CInt(x * HeightScale)
+        Dim y_1 As Single = CInt(y * HeightScale)
 
         dis.DrawString(testo, ff, Brushes_c, x_1, y_1)
 
@@ -133,8 +133,8 @@ Module prep_disegno
             If UBound(Brushes_c) > 0 Then Brushes_test = Brushes_c(SharedIndex)
 
 
-            ' Draws on the form itself, not the panel. x is scaled by rs and y by FontScale.
-            dis.DrawString(CStr(dati_test), CType(font_test, Font), CType(Brushes_test, Brush), CSng(x(SharedIndex) * rs), CSng(y(SharedIndex) * FontScale))
+            ' Draws on the form itself, not the panel. x is scaled by rs and y by HeightScale.
+            dis.DrawString(CStr(dati_test), CType(font_test, Font), CType(Brushes_test, Brush), CSng(x(SharedIndex) * rs), CSng(y(SharedIndex) * HeightScale))
 
 
         Next
@@ -159,7 +159,7 @@ Module prep_disegno
             If UBound(Brushes_c) > 0 Then Brushes_test = Brushes_c(SharedIndex)
 
 
-            dis.DrawString(CStr(dati_test), CType(font_test, Font), CType(Brushes_test, Brush), CSng(x(SharedIndex) * FontScale), CSng(y(SharedIndex) * FontScale))
+            dis.DrawString(CStr(dati_test), CType(font_test, Font), CType(Brushes_test, Brush), CSng(x(SharedIndex) * HeightScale), CSng(y(SharedIndex) * HeightScale))
 
 
         Next
@@ -401,19 +401,19 @@ Module prep_disegno
         Dim color_test As Pen = New Pen(color_, CSng(spess))
 
         For SharedIndex = 0 To UBound(x) - 1
-            dx1 = CInt(Math.Ceiling(x(SharedIndex) * FontScale))
-            dy1 = CInt(Math.Ceiling(y(SharedIndex) * FontScale))
-            dx2 = CInt(Math.Ceiling(x(SharedIndex + 1) * FontScale))
-            dy2 = CInt(Math.Ceiling(y(SharedIndex + 1) * FontScale))
+            dx1 = CInt(Math.Ceiling(x(SharedIndex) * HeightScale))
+            dy1 = CInt(Math.Ceiling(y(SharedIndex) * HeightScale))
+            dx2 = CInt(Math.Ceiling(x(SharedIndex + 1) * HeightScale))
+            dy2 = CInt(Math.Ceiling(y(SharedIndex + 1) * HeightScale))
 
             df.DrawLine(color_test, dx1, dy1, dx2, dy2)
 
         Next
 
-        dx1 = CInt(Math.Ceiling(x(UBound(x)) * FontScale))
-        dy1 = CInt(Math.Ceiling(y(UBound(y)) * FontScale))
-        dx2 = CInt(Math.Ceiling(x(0) * FontScale))
-        dy2 = CInt(Math.Ceiling(y(0) * FontScale))
+        dx1 = CInt(Math.Ceiling(x(UBound(x)) * HeightScale))
+        dy1 = CInt(Math.Ceiling(y(UBound(y)) * HeightScale))
+        dx2 = CInt(Math.Ceiling(x(0) * HeightScale))
+        dy2 = CInt(Math.Ceiling(y(0) * HeightScale))
 
         df.DrawLine(color_test, dx1, dy1, dx2, dy2)
         color_test.Dispose()
@@ -901,9 +901,9 @@ Module prep_disegno
     Function DrawAngleGraphic(ByVal x, ByVal y, ByVal raggio, ByVal lung_ang, ByVal spess, ByVal color_a, ByVal color_b, ByVal iniz_ang, ByVal ampiezza)
 
         Dim df As Graphics = MainForm.p.CreateGraphics
-        Dim x_G = x * FontScale
-        Dim y_G = y * FontScale
-        Dim raggio_R = raggio * FontScale
+        Dim x_G = x * HeightScale
+        Dim y_G = y * HeightScale
+        Dim raggio_R = raggio * HeightScale
 
         Dim color_a_R As New SolidBrush(color_a)
 
@@ -917,9 +917,9 @@ Module prep_disegno
         color_b_R = color_b
         Dim color_test_R As Pen = New Pen(color_b_R, CSng(spess))
 
-        x_G = x * FontScale
-        y_G = y * FontScale
-        raggio_R = lung_ang * FontScale
+        x_G = x * HeightScale
+        y_G = y * HeightScale
+        raggio_R = lung_ang * HeightScale
 
         iniz_ang_R = iniz_ang
         ampiezza_R = ampiezza
@@ -929,9 +929,9 @@ Module prep_disegno
         ' Same trick: the outline arc is painted over in BackColor so only the arms stay visible.
         Dim color_test_R_3 As Pen = New Pen(MainForm.p.BackColor, CSng(spess))
 
-        x_G = x * FontScale
-        y_G = y * FontScale
-        raggio_R = lung_ang * FontScale
+        x_G = x * HeightScale
+        y_G = y * HeightScale
+        raggio_R = lung_ang * HeightScale
 
         iniz_ang_R = iniz_ang
         ampiezza_R = ampiezza
@@ -980,7 +980,7 @@ Module prep_disegno
         If etich_gradi = True Then
 
             ' The degree label is placed at the panel's top-left corner, not near the angle.
-            MainForm.ang.Font = New Font("arial", CSng(car * FontScale), FontStyle.Bold)
+            MainForm.ang.Font = New Font("arial", CSng(car * HeightScale), FontStyle.Bold)
             MainForm.ang.Text = CStr((fin_ang_ - iniz_ang_) & " gradi")
             MainForm.ang.Left = MainForm.p.Left
             MainForm.ang.Top = MainForm.p.Top
@@ -1021,7 +1021,7 @@ Module prep_disegno
 
         If etich_gradi = True Then
 
-            MainForm.ang.Font = New Font("arial", CSng(car * FontScale), FontStyle.Bold)
+            MainForm.ang.Font = New Font("arial", CSng(car * HeightScale), FontStyle.Bold)
             MainForm.ang.Text = CStr((fin_ang_ - iniz_ang_) & " gradi")
             MainForm.ang.Left = MainForm.p.Left
             MainForm.ang.Top = MainForm.p.Top
@@ -1063,7 +1063,7 @@ Module prep_disegno
 
         If etich_gradi = True Then
 
-            MainForm.ang.Font = New Font("arial", CSng(car * FontScale), FontStyle.Bold)
+            MainForm.ang.Font = New Font("arial", CSng(car * HeightScale), FontStyle.Bold)
             MainForm.ang.Text = CStr((fin_ang_ - iniz_ang_) & " gradi")
             MainForm.ang.Left = MainForm.p.Left
             MainForm.ang.Top = MainForm.p.Top
@@ -1272,7 +1272,7 @@ Module prep_disegno
             ls_x = x + tratto
             ls_y = y - alt_c * SharedIndex
 
-            dr.DrawLine(color_test, CInt(li_x * FontScale), CInt(li_y * FontScale), CInt(ls_x * FontScale), CInt(ls_y * FontScale))
+            dr.DrawLine(color_test, CInt(li_x * HeightScale), CInt(li_y * HeightScale), CInt(ls_x * HeightScale), CInt(ls_y * HeightScale))
 
         Next
 
@@ -1286,7 +1286,7 @@ Module prep_disegno
             ls_x = x + larg_c * SharedIndex
             ls_y = y - l_tratto
 
-            dr.DrawLine(color_test, CInt(li_x * FontScale), CInt(li_y * FontScale), CInt(ls_x * FontScale), CInt(ls_y * FontScale))
+            dr.DrawLine(color_test, CInt(li_x * HeightScale), CInt(li_y * HeightScale), CInt(ls_x * HeightScale), CInt(ls_y * HeightScale))
 
         Next
         color_test.Dispose()
@@ -1506,15 +1506,15 @@ Module prep_disegno
     End Function
 
     ''' <summary>
-    ''' Sizes and shows the drawing surface p: height and top scale by FontScale, width and left by
+    ''' Sizes and shows the drawing surface p: height and top scale by HeightScale, width and left by
     ''' rs. bordo True gives a single-line border, False none.
     ''' </summary>
     Sub p_p(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal back_c, ByVal bordo)
         With MainForm.p
-            .Height = alt * FontScale
+            .Height = alt * HeightScale
             .Width = larg * rs
             .Left = x * rs
-            .Top = y * FontScale
+            .Top = y * HeightScale
             .BackColor = back_c
             If bordo = True Then .BorderStyle = BorderStyle.FixedSingle Else .BorderStyle = BorderStyle.None
             .Visible = True

@@ -23,7 +23,7 @@ Module prep_fraz
         For SharedIndex = 0 To UBound(dt_nl2)
             dt_nl2(SharedIndex) = ""
         Next
-        ds_nl2 = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+        ds_nl2 = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
         c2 = {2}
         n2 = {1}
         col_nl2 = {color_str}
@@ -64,7 +64,7 @@ Module prep_fraz
         c2 = {2}
         n2 = {1}
         col_nl2 = {Color.Black}
-        ds_nl1 = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+        ds_nl1 = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
         ' larg*rs is cut to a whole number before multiplying by 60, so the frame is exactly 60
         ' cells wide; larg 4.3 with rs 1 gives cells of 4 and a frame of 240.
         quan = {Int(larg * rs) / rs * 60}
@@ -86,7 +86,7 @@ Module prep_fraz
         c2 = {2}
         n2 = {1}
         col_nl2 = {Color.Black}
-        ds_nl1 = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+        ds_nl1 = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
         quan = {Int(larg * rs) / rs}
         ass = {alt}
         x1 = ExerciseEngine.calc_posx(x, quan(0), rig, 60)
@@ -120,7 +120,7 @@ Module prep_fraz
         c2 = {2}
         n2 = {1}
         col_nl2 = {Color.Black}
-        ds_nl1 = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+        ds_nl1 = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
         quan = {Int(larg * rs) / rs * 60}
         ass = {alt}
         x1 = ExerciseEngine.calc_posx(x, quan(0), rig, 1)
@@ -138,7 +138,7 @@ Module prep_fraz
         c2 = {2}
         n2 = New Integer(0) {}
         col_nl2 = {Color.Black}
-        ds_nl1 = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+        ds_nl1 = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
         quan = {Int(larg * rs) / rs}
         ass = {alt}
         x1 = ExerciseEngine.calc_posx(x, quan(0), rig, 60)
@@ -169,7 +169,7 @@ Module prep_fraz
         c2 = {2}
         n2 = {1}
         dt_nl2 = {""}
-        ds_nl2 = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+        ds_nl2 = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
         col_nl2 = {Color.White}
         pn_nl2 = {Color.Black}
         For b = 1 To rig
@@ -198,7 +198,7 @@ Module prep_fraz
         c2 = {2}
         n2 = {1}
         dt_nl2 = {""}
-        ds_nl2 = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+        ds_nl2 = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
         col_nl2 = {Color.White}
         pn_nl2 = {Color.Black}
         For b = 1 To rig
@@ -225,7 +225,7 @@ Module prep_fraz
         n2 = {1}
         pn_nl2 = {Color.Black}
         dt_nl2 = {""}
-        ds_nl2 = {New Font("arial", 12 * FontScale, FontStyle.Bold)}
+        ds_nl2 = {New Font("arial", 12 * HeightScale, FontStyle.Bold)}
         quan = {larg}
         ass = {alt}
         col_nl2 = {Color.White}

@@ -117,7 +117,7 @@ Module prep_graf
                                 Dim op = y2
 
 
-                                graph.DrawLine(pen_l, CInt(x1 * rs), CInt(y2 * FontScale), CInt(x2 * rs), CInt(op * FontScale))
+                                graph.DrawLine(pen_l, CInt(x1 * rs), CInt(y2 * HeightScale), CInt(x2 * rs), CInt(op * HeightScale))
                             Next
                             pen_l.Dispose()
                             brush_f.Dispose()
@@ -176,7 +176,7 @@ Module prep_graf
                                     Dim op = y2
 
 
-                                    graph.DrawLine(pen_l, CInt(x1 * rs), CInt(y2 * FontScale), CInt(x2 * rs), CInt(op * FontScale))
+                                    graph.DrawLine(pen_l, CInt(x1 * rs), CInt(y2 * HeightScale), CInt(x2 * rs), CInt(op * HeightScale))
                                 Next
                                 pen_l.Dispose()
                                 brush_f.Dispose()
@@ -192,10 +192,10 @@ Module prep_graf
             '............................................spostamento anteriore
             If t1 = "ok" Then
                 Dim das
-                ' The answer is right when the pixel height is within 4 * FontScale of rt * ru *
-                ' FontScale. For example, rt = 3, ru = 20 and FontScale = 1 give a target of 60,
+                ' The answer is right when the pixel height is within 4 * HeightScale of rt * ru *
+                ' HeightScale. For example, rt = 3, ru = 20 and HeightScale = 1 give a target of 60,
                 ' and heights 57 to 63 are accepted.
-                If (Math.Abs(pt(rr).Height - rt * ru * FontScale) < 4 * FontScale) Then
+                If (Math.Abs(pt(rr).Height - rt * ru * HeightScale) < 4 * HeightScale) Then
                     das = 2
                 End If
 
@@ -256,7 +256,7 @@ Module prep_graf
 
                         Dim s_y = y2
 
-                        graph.DrawLine(pen_l, CInt(x1 * rs), CInt(y2 * FontScale), CInt(x2 * rs), CInt(s_y * FontScale))
+                        graph.DrawLine(pen_l, CInt(x1 * rs), CInt(y2 * HeightScale), CInt(x2 * rs), CInt(s_y * HeightScale))
                     Next
                 End If
             End If
@@ -319,7 +319,7 @@ Module prep_graf
 
                         Dim s_y = y2
 
-                        graph.DrawLine(pen_l, CInt(x1 * rs), CInt(y2 * FontScale), CInt(x2 * rs), CInt(s_y * FontScale))
+                        graph.DrawLine(pen_l, CInt(x1 * rs), CInt(y2 * HeightScale), CInt(x2 * rs), CInt(s_y * HeightScale))
                     Next
                 End If
             End If
@@ -368,7 +368,7 @@ Module prep_graf
 
             Dim s_max = x + var_it4
             Dim s_y_c = y_c
-            graph.DrawLine(pen_l, CInt(var_max * rs), CInt(y_c * FontScale), CInt(s_max * rs), CInt(s_y_c * FontScale))
+            graph.DrawLine(pen_l, CInt(var_max * rs), CInt(y_c * HeightScale), CInt(s_max * rs), CInt(s_y_c * HeightScale))
 
         Next
 
@@ -380,18 +380,18 @@ Module prep_graf
 
         Dim s_max2 = var_max2
         Dim s_y_r = y_r - var_it
-        graph.DrawLine(pen_l, CInt(var_max2 * rs), CInt(y_r * FontScale), CInt(s_max2 * rs), CInt(s_y_r * FontScale))
+        graph.DrawLine(pen_l, CInt(var_max2 * rs), CInt(y_r * HeightScale), CInt(s_max2 * rs), CInt(s_y_r * HeightScale))
 
 
         Dim str_t, var_w, a_a
         ' The label box is sized to fit the text of the top value, iniz + dx * rig.
         str_t = CStr(iniz + dx * rig)
-        Dim new_carat As New Font("Arial", car_num * FontScale, FontStyle.Bold)
+        Dim new_carat As New Font("Arial", car_num * HeightScale, FontStyle.Bold)
         a_a = graph.MeasureString(str_t, new_carat)
-        ' The measured pixel size is divided by rs and FontScale to get back to layout units. The
+        ' The measured pixel size is divided by rs and HeightScale to get back to layout units. The
         ' + 1 covers rounding down.
         var_w = CInt(a_a.Width / rs) + 1
-        Dim var_h As Object = CInt(a_a.Height / FontScale) + 1
+        Dim var_h As Object = CInt(a_a.Height / HeightScale) + 1
 
         ' The graphics and pen are released here. Everything after this uses label and picture box
         ' helpers.
@@ -426,7 +426,7 @@ Module prep_graf
         l11_a = calc2_posx(lab, dist_vert, rig + 1, 1)
         ord_t = calc2_posy(ord_lab, dist_vert, rig + 1, 1)
 
-        l11_carat = {New Font("arial", car_num * FontScale, FontStyle.Bold)}
+        l11_carat = {New Font("arial", car_num * HeightScale, FontStyle.Bold)}
         l11_ind = {1}
         l11_sel = New Integer(0) {}
         l11_col = {Color.Black}
@@ -446,7 +446,7 @@ Module prep_graf
         l11_a = calc_posx(x, larg, 1, n_col)
         ord_t = calc_posy(y + 2, larg, 1, n_col)
 
-        l11_carat = {New Font("arial", car_nomi * FontScale, FontStyle.Bold)}
+        l11_carat = {New Font("arial", car_nomi * HeightScale, FontStyle.Bold)}
         l11_ind = {2}
         l11_sel = New Integer(0) {}
         l11_col = {Color.Black}
@@ -500,7 +500,7 @@ Module prep_graf
 
             Dim s_max = x + var_it4
             Dim s_y_c = y_c
-            graph.DrawLine(pen_l, CInt(var_max * rs), CInt(y_c * FontScale), CInt(s_max * rs), CInt(s_y_c * FontScale))
+            graph.DrawLine(pen_l, CInt(var_max * rs), CInt(y_c * HeightScale), CInt(s_max * rs), CInt(s_y_c * HeightScale))
 
         Next
 
@@ -511,15 +511,15 @@ Module prep_graf
 
         Dim s_max2 = var_max2
         Dim s_y_r = y_r - var_it
-        graph.DrawLine(pen_l, CInt(var_max2 * rs), CInt(y_r * FontScale), CInt(s_max2 * rs), CInt(s_y_r * FontScale))
+        graph.DrawLine(pen_l, CInt(var_max2 * rs), CInt(y_r * HeightScale), CInt(s_max2 * rs), CInt(s_y_r * HeightScale))
 
 
         Dim str_t, var_w, a_a
         str_t = CStr(iniz + dx * rig)
-        Dim new_carat As New Font("Arial", car_num * FontScale, FontStyle.Bold)
+        Dim new_carat As New Font("Arial", car_num * HeightScale, FontStyle.Bold)
         a_a = graph.MeasureString(str_t, new_carat)
         var_w = CInt(a_a.Width / rs) + 1
-        Dim var_h As Object = CInt(a_a.Height / FontScale) + 1
+        Dim var_h As Object = CInt(a_a.Height / HeightScale) + 1
 
         graph.dispose()
 
@@ -548,7 +548,7 @@ Module prep_graf
         l11_a = calc2_posx(lab, dist_vert, rig + 1, 1)
         ord_t = calc2_posy(ord_lab, dist_vert, rig + 1, 1)
 
-        l11_carat = {New Font("arial", car_num * FontScale, FontStyle.Bold)}
+        l11_carat = {New Font("arial", car_num * HeightScale, FontStyle.Bold)}
         l11_ind = {1}
         l11_sel = New Integer(0) {}
         l11_col = {Color.Black}
@@ -568,7 +568,7 @@ Module prep_graf
         l11_a = calc_posx(x + var_it4 + larg_col, larg, n_col, 1)
         ord_t = calc_posy(y - var_it, var_it / n_col, n_col, 1)
 
-        l11_carat = {New Font("arial", car_nomi * FontScale, FontStyle.Bold)}
+        l11_carat = {New Font("arial", car_nomi * HeightScale, FontStyle.Bold)}
         l11_ind = {1}
         l11_sel = New Integer(0) {}
         l11_col = {Color.Black}
@@ -584,7 +584,7 @@ Module prep_graf
         ' name.
         l11_sel = {1}
         l11_col = {Color.Black}
-        l11_carat = {New Font("arial", 8 * FontScale, FontStyle.Bold)}
+        l11_carat = {New Font("arial", 8 * HeightScale, FontStyle.Bold)}
         l11_f = {larg_col / 2}
         l11_t = {larg_col / 2}
 

@@ -22,11 +22,11 @@ Partial Module prep_imm
         ' own value, and any other length shares entry 0 with every slot.
         If UBound(y) = UBound(x) Then
             For item = inf To sup
-                pt(item).Top = y(item - inf) * FontScale
+                pt(item).Top = y(item - inf) * HeightScale
             Next
         Else
             For item = inf To sup
-                pt(item).Top = y(0) * FontScale
+                pt(item).Top = y(0) * HeightScale
             Next
         End If
 
@@ -93,7 +93,7 @@ Partial Module prep_imm
             pt(item).Width = originalwidth(item - inf) * rs
         Next
         For item = inf To sup
-            pt(item).Height = originalheigth(item - inf) * FontScale
+            pt(item).Height = originalheigth(item - inf) * HeightScale
         Next
 
         'assegnazione delle immagini

@@ -27,11 +27,11 @@ Partial Module prep_imm
         Next
         If UBound(y) = UBound(x) Then
             For contatore = primo To ultimo
-                p3_t(contatore).Top = y(contatore - primo) * FontScale
+                p3_t(contatore).Top = y(contatore - primo) * HeightScale
             Next
         Else
             For contatore = primo To ultimo
-                p3_t(contatore).Top = y(0) * FontScale
+                p3_t(contatore).Top = y(0) * HeightScale
             Next
         End If
         If UBound(bordo) = UBound(x) Then
@@ -104,7 +104,7 @@ Partial Module prep_imm
             p3_t(contatore).Width = xl(contatore - primo) * rs
         Next
         For contatore = primo To ultimo Step 1
-            p3_t(contatore).Height = yl(contatore - primo) * FontScale
+            p3_t(contatore).Height = yl(contatore - primo) * HeightScale
         Next
 
 

@@ -21,11 +21,11 @@ Partial Module prep_imm
         ' shares y(0). Border, image, coeff and vis follow the same rule.
         If UBound(y) = UBound(x) Then
             For I = Q1 To Q2
-                variabili_public.pt(I).Top = y(I - Q1) * variabili_public.FontScale
+                variabili_public.pt(I).Top = y(I - Q1) * variabili_public.HeightScale
             Next
         Else
             For I = Q1 To Q2
-                variabili_public.pt(I).Top = y(0) * variabili_public.FontScale
+                variabili_public.pt(I).Top = y(0) * variabili_public.HeightScale
             Next
         End If
 
@@ -98,7 +98,7 @@ Partial Module prep_imm
             variabili_public.pt(I).Width = den(I - Q1) * variabili_public.rs
         Next
         For I = Q1 To Q2
-            variabili_public.pt(I).Height = q4(I - Q1) * variabili_public.FontScale
+            variabili_public.pt(I).Height = q4(I - Q1) * variabili_public.HeightScale
         Next
 
         If UBound(imm) = UBound(x) Then

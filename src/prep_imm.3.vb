@@ -21,11 +21,11 @@ Partial Module prep_imm
         ' alt(0), which must then exist.
         If UBound(alt) = UBound(x) Then
             For t = n0 To n1
-                FirstPanelSlots(t).Height = alt(t - n0) * FontScale
+                FirstPanelSlots(t).Height = alt(t - n0) * HeightScale
             Next
         Else
             For t = n0 To n1
-                FirstPanelSlots(t).Height = alt(0) * FontScale
+                FirstPanelSlots(t).Height = alt(0) * HeightScale
             Next
         End If
 
@@ -47,11 +47,11 @@ Partial Module prep_imm
         Next
         If UBound(y) = UBound(x) Then
             For t = n0 To n1
-                FirstPanelSlots(t).Top = y(t - n0) * FontScale
+                FirstPanelSlots(t).Top = y(t - n0) * HeightScale
             Next
         Else
             For t = n0 To n1
-                FirstPanelSlots(t).Top = y(0) * FontScale
+                FirstPanelSlots(t).Top = y(0) * HeightScale
             Next
         End If
 

@@ -35,13 +35,13 @@ Partial Module prep_imm
             For i = firstIndex To lastIndex
                 With FirstPanelSlots(i)
 
-                    .Height = alt(i - firstIndex) * FontScale
+                    .Height = alt(i - firstIndex) * HeightScale
                 End With
             Next
         Else
             For i = firstIndex To lastIndex
                 With FirstPanelSlots(i)
-                    .Height = alt(0) * FontScale
+                    .Height = alt(0) * HeightScale
                 End With
             Next
         End If
@@ -74,13 +74,13 @@ Partial Module prep_imm
             For i = firstIndex To lastIndex
                 With FirstPanelSlots(i)
 
-                    .Top = y(i - firstIndex) * FontScale
+                    .Top = y(i - firstIndex) * HeightScale
                 End With
             Next
         Else
             For i = firstIndex To lastIndex
                 With FirstPanelSlots(i)
-                    .Top = y(0) * FontScale
+                    .Top = y(0) * HeightScale
                 End With
             Next
         End If

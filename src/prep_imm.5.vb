@@ -29,13 +29,13 @@ Partial Module prep_imm
         If Not UBound(y) <> UBound(x) Then
             For c = a To b
 
-                pt(c).Top = ((y(c - a)) * FontScale)
+                pt(c).Top = ((y(c - a)) * HeightScale)
             Next
         End If
         If UBound(y) <> UBound(x) Then
             For c = a To b
 
-                pt(c).Top = ((y(0)) * FontScale)
+                pt(c).Top = ((y(0)) * HeightScale)
             Next
         End If
         If Not UBound(bordo) <> UBound(x) Then
@@ -113,7 +113,7 @@ Partial Module prep_imm
         Next
         For c = a To b
 
-            pt(c).Height = g(c - a) * FontScale
+            pt(c).Height = g(c - a) * HeightScale
         Next
         ' Sets the image again after the switch to StretchImage, using the same shared-or-own
         ' rule.

@@ -31,12 +31,12 @@ Partial Module prep_imm
         ' slot; any other length gives every slot element 0.
         If UBound(y) = UBound(x) Then
             For i = in1 To in2
-                pt(i).Top = y(i - in1) * FontScale
+                pt(i).Top = y(i - in1) * HeightScale
             Next
         End If
         If UBound(y) <> UBound(x) Then
             For i = in1 To in2
-                pt(i).Top = y(0) * FontScale
+                pt(i).Top = y(0) * HeightScale
             Next
         End If
         If UBound(bordo) = UBound(x) Then
@@ -102,7 +102,7 @@ Partial Module prep_imm
             pt(i).Width = l1(i - in1) * rs
         Next
         For i = in1 To in2
-            pt(i).Height = l2(i - in1) * FontScale
+            pt(i).Height = l2(i - in1) * HeightScale
         Next
         If UBound(imm) = UBound(x) Then
             For i = in1 To in2

@@ -18,8 +18,8 @@ Partial Friend Module prep_imm
         For k = i To o
             pt(k).Left = x(k - i) * rs
         Next k
-        If UBound(y) = UBound(x) Then For k = i To o : pt(k).Top = y(k - i) * FontScale : Next k
-        If UBound(y) <> UBound(x) Then For k = i To o : pt(k).Top = y(0) * FontScale : Next k
+        If UBound(y) = UBound(x) Then For k = i To o : pt(k).Top = y(k - i) * HeightScale : Next k
+        If UBound(y) <> UBound(x) Then For k = i To o : pt(k).Top = y(0) * HeightScale : Next k
         If UBound(bordo) = UBound(x) Then For k = i To o : pt(k).BorderStyle = bordo(k - i) : Next k
         If UBound(bordo) <> UBound(x) Then For k = i To o : pt(k).BorderStyle = bordo(0) : Next k
         ' AutoSize makes the image assignment below give each slot its image's own pixel size,
@@ -43,7 +43,7 @@ Partial Friend Module prep_imm
         ' image.
         For k = i To o : pt(k).sizemode = PictureBoxSizeMode.StretchImage : Next k
         For k = i To o : pt(k).Width = tabx(k - i) * rs : Next k
-        For k = i To o : pt(k).Height = taby(k - i) * FontScale : Next k
+        For k = i To o : pt(k).Height = taby(k - i) * HeightScale : Next k
         If UBound(imm) = UBound(x) Then For k = i To o : pt(k).image = mag_imm_picturebox(imm(k - i)).image : Next k
         If UBound(imm) <> UBound(x) Then For k = i To o : pt(k).image = mag_imm_picturebox(imm(0)).image : Next k
         ' Each slot is raised by its final height, so y gives the bottom edge rather than the top.

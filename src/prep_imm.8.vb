@@ -27,11 +27,11 @@ Partial Module prep_imm
         Next i
         If UBound(y) = UBound(x) Then
             For i = il To fl
-                pt(i).Top = y(i - il) * FontScale
+                pt(i).Top = y(i - il) * HeightScale
             Next i
         Else
             For i = il To fl
-                pt(i).Top = y(0) * FontScale
+                pt(i).Top = y(0) * HeightScale
             Next i
         End If
         If UBound(bordo) = UBound(x) Then
@@ -92,7 +92,7 @@ Partial Module prep_imm
             pt(i).Width = mioarr(i - il) * rs
         Next i
         For i = il To fl
-            pt(i).Height = miolarr(i - il) * FontScale
+            pt(i).Height = miolarr(i - il) * HeightScale
         Next i
         ' The images are assigned again now that the boxes stretch them to their new size.
         If UBound(imm) = UBound(x) Then

@@ -24,11 +24,11 @@ Partial Module prep_imm
         ' each picture gets its own value; otherwise element 0 is shared by all of them.
         If UBound(y) = UBound(x) Then
             For k = di To j
-                pt(k).Top = y(k - di) * FontScale
+                pt(k).Top = y(k - di) * HeightScale
             Next k
         Else
             For k = di To j
-                pt(k).Top = y(0) * FontScale
+                pt(k).Top = y(0) * HeightScale
             Next k
         End If
         If UBound(bordo) = UBound(x) Then
@@ -96,7 +96,7 @@ Partial Module prep_imm
             pt(k).Width = lsw(k - di) * rs
         Next k
         For k = di To j
-            pt(k).Height = lsh(k - di) * FontScale
+            pt(k).Height = lsh(k - di) * HeightScale
         Next k
 
         If UBound(imm) = UBound(x) Then

@@ -28,11 +28,11 @@ Partial Module prep_imm
         ' example, so alt(0) is used for every height.
         If UBound(alt) = UBound(x) Then
             For i = ic To fi Step 1
-                variabili_public.pt(i).Height = alt(i - ic) * variabili_public.FontScale
+                variabili_public.pt(i).Height = alt(i - ic) * variabili_public.HeightScale
             Next i
         Else
             For i = ic To fi Step 1
-                variabili_public.pt(i).Height = alt(0) * variabili_public.FontScale
+                variabili_public.pt(i).Height = alt(0) * variabili_public.HeightScale
             Next i
         End If
         If UBound(larg) = UBound(x) Then
@@ -50,11 +50,11 @@ Partial Module prep_imm
         Next i
         If UBound(y) = UBound(x) Then
             For i = ic To fi Step 1
-                variabili_public.pt(i).Top = y(i - ic) * variabili_public.FontScale
+                variabili_public.pt(i).Top = y(i - ic) * variabili_public.HeightScale
             Next i
         Else
             For i = ic To fi Step 1
-                variabili_public.pt(i).Top = y(0) * variabili_public.FontScale
+                variabili_public.pt(i).Top = y(0) * variabili_public.HeightScale
             Next i
         End If
         If UBound(bordo) = UBound(x) Then
@@ -119,11 +119,11 @@ Partial Module prep_imm
         fi = ic + UBound(x)
         If UBound(alt) = UBound(x) Then
             For i = ic To fi Step 1
-                variabili_public.pt(i).Height = alt(i - ic) * variabili_public.FontScale
+                variabili_public.pt(i).Height = alt(i - ic) * variabili_public.HeightScale
             Next i
         Else
             For i = ic To fi Step 1
-                variabili_public.pt(i).Height = alt(0) * variabili_public.FontScale
+                variabili_public.pt(i).Height = alt(0) * variabili_public.HeightScale
             Next i
         End If
         If UBound(larg) = UBound(x) Then
@@ -140,11 +140,11 @@ Partial Module prep_imm
         Next i
         If UBound(y) = UBound(x) Then
             For i = ic To fi Step 1
-                variabili_public.pt(i).Top = y(i - ic) * variabili_public.FontScale
+                variabili_public.pt(i).Top = y(i - ic) * variabili_public.HeightScale
             Next i
         Else
             For i = ic To fi Step 1
-                variabili_public.pt(i).Top = y(0) * variabili_public.FontScale
+                variabili_public.pt(i).Top = y(0) * variabili_public.HeightScale
             Next i
         End If
         If UBound(bordo) = UBound(x) Then

@@ -16,15 +16,15 @@ Module prep_la
         Next : Dim istart = LBound(x) + 1 + temp, iend = istart + UBound(x)
         If UBound(alt) = UBound(x) Then
             For SharedIndex = istart To iend
-                ' Heights and tops scale by FontScale, widths and lefts by rs, so the two axes can
-                ' stretch differently. For example, alt 30 with FontScale 1.2 gives Height 36, and
+                ' Heights and tops scale by HeightScale, widths and lefts by rs, so the two axes can
+                ' stretch differently. For example, alt 30 with HeightScale 1.2 gives Height 36, and
                 ' larg 100 with rs 1.5 gives Width 150.
-                LabelSlots(SharedIndex).Height = alt(SharedIndex - istart) * FontScale
+                LabelSlots(SharedIndex).Height = alt(SharedIndex - istart) * HeightScale
             Next
         End If
         If Not UBound(alt) = UBound(x) Then
             For SharedIndex = istart To iend
-                LabelSlots(SharedIndex).Height = alt(0) * FontScale
+                LabelSlots(SharedIndex).Height = alt(0) * HeightScale
             Next
         End If
         If UBound(larg) = UBound(x) Then
@@ -42,12 +42,12 @@ Module prep_la
             LabelSlots(SharedIndex).Left = x(SharedIndex - istart) * rs : Next
         If UBound(y) = UBound(x) Then
             For SharedIndex = istart To iend
-                LabelSlots(SharedIndex).Top = y(SharedIndex - istart) * FontScale
+                LabelSlots(SharedIndex).Top = y(SharedIndex - istart) * HeightScale
             Next
         End If
         If Not UBound(y) = UBound(x) Then
             For SharedIndex = istart To iend
-                LabelSlots(SharedIndex).Top = y(0) * FontScale
+                LabelSlots(SharedIndex).Top = y(0) * HeightScale
             Next
         End If
         If UBound(font) = UBound(x) Then
@@ -127,12 +127,12 @@ Module prep_la
         Next : Dim istart = LBound(x) + 1 + temp, iend = istart + UBound(x)
         If UBound(alt) = UBound(x) Then
             For SharedIndex = istart To iend
-                Line2Cells(SharedIndex).Height = alt(SharedIndex - istart) * FontScale
+                Line2Cells(SharedIndex).Height = alt(SharedIndex - istart) * HeightScale
             Next
         End If
         If Not UBound(alt) = UBound(x) Then
             For SharedIndex = istart To iend
-                Line2Cells(SharedIndex).Height = alt(0) * FontScale
+                Line2Cells(SharedIndex).Height = alt(0) * HeightScale
             Next
         End If
         If UBound(larg) = UBound(x) Then
@@ -149,12 +149,12 @@ Module prep_la
             Line2Cells(SharedIndex).Left = x(SharedIndex - istart) * rs : Next
         If UBound(y) = UBound(x) Then
             For SharedIndex = istart To iend
-                Line2Cells(SharedIndex).Top = y(SharedIndex - istart) * FontScale
+                Line2Cells(SharedIndex).Top = y(SharedIndex - istart) * HeightScale
             Next
         End If
         If Not UBound(y) = UBound(x) Then
             For SharedIndex = istart To iend
-                Line2Cells(SharedIndex).Top = y(0) * FontScale
+                Line2Cells(SharedIndex).Top = y(0) * HeightScale
             Next
         End If
         If UBound(font) = UBound(x) Then
@@ -227,12 +227,12 @@ Module prep_la
         Next : Dim istart = LBound(x) + 1 + temp, iend = istart + UBound(x)
         If UBound(alt) = UBound(x) Then
             For SharedIndex = istart To iend
-                l3_t(SharedIndex).Height = alt(SharedIndex - istart) * FontScale
+                l3_t(SharedIndex).Height = alt(SharedIndex - istart) * HeightScale
             Next
         End If
         If Not UBound(alt) = UBound(x) Then
             For SharedIndex = istart To iend
-                l3_t(SharedIndex).Height = alt(0) * FontScale
+                l3_t(SharedIndex).Height = alt(0) * HeightScale
             Next
         End If
         If UBound(larg) = UBound(x) Then
@@ -249,12 +249,12 @@ Module prep_la
             l3_t(SharedIndex).Left = x(SharedIndex - istart) * rs : Next
         If UBound(y) = UBound(x) Then
             For SharedIndex = istart To iend
-                l3_t(SharedIndex).Top = y(SharedIndex - istart) * FontScale
+                l3_t(SharedIndex).Top = y(SharedIndex - istart) * HeightScale
             Next
         End If
         If Not UBound(y) = UBound(x) Then
             For SharedIndex = istart To iend
-                l3_t(SharedIndex).Top = y(0) * FontScale
+                l3_t(SharedIndex).Top = y(0) * HeightScale
             Next
         End If
         If UBound(font) = UBound(x) Then
@@ -323,12 +323,12 @@ Module prep_la
         Next : Dim istart = LBound(x) + 1 + temp, iend = istart + UBound(x)
         If UBound(alt) = UBound(x) Then
             For SharedIndex = istart To iend
-                LabelSlots(SharedIndex).Height = alt(SharedIndex - istart) * FontScale
+                LabelSlots(SharedIndex).Height = alt(SharedIndex - istart) * HeightScale
             Next
         End If
         If Not UBound(alt) = UBound(x) Then
             For SharedIndex = istart To iend
-                LabelSlots(SharedIndex).Height = alt(0) * FontScale
+                LabelSlots(SharedIndex).Height = alt(0) * HeightScale
             Next
         End If
         If UBound(larg) = UBound(x) Then
@@ -345,12 +345,12 @@ Module prep_la
             LabelSlots(SharedIndex).Left = x(SharedIndex - istart) * rs : Next
         If UBound(y) = UBound(x) Then
             For SharedIndex = istart To iend
-                LabelSlots(SharedIndex).Top = y(SharedIndex - istart) * FontScale
+                LabelSlots(SharedIndex).Top = y(SharedIndex - istart) * HeightScale
             Next
         End If
         If Not UBound(y) = UBound(x) Then
             For SharedIndex = istart To iend
-                LabelSlots(SharedIndex).Top = y(0) * FontScale
+                LabelSlots(SharedIndex).Top = y(0) * HeightScale
             Next
         End If
         If UBound(font) = UBound(x) Then
@@ -419,12 +419,12 @@ Module prep_la
         Next : Dim istart = LBound(x) + 1 + temp, iend = istart + UBound(x)
         If UBound(alt) = UBound(x) Then
             For SharedIndex = istart To iend
-                l1_t(SharedIndex).Height = alt(SharedIndex - istart) * FontScale
+                l1_t(SharedIndex).Height = alt(SharedIndex - istart) * HeightScale
             Next
         End If
         If Not UBound(alt) = UBound(x) Then
             For SharedIndex = istart To iend
-                l1_t(SharedIndex).Height = alt(0) * FontScale
+                l1_t(SharedIndex).Height = alt(0) * HeightScale
             Next
         End If
         If UBound(larg) = UBound(x) Then
@@ -441,12 +441,12 @@ Module prep_la
             l1_t(SharedIndex).Left = x(SharedIndex - istart) * rs : Next
         If UBound(y) = UBound(x) Then
             For SharedIndex = istart To iend
-                l1_t(SharedIndex).Top = y(SharedIndex - istart) * FontScale
+                l1_t(SharedIndex).Top = y(SharedIndex - istart) * HeightScale
             Next
         End If
         If Not UBound(y) = UBound(x) Then
             For SharedIndex = istart To iend
-                l1_t(SharedIndex).Top = y(0) * FontScale
+                l1_t(SharedIndex).Top = y(0) * HeightScale
             Next
         End If
         If UBound(font) = UBound(x) Then
@@ -515,12 +515,12 @@ Module prep_la
         Next : Dim istart = LBound(x) + 1 + temp, iend = istart + UBound(x)
         If UBound(alt) = UBound(x) Then
             For SharedIndex = istart To iend
-                l1_t(SharedIndex).Height = alt(SharedIndex - istart) * FontScale
+                l1_t(SharedIndex).Height = alt(SharedIndex - istart) * HeightScale
             Next
         End If
         If Not UBound(alt) = UBound(x) Then
             For SharedIndex = istart To iend
-                l1_t(SharedIndex).Height = alt(0) * FontScale
+                l1_t(SharedIndex).Height = alt(0) * HeightScale
             Next
         End If
         If UBound(larg) = UBound(x) Then
@@ -537,12 +537,12 @@ Module prep_la
             l1_t(SharedIndex).Left = x(SharedIndex - istart) * rs : Next
         If UBound(y) = UBound(x) Then
             For SharedIndex = istart To iend
-                l1_t(SharedIndex).Top = y(SharedIndex - istart) * FontScale
+                l1_t(SharedIndex).Top = y(SharedIndex - istart) * HeightScale
             Next
         End If
         If Not UBound(y) = UBound(x) Then
             For SharedIndex = istart To iend
-                l1_t(SharedIndex).Top = y(0) * FontScale
+                l1_t(SharedIndex).Top = y(0) * HeightScale
             Next
         End If
         If UBound(font) = UBound(x) Then
@@ -610,12 +610,12 @@ Module prep_la
         Next : Dim istart = LBound(x) + 1 + temp, iend = istart + UBound(x)
         If UBound(alt) = UBound(x) Then
             For SharedIndex = istart To iend
-                op_t(SharedIndex).Height = alt(SharedIndex - istart) * FontScale
+                op_t(SharedIndex).Height = alt(SharedIndex - istart) * HeightScale
             Next
         End If
         If Not UBound(alt) = UBound(x) Then
             For SharedIndex = istart To iend
-                op_t(SharedIndex).Height = alt(0) * FontScale
+                op_t(SharedIndex).Height = alt(0) * HeightScale
             Next
         End If
         If UBound(larg) = UBound(x) Then
@@ -632,12 +632,12 @@ Module prep_la
             op_t(SharedIndex).Left = x(SharedIndex - istart) * rs : Next
         If UBound(y) = UBound(x) Then
             For SharedIndex = istart To iend
-                op_t(SharedIndex).Top = y(SharedIndex - istart) * FontScale
+                op_t(SharedIndex).Top = y(SharedIndex - istart) * HeightScale
             Next
         End If
         If Not UBound(y) = UBound(x) Then
             For SharedIndex = istart To iend
-                op_t(SharedIndex).Top = y(0) * FontScale
+                op_t(SharedIndex).Top = y(0) * HeightScale
             Next
         End If
         If UBound(font) = UBound(x) Then
@@ -702,10 +702,10 @@ Module prep_la
     ''' other routines.
     ''' </summary>
     Sub ApplyDefaultLabelLayout(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal dati, ByVal car, ByVal back_color)
-        ' The font size is scaled once here, so car 12 with FontScale 1.5 gives an 18-point font;
-        ' label heights are scaled by FontScale separately. Each of these arrays holds one value,
+        ' The font size is scaled once here, so car 12 with HeightScale 1.5 gives an 18-point font;
+        ' label heights are scaled by HeightScale separately. Each of these arrays holds one value,
         ' so it applies to every slot whatever the length of x.
-        Dim fonts = {New Font("arial", CType(car * FontScale, Single), FontStyle.Bold)}, align = {2}, bordo = {1}, fore_c = {Color.Black}
+        Dim fonts = {New Font("arial", CType(car * HeightScale, Single), FontStyle.Bold)}, align = {2}, bordo = {1}, fore_c = {Color.Black}
         ' The arguments are reordered to match ApplyLabelLayoutWithText, where back_color precedes
         ' fore_c.
         ApplyLabelLayoutWithText(alt, larg, dati, x, y, fonts, align, bordo, back_color, fore_c)

@@ -10,7 +10,7 @@ Module prep_operaz
 
         Dim posx1 = ExerciseEngine.calc_posx(x, larg - 1, rig, col), posy1 = ExerciseEngine.calc_posy(y, alt - 1, rig, col)
         Dim num_mat = mat
-        Dim f_gr = {New Font("arial", car * FontScale, FontStyle.Bold)}
+        Dim f_gr = {New Font("arial", car * HeightScale, FontStyle.Bold)}
         Dim all_cen = {2}, bok = {1}, col_let = {Color.Black}, col_fon = {Color.Transparent}
         ApplyOptionLayout(alt1, larg1, num_mat, posx1, posy1, f_gr, all_cen, bok, col_let, col_fon)
 
@@ -21,7 +21,7 @@ Module prep_operaz
         ' The pixel position is divided by RecordSet horizontally and RecordHeader vertically, the
         ' same factors layout code multiplies by, so ArrangeLines gets grid units.
         For CurrentIndex = 0 To UBound(pl) : posx_l1(CurrentIndex) = (op_t(pl(CurrentIndex)).Left) / rs : Next 'casella inizio in pixel
-        For CurrentIndex = 0 To UBound(pl) : posy_l1(CurrentIndex) = (op_t(pl(CurrentIndex)).Top) / FontScale : Next 'casella inizio in pixel
+        For CurrentIndex = 0 To UBound(pl) : posy_l1(CurrentIndex) = (op_t(pl(CurrentIndex)).Top) / HeightScale : Next 'casella inizio in pixel
         ' Every cell is taken to be as wide as OptionSlots(1); with width 40, RecordSet 2 and
         ' lung_l 3 the length is 60.
         For CurrentIndex = 0 To UBound(lu) : lu(CurrentIndex) = op_t(1).Width / rs * lung_l(CurrentIndex) : Next 'lunghezze sfondo linee in pixel

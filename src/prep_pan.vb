@@ -12,16 +12,16 @@ Module prep_pan
 
         ' Each property gives one value per panel when its array matches x in length; otherwise
         ' its first element goes to every panel, so alt = {4} sets all heights to 4*RecordHeader.
-        If UBound(alt) = UBound(x) Then For i = i1 To [iN] : PatternSlots(i).Height = alt(i - i1) * FontScale : Next
-        If UBound(alt) <> UBound(x) Then For i = i1 To [iN] : PatternSlots(i).Height = alt(0) * FontScale : Next
+        If UBound(alt) = UBound(x) Then For i = i1 To [iN] : PatternSlots(i).Height = alt(i - i1) * HeightScale : Next
+        If UBound(alt) <> UBound(x) Then For i = i1 To [iN] : PatternSlots(i).Height = alt(0) * HeightScale : Next
 
         If UBound(larg) = UBound(x) Then For i = i1 To [iN] : PatternSlots(i).Width = larg(i - i1) * rs : Next
         If UBound(larg) <> UBound(x) Then For i = i1 To [iN] : PatternSlots(i).Width = larg(0) * rs : Next
 
         ' x is always read per panel, which is why it decides how many panels are laid out.
         For i = i1 To [iN] : PatternSlots(i).Left = x(i - i1) * rs : Next
-        If UBound(y) = UBound(x) Then For i = i1 To [iN] : PatternSlots(i).Top = y(i - i1) * FontScale : Next
-        If UBound(y) <> UBound(x) Then For i = i1 To [iN] : PatternSlots(i).Top = y(0) * FontScale : Next
+        If UBound(y) = UBound(x) Then For i = i1 To [iN] : PatternSlots(i).Top = y(i - i1) * HeightScale : Next
+        If UBound(y) <> UBound(x) Then For i = i1 To [iN] : PatternSlots(i).Top = y(0) * HeightScale : Next
 
         If UBound(bordo) = UBound(x) Then For i = i1 To [iN] : PatternSlots(i).BorderStyle = bordo(i - i1) : Next
         If UBound(bordo) <> UBound(x) Then For i = i1 To [iN] : PatternSlots(i).BorderStyle = bordo(0) : Next

@@ -1,8 +1,8 @@
 Module prep_recip
     ''' <summary>
-    ''' Draws an open jug scaled by FontScale. The base is the lower half of an ellipse whose height
+    ''' Draws an open jug scaled by HeightScale. The base is the lower half of an ellipse whose height
     ''' is 0.4 of its width, the rim is a full ellipse alt higher, and two vertical sides join them.
-    ''' With x=100, y=300, r=20 and FontScale=1 the base arc box is 80, 292, 40, 16.
+    ''' With x=100, y=300, r=20 and HeightScale=1 the base arc box is 80, 292, 40, 16.
     ''' </summary>
     Public Sub p_recip1(x, y, r, alt, spess, color_a)
         Dim px As Integer
@@ -15,9 +15,9 @@ Module prep_recip
         Dim diay
         Dim xx As Single
         Dim yy As Single
-        rx = r * FontScale
-        px = (x - r) * FontScale
-        py = (y - r * 0.4) * FontScale
+        rx = r * HeightScale
+        px = (x - r) * HeightScale
+        py = (y - r * 0.4) * HeightScale
         dia = 2 * rx
         diay = CInt(dia * 0.4)
         a = 0
@@ -30,8 +30,8 @@ Module prep_recip
         col = color_a
         pn = New Pen(col, spess)
         g.DrawArc(pn, px, py, dia, diay, a, b)
-        px = (x - r) * FontScale
-        py = ((y - r * 0.4) * FontScale) - (alt * FontScale)
+        px = (x - r) * HeightScale
+        py = ((y - r * 0.4) * HeightScale) - (alt * HeightScale)
         dia = 2 * rx
         diay = CInt(dia * 0.4)
         a = 0
@@ -39,26 +39,26 @@ Module prep_recip
         g.DrawArc(pn, px, py, dia, diay, a, b)
         rapp = 0.4
         Dim br1x, br1y
-        br1x = CInt((x - r) * FontScale)
-        br1y = CInt((y - r * rapp) * FontScale)
+        br1x = CInt((x - r) * HeightScale)
+        br1y = CInt((y - r * rapp) * HeightScale)
         dia = 2 * rx
         diay = CInt(dia * rapp)
         Dim bsb As SolidBrush
         bsb = New SolidBrush(Color.MediumAquamarine)
 
-        xx = (x * FontScale) - (r * FontScale)
-        yy = (y * FontScale)
+        xx = (x * HeightScale) - (r * HeightScale)
+        yy = (y * HeightScale)
         col = color_a
         pn.Dispose()
         pn = New Pen(col, spess)
-        g.DrawLine(pn, xx, yy, (x * FontScale) - (r * FontScale), (y * FontScale) - (alt * FontScale))
+        g.DrawLine(pn, xx, yy, (x * HeightScale) - (r * HeightScale), (y * HeightScale) - (alt * HeightScale))
 
-        xx = (x * FontScale) + (r * FontScale)
-        yy = (y * FontScale)
+        xx = (x * HeightScale) + (r * HeightScale)
+        yy = (y * HeightScale)
         col = color_a
         pn.Dispose()
         pn = New Pen(col, spess)
-        g.DrawLine(pn, xx, yy, (x * FontScale) + (r * FontScale), (y * FontScale) - (alt * FontScale))
+        g.DrawLine(pn, xx, yy, (x * HeightScale) + (r * HeightScale), (y * HeightScale) - (alt * HeightScale))
         pn.Dispose()
         bsb.Dispose()
         g.Dispose()
@@ -211,7 +211,7 @@ Module prep_recip
                 Squale = quali
                 su = pt
                 pien = 0
-                indy = (RECIP_Y * FontScale)
+                indy = (RECIP_Y * HeightScale)
                 For SharedIndex = 0 To UBound(Squale)
                     su(Squale(SharedIndex)).tag = "piena"
                 Next
@@ -247,10 +247,10 @@ Module prep_recip
                     c1 = Color.PaleTurquoise
                     c2 = Color.MediumTurquoise
                     Dim rapp As Object = 0.4 'i rettangoli sono alti 23 pixel di raggio 9 quindi 0.4
-                    Dim xx = RECIP_X * FontScale
+                    Dim xx = RECIP_X * HeightScale
                     Dim yy = indy
                     indy = indy - 3
-                    Dim rr = RECIP_RAGGIO * FontScale
+                    Dim rr = RECIP_RAGGIO * HeightScale
                     rapp = RECIP_RAPP
                     Dim g As Graphics
                     g = MainForm.CreateGraphics
@@ -277,9 +277,9 @@ Module prep_recip
                     ' Redrawing the outline last keeps it on top of both ellipses.
                     p_recip1((RECIP_X), (RECIP_Y), (RECIP_RAGGIO), (RECIP_ALT), (RECIP_SPESS), (RECIP_COLOR_A))
                     ' Each cup raises the level by a tenth of the jug height. With alt=200 and
-                    ' FontScale=1 that is 20 pixels per cup, reached in 7 ticks of 3 pixels, the
+                    ' HeightScale=1 that is 20 pixels per cup, reached in 7 ticks of 3 pixels, the
                     ' last tick passing the mark by 1.
-                    If indy <= (RECIP_Y * FontScale) - (RECIP_ALT * FontScale / 10 * pien) Then
+                    If indy <= (RECIP_Y * HeightScale) - (RECIP_ALT * HeightScale / 10 * pien) Then
                         MainForm.timer.Enabled = 0
                         sotto_es = 2
                     End If
@@ -555,7 +555,7 @@ Module prep_recip
                 quanto_rot = quanto
                 su = pt
                 pien = 0
-                indy = (RECIP_Y * FontScale)
+                indy = (RECIP_Y * HeightScale)
                 For SharedIndex = 0 To UBound(Squale)
                     su(Squale(SharedIndex)).tag = "piena"
                 Next
@@ -585,10 +585,10 @@ Module prep_recip
                     c1 = Color.PaleTurquoise
                     c2 = Color.MediumTurquoise
                     rapp = 0.4 'i rettangoli sono alti 23 pixel di raggio 9 quindi 0.4
-                    Dim xx = RECIP_X * FontScale
+                    Dim xx = RECIP_X * HeightScale
                     Dim yy = indy
                     indy = indy - 2
-                    Dim rr = RECIP_RAGGIO * FontScale
+                    Dim rr = RECIP_RAGGIO * HeightScale
                     rapp = RECIP_RAPP
                     Dim sspe = RECIP_SPESS * rs
                     Dim g As Graphics
@@ -611,12 +611,12 @@ Module prep_recip
                     bsb.Dispose()
                     g.Dispose()
                     p_recip1((RECIP_X), (RECIP_Y), (RECIP_RAGGIO), (RECIP_ALT), (RECIP_SPESS), (RECIP_COLOR_A))
-                    ' With alt=100, FontScale=1 and quanto=5 each unit is 20 pixels, so a rise of
+                    ' With alt=100, HeightScale=1 and quanto=5 each unit is 20 pixels, so a rise of
                     ' 47 pixels shows 2.
-                    LabelSlots(1).text = Int((RECIP_Y * FontScale - indy) / ((RECIP_ALT * FontScale) / quanto_rot))
+                    LabelSlots(1).text = Int((RECIP_Y * HeightScale - indy) / ((RECIP_ALT * HeightScale) / quanto_rot))
                     ' Here one pour raises the level by the whole height alt, in steps of 2
                     ' pixels.
-                    If indy <= (RECIP_Y * FontScale) - (RECIP_ALT * FontScale * pien) Then
+                    If indy <= (RECIP_Y * HeightScale) - (RECIP_ALT * HeightScale * pien) Then
                         MainForm.timer.Enabled = 0
                         sotto_es = 2
                     End If

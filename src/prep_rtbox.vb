@@ -4,10 +4,10 @@ Module prep_rtbox
             .Enabled = True
             ' Height and Top are scaled by RecordHeader, while Width and Left are scaled by
             ' RecordSet, so alt = 3 gives a height of 3 × RecordHeader.
-            .Height = alt * FontScale
+            .Height = alt * HeightScale
             .Width = larg * rs
             .Left = x * rs
-            .Top = y * FontScale
+            .Top = y * HeightScale
             .BackColor = back_color
             Dim testo1, testo2
 
@@ -35,10 +35,10 @@ Module prep_rtbox
     Public Sub HighlightTextInPreviewCopy(alt, larg, x, y, back_color, testo, fine_testo)
         With MainForm.rtb
             .Enabled = True
-            .Height = alt * FontScale
+            .Height = alt * HeightScale
             .Width = larg * rs
             .Left = x * rs
-            .Top = y * FontScale
+            .Top = y * HeightScale
             .BackColor = back_color
             Dim testo1, testo2
 
@@ -60,10 +60,10 @@ Module prep_rtbox
     Public Sub p_rtb2(alt, larg, x, y, back_color, testo, fine_testo)
         With MainForm.rtb
             .Enabled = True
-            .Height = alt * FontScale
+            .Height = alt * HeightScale
             .Width = larg * rs
             .Left = x * rs
-            .Top = y * FontScale
+            .Top = y * HeightScale
             .BackColor = back_color
             Dim testo1, testo2
 

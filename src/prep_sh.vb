@@ -29,12 +29,12 @@ Module prep_sh
             StripLines(slot).tag = "attiva"
             ' Vertical values (height and top) are scaled by RecordHeader, and horizontal ones
             ' (width and left) by RecordSet.
-            If UBound(alt) = UBound(x) Then StripLines(slot).Height = alt(slot - firstSlot) * FontScale Else StripLines(slot).Height = alt(0) * FontScale
+            If UBound(alt) = UBound(x) Then StripLines(slot).Height = alt(slot - firstSlot) * HeightScale Else StripLines(slot).Height = alt(0) * HeightScale
             If UBound(larg) = UBound(x) Then StripLines(slot).Width = larg(slot - firstSlot) * rs Else StripLines(slot).Width = larg(0) * rs
             ' x has no shared fallback, because its bounds set how many slots are filled, so each
             ' slot takes its own left position.
             StripLines(slot).Left = x(slot - firstSlot) * rs
-            If UBound(y) = UBound(x) Then StripLines(slot).Top = y(slot - firstSlot) * FontScale Else StripLines(slot).Top = y(0) * FontScale
+            If UBound(y) = UBound(x) Then StripLines(slot).Top = y(slot - firstSlot) * HeightScale Else StripLines(slot).Top = y(0) * HeightScale
             If UBound(bordo) = UBound(x) Then StripLines(slot).BorderStyle = bordo(slot - firstSlot) Else StripLines(slot).BorderStyle = bordo(0)
             If UBound(adatt) = UBound(x) Then StripLines(slot).SizeMode = adatt(slot - firstSlot) Else StripLines(slot).SizeMode = adatt(0)
             'carica il framework vuoto adattabile
@@ -66,10 +66,10 @@ Module prep_sh
 
 
         For slot = firstSlot To lastSlot
-            If UBound(alt) = UBound(x) Then elliss_t(slot).Height = alt(slot - firstSlot) * FontScale Else elliss_t(slot).Height = alt(0) * FontScale
+            If UBound(alt) = UBound(x) Then elliss_t(slot).Height = alt(slot - firstSlot) * HeightScale Else elliss_t(slot).Height = alt(0) * HeightScale
             If UBound(larg) = UBound(x) Then elliss_t(slot).Width = larg(slot - firstSlot) * rs Else elliss_t(slot).Width = larg(0) * rs
             elliss_t(slot).Left = x(slot - firstSlot) * rs
-            If UBound(y) = UBound(x) Then elliss_t(slot).Top = y(slot - firstSlot) * FontScale Else elliss_t(slot).Top = y(0) * FontScale
+            If UBound(y) = UBound(x) Then elliss_t(slot).Top = y(slot - firstSlot) * HeightScale Else elliss_t(slot).Top = y(0) * HeightScale
             If UBound(bordo) = UBound(x) Then elliss_t(slot).BorderStyle = bordo(slot - firstSlot) Else elliss_t(slot).BorderStyle = bordo(0)
             If UBound(adatt) = UBound(x) Then elliss_t(slot).SizeMode = adatt(slot - firstSlot) Else elliss_t(slot).SizeMode = adatt(0)
             'carica il framework vuoto adattabile
@@ -99,10 +99,10 @@ Module prep_sh
 
 
         For slot = firstSlot To lastSlot
-            If UBound(alt) = UBound(x) Then ShapeSlots(slot).Height = alt(slot - firstSlot) * FontScale Else ShapeSlots(slot).Height = alt(0) * FontScale
+            If UBound(alt) = UBound(x) Then ShapeSlots(slot).Height = alt(slot - firstSlot) * HeightScale Else ShapeSlots(slot).Height = alt(0) * HeightScale
             If UBound(larg) = UBound(x) Then ShapeSlots(slot).Width = larg(slot - firstSlot) * rs Else ShapeSlots(slot).Width = larg(0) * rs
             ShapeSlots(slot).Left = x(slot - firstSlot) * rs
-            If UBound(y) = UBound(x) Then ShapeSlots(slot).Top = y(slot - firstSlot) * FontScale Else ShapeSlots(slot).Top = y(0) * FontScale
+            If UBound(y) = UBound(x) Then ShapeSlots(slot).Top = y(slot - firstSlot) * HeightScale Else ShapeSlots(slot).Top = y(0) * HeightScale
             ' Border and size mode are fixed because this sub takes no bordo or adatt arguments.
             ShapeSlots(slot).BorderStyle = BorderStyle.None
             ShapeSlots(slot).SizeMode = PictureBoxSizeMode.StretchImage
@@ -151,10 +151,10 @@ Module prep_sh
 
 
         For slot = firstSlot To lastSlot
-            If UBound(alt) = UBound(x) Then p2_t(slot).Height = alt(slot - firstSlot) * FontScale Else p2_t(slot).Height = alt(0) * FontScale
+            If UBound(alt) = UBound(x) Then p2_t(slot).Height = alt(slot - firstSlot) * HeightScale Else p2_t(slot).Height = alt(0) * HeightScale
             If UBound(larg) = UBound(x) Then p2_t(slot).Width = larg(slot - firstSlot) * rs Else p2_t(slot).Width = larg(0) * rs
             p2_t(slot).Left = x(slot - firstSlot) * rs
-            If UBound(y) = UBound(x) Then p2_t(slot).Top = y(slot - firstSlot) * FontScale Else p2_t(slot).Top = y(0) * FontScale
+            If UBound(y) = UBound(x) Then p2_t(slot).Top = y(slot - firstSlot) * HeightScale Else p2_t(slot).Top = y(0) * HeightScale
             If UBound(bordo) = UBound(x) Then p2_t(slot).BorderStyle = bordo(slot - firstSlot) Else p2_t(slot).BorderStyle = bordo(0)
             If UBound(adatt) = UBound(x) Then p2_t(slot).SizeMode = adatt(slot - firstSlot) Else p2_t(slot).SizeMode = adatt(0)
             'carica il framework vuoto adattabile
@@ -184,10 +184,10 @@ Module prep_sh
 
 
         For slot = firstSlot To lastSlot
-            If UBound(alt) = UBound(x) Then StripLines(slot).Height = alt(slot - firstSlot) * FontScale Else StripLines(slot).Height = alt(0) * FontScale
+            If UBound(alt) = UBound(x) Then StripLines(slot).Height = alt(slot - firstSlot) * HeightScale Else StripLines(slot).Height = alt(0) * HeightScale
             If UBound(larg) = UBound(x) Then StripLines(slot).Width = larg(slot - firstSlot) * rs Else StripLines(slot).Width = larg(0) * rs
             StripLines(slot).Left = x(slot - firstSlot) * rs
-            If UBound(y) = UBound(x) Then StripLines(slot).Top = y(slot - firstSlot) * FontScale Else StripLines(slot).Top = y(0) * FontScale
+            If UBound(y) = UBound(x) Then StripLines(slot).Top = y(slot - firstSlot) * HeightScale Else StripLines(slot).Top = y(0) * HeightScale
             If UBound(bordo) = UBound(x) Then StripLines(slot).BorderStyle = bordo(slot - firstSlot) Else StripLines(slot).BorderStyle = bordo(0)
             If UBound(adatt) = UBound(x) Then StripLines(slot).SizeMode = adatt(slot - firstSlot) Else StripLines(slot).SizeMode = adatt(0)
             'carica il framework vuoto adattabile

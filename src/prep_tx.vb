@@ -50,7 +50,7 @@ Module prep_tx
             If UBound(alt) = UBound(x) Then
 
                   For CurrentIndex = p To u
-                        ResultTable(CurrentIndex).Height = alt(CurrentIndex - p) * FontScale
+                        ResultTable(CurrentIndex).Height = alt(CurrentIndex - p) * HeightScale
                   Next
             End If
             ' Broadcast case: alt of any other length, shorter or longer, uses only alt(0) for
@@ -60,7 +60,7 @@ Module prep_tx
             ' IndexOutOfRangeException.
             If UBound(alt) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        ResultTable(CurrentIndex).Height = alt(0) * FontScale
+                        ResultTable(CurrentIndex).Height = alt(0) * HeightScale
                   Next
             End If
             ' Widths follow the same per-box or broadcast rule as heights but are scaled by
@@ -84,12 +84,12 @@ Module prep_tx
             ' one row, so y = {12} with RecordHeader = 1.5 puts all tops at 18.
             If UBound(y) = UBound(x) Then
                   For CurrentIndex = p To u
-                        ResultTable(CurrentIndex).Top = y(CurrentIndex - p) * FontScale
+                        ResultTable(CurrentIndex).Top = y(CurrentIndex - p) * HeightScale
                   Next
             End If
             If UBound(y) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        ResultTable(CurrentIndex).Top = y(0) * FontScale
+                        ResultTable(CurrentIndex).Top = y(0) * HeightScale
                   Next
             End If
             ' back_c entries go straight to BackColor without scaling, and a one-entry back_c
@@ -190,12 +190,12 @@ Module prep_tx
             If UBound(alt) = UBound(x) Then
 
                   For CurrentIndex = p To u
-                        TextSlotGroup5(CurrentIndex).Height = alt(CurrentIndex - p) * FontScale
+                        TextSlotGroup5(CurrentIndex).Height = alt(CurrentIndex - p) * HeightScale
                   Next
             End If
             If UBound(alt) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup5(CurrentIndex).Height = alt(0) * FontScale
+                        TextSlotGroup5(CurrentIndex).Height = alt(0) * HeightScale
                   Next
             End If
             If UBound(larg) = UBound(x) Then
@@ -213,12 +213,12 @@ Module prep_tx
             Next
             If UBound(y) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup5(CurrentIndex).Top = y(CurrentIndex - p) * FontScale
+                        TextSlotGroup5(CurrentIndex).Top = y(CurrentIndex - p) * HeightScale
                   Next
             End If
             If UBound(y) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup5(CurrentIndex).Top = y(0) * FontScale
+                        TextSlotGroup5(CurrentIndex).Top = y(0) * HeightScale
                   Next
             End If
             If UBound(back_c) = UBound(x) Then
@@ -299,12 +299,12 @@ Module prep_tx
             If UBound(alt) = UBound(x) Then
 
                   For CurrentIndex = p To u
-                        TextSlotGroup4(CurrentIndex).Height = alt(CurrentIndex - p) * FontScale
+                        TextSlotGroup4(CurrentIndex).Height = alt(CurrentIndex - p) * HeightScale
                   Next
             End If
             If UBound(alt) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup4(CurrentIndex).Height = alt(0) * FontScale
+                        TextSlotGroup4(CurrentIndex).Height = alt(0) * HeightScale
                   Next
             End If
             If UBound(larg) = UBound(x) Then
@@ -322,12 +322,12 @@ Module prep_tx
             Next
             If UBound(y) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup4(CurrentIndex).Top = y(CurrentIndex - p) * FontScale
+                        TextSlotGroup4(CurrentIndex).Top = y(CurrentIndex - p) * HeightScale
                   Next
             End If
             If UBound(y) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup4(CurrentIndex).Top = y(0) * FontScale
+                        TextSlotGroup4(CurrentIndex).Top = y(0) * HeightScale
                   Next
             End If
             If UBound(back_c) = UBound(x) Then
@@ -417,12 +417,12 @@ Module prep_tx
             If UBound(alt) = UBound(x) Then
 
                   For CurrentIndex = p To u
-                        TextSlotGroup2(CurrentIndex).Height = alt(CurrentIndex - p) * FontScale
+                        TextSlotGroup2(CurrentIndex).Height = alt(CurrentIndex - p) * HeightScale
                   Next
             End If
             If UBound(alt) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup2(CurrentIndex).Height = alt(0) * FontScale
+                        TextSlotGroup2(CurrentIndex).Height = alt(0) * HeightScale
                   Next
             End If
             If UBound(larg) = UBound(x) Then
@@ -440,12 +440,12 @@ Module prep_tx
             Next
             If UBound(y) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup2(CurrentIndex).Top = y(CurrentIndex - p) * FontScale
+                        TextSlotGroup2(CurrentIndex).Top = y(CurrentIndex - p) * HeightScale
                   Next
             End If
             If UBound(y) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup2(CurrentIndex).Top = y(0) * FontScale
+                        TextSlotGroup2(CurrentIndex).Top = y(0) * HeightScale
                   Next
             End If
             If UBound(back_c) = UBound(x) Then
@@ -528,12 +528,12 @@ Module prep_tx
             If UBound(alt) = UBound(x) Then
 
                   For CurrentIndex = p To u
-                        TextSlotGroup6(CurrentIndex).Height = alt(CurrentIndex - p) * FontScale
+                        TextSlotGroup6(CurrentIndex).Height = alt(CurrentIndex - p) * HeightScale
                   Next
             End If
             If UBound(alt) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup6(CurrentIndex).Height = alt(0) * FontScale
+                        TextSlotGroup6(CurrentIndex).Height = alt(0) * HeightScale
                   Next
             End If
             If UBound(larg) = UBound(x) Then
@@ -551,12 +551,12 @@ Module prep_tx
             Next
             If UBound(y) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup6(CurrentIndex).Top = y(CurrentIndex - p) * FontScale
+                        TextSlotGroup6(CurrentIndex).Top = y(CurrentIndex - p) * HeightScale
                   Next
             End If
             If UBound(y) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup6(CurrentIndex).Top = y(0) * FontScale
+                        TextSlotGroup6(CurrentIndex).Top = y(0) * HeightScale
                   Next
             End If
             If UBound(back_c) = UBound(x) Then
@@ -633,12 +633,12 @@ Module prep_tx
             If UBound(alt) = UBound(x) Then
 
                   For CurrentIndex = p To u
-                        Table7Cells(CurrentIndex).Height = alt(CurrentIndex - p) * FontScale
+                        Table7Cells(CurrentIndex).Height = alt(CurrentIndex - p) * HeightScale
                   Next
             End If
             If UBound(alt) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        Table7Cells(CurrentIndex).Height = alt(0) * FontScale
+                        Table7Cells(CurrentIndex).Height = alt(0) * HeightScale
                   Next
             End If
             If UBound(larg) = UBound(x) Then
@@ -656,12 +656,12 @@ Module prep_tx
             Next
             If UBound(y) = UBound(x) Then
                   For CurrentIndex = p To u
-                        Table7Cells(CurrentIndex).Top = y(CurrentIndex - p) * FontScale
+                        Table7Cells(CurrentIndex).Top = y(CurrentIndex - p) * HeightScale
                   Next
             End If
             If UBound(y) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        Table7Cells(CurrentIndex).Top = y(0) * FontScale
+                        Table7Cells(CurrentIndex).Top = y(0) * HeightScale
                   Next
             End If
             If UBound(back_c) = UBound(x) Then
@@ -739,12 +739,12 @@ Module prep_tx
             If UBound(alt) = UBound(x) Then
 
                   For CurrentIndex = p To u
-                        t8_t(CurrentIndex).Height = alt(CurrentIndex - p) * FontScale
+                        t8_t(CurrentIndex).Height = alt(CurrentIndex - p) * HeightScale
                   Next
             End If
             If UBound(alt) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        t8_t(CurrentIndex).Height = alt(0) * FontScale
+                        t8_t(CurrentIndex).Height = alt(0) * HeightScale
                   Next
             End If
             If UBound(larg) = UBound(x) Then
@@ -762,12 +762,12 @@ Module prep_tx
             Next
             If UBound(y) = UBound(x) Then
                   For CurrentIndex = p To u
-                        t8_t(CurrentIndex).Top = y(CurrentIndex - p) * FontScale
+                        t8_t(CurrentIndex).Top = y(CurrentIndex - p) * HeightScale
                   Next
             End If
             If UBound(y) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        t8_t(CurrentIndex).Top = y(0) * FontScale
+                        t8_t(CurrentIndex).Top = y(0) * HeightScale
                   Next
             End If
             If UBound(back_c) = UBound(x) Then
@@ -837,7 +837,7 @@ Module prep_tx
             ' Point size is car scaled by RecordHeader, the same factor used for heights, so text
             ' grows with the boxes. Example: car = 12 and RecordHeader = 1.5 give bold Arial at 18
             ' points.
-            fontx(0) = New Font("arial", car * FontScale, FontStyle.Bold)
+            fontx(0) = New Font("arial", car * HeightScale, FontStyle.Bold)
             ' Text colour is fixed to black, and the one-entry forey array is broadcast to every
             ' box in the run.
             forey(0) = Color.Black
@@ -861,7 +861,7 @@ Module prep_tx
             ' 1 before counting, so the value left here has no effect. Example: car = {10, 14}
             ' with RecordHeader = 2 yields fonts of 20 and 28 points.
             For CurrentIndex = 0 To UBound(car)
-                  fontx(CurrentIndex) = New Font("arial", car(CurrentIndex) * FontScale, FontStyle.Bold)
+                  fontx(CurrentIndex) = New Font("arial", car(CurrentIndex) * HeightScale, FontStyle.Bold)
             Next
             alty(0) = alt
             largy(0) = larg
@@ -882,7 +882,7 @@ Module prep_tx
       Sub ArrangeTwentyTextBoxesFromFontArray(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal back_c, ByVal car)
             Dim fontx(UBound(car)), forey(0) As Object
             For CurrentIndex = 0 To UBound(car)
-                  fontx(CurrentIndex) = New Font("arial", car(CurrentIndex) * FontScale, FontStyle.Bold)
+                  fontx(CurrentIndex) = New Font("arial", car(CurrentIndex) * HeightScale, FontStyle.Bold)
             Next
 
             ' A one-entry forey is broadcast, so every box gets black text however many fonts car
@@ -902,7 +902,7 @@ Module prep_tx
             forey(0) = Color.Black
             ' Point size is car times RecordHeader, so car = 9 with RecordHeader = 2 gives
             ' 18-point bold Arial for every box.
-            fontx(0) = New Font("arial", car * FontScale, FontStyle.Bold)
+            fontx(0) = New Font("arial", car * HeightScale, FontStyle.Bold)
             ArrangeTwentyTextBoxes(alt, larg, dati, x, y, back_c, forey, fontx)
 
       End Sub
@@ -931,12 +931,12 @@ Module prep_tx
             If UBound(alt) = UBound(x) Then
 
                   For CurrentIndex = p To u
-                        TextSlotGroup1(CurrentIndex).Height = alt(CurrentIndex - p) * FontScale
+                        TextSlotGroup1(CurrentIndex).Height = alt(CurrentIndex - p) * HeightScale
                   Next
             End If
             If UBound(alt) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup1(CurrentIndex).Height = alt(0) * FontScale
+                        TextSlotGroup1(CurrentIndex).Height = alt(0) * HeightScale
                   Next
             End If
             If UBound(larg) = UBound(x) Then
@@ -957,13 +957,13 @@ Module prep_tx
             Next
             If UBound(y) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup1(CurrentIndex).Top = y(CurrentIndex - p) * FontScale
+                        TextSlotGroup1(CurrentIndex).Top = y(CurrentIndex - p) * HeightScale
 
                   Next
             End If
             If UBound(y) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup1(CurrentIndex).Top = y(0) * FontScale
+                        TextSlotGroup1(CurrentIndex).Top = y(0) * HeightScale
 
                   Next
             End If
@@ -1047,12 +1047,12 @@ Module prep_tx
             If UBound(alt) = UBound(x) Then
 
                   For CurrentIndex = p To u
-                        TextSlotGroup3(CurrentIndex).Height = alt(CurrentIndex - p) * FontScale
+                        TextSlotGroup3(CurrentIndex).Height = alt(CurrentIndex - p) * HeightScale
                   Next
             End If
             If UBound(alt) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup3(CurrentIndex).Height = alt(0) * FontScale
+                        TextSlotGroup3(CurrentIndex).Height = alt(0) * HeightScale
                   Next
             End If
             If UBound(larg) = UBound(x) Then
@@ -1070,12 +1070,12 @@ Module prep_tx
             Next
             If UBound(y) = UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup3(CurrentIndex).Top = y(CurrentIndex - p) * FontScale
+                        TextSlotGroup3(CurrentIndex).Top = y(CurrentIndex - p) * HeightScale
                   Next
             End If
             If UBound(y) <> UBound(x) Then
                   For CurrentIndex = p To u
-                        TextSlotGroup3(CurrentIndex).Top = y(0) * FontScale
+                        TextSlotGroup3(CurrentIndex).Top = y(0) * HeightScale
                   Next
             End If
             If UBound(back_c) = UBound(x) Then

@@ -37,7 +37,7 @@ Module variabili_public
     ''' These shared values link the handlers: each click handler sets sotto_es before calling
     ''' ritorno, and CurrentIndex is also the loop counter in v_mouse_up_mult_im.
     ''' </summary>
-    Public CurrentIndex As Integer, SharedIndex As Integer, RowIndex As Integer, rs, FontScale, rst, pigreco As Object, n_intervento As Integer, salva_int, blocca1, blocca2, ActivityStep, sotto_es, esercx, ult_eserc, modo_reg As Object, salva_voto As Integer, salva_n_int
+    Public CurrentIndex As Integer, SharedIndex As Integer, RowIndex As Integer, rs, HeightScale, rst, pigreco As Object, n_intervento As Integer, salva_int, blocca1, blocca2, ActivityStep, sotto_es, esercx, ult_eserc, modo_reg As Object, salva_voto As Integer, salva_n_int
     Public LastGuess, LastGuessValue, codice_si, identificativo_si As Object, n_identificativo As Integer, n_identificativo_vero, Cont1, cont2, cont3 As Object, num As Integer, AttemptCount As Integer
     Public sotto_sotto_es, fin_sotto_es, conteggio, graf, N_PUNTI, RECIP_X, RECIP_Y, RECIP_RAGGIO, RECIP_ALT, RECIP_RAPP, RECIP_SPESS, RECIP_COLOR_A, RPV, nero, blu, verde, ciano, rosso, magenta, giallo_scuro, grigio_chiaro, grigio_scuro, azzurro, verde_chiaro, ciano_chiaro, rosso_chiaro, magenta_chiaro, giallo_chiaro, bianco, verde1, rosa, rosa1, azzurro1, azzurro2, viola, giallo1, arancio, verde2, viola1
 End Module

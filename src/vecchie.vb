@@ -125,7 +125,7 @@ Module vecchie
 
                 MainForm.AcceptButton = MainForm.OkButton
                 ' The button's vertical position is 700 scaled by RecordHeader.
-                MainForm.OkButton.Top = 700 * FontScale
+                MainForm.OkButton.Top = 700 * HeightScale
                 MainForm.OkButton.Visible = True
                 sotto_es = 2
 

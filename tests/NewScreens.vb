@@ -79,7 +79,7 @@ Public Class NewScreensTests
                            Apri(40)
                            ' A point 50 units from a centre, at a given direction, in p's pixels.
                            Dim punto = Sub(cx As Integer, cy As Integer, gradi As Double)
-                                           Premi(f.p, "OnMouseDown", CInt((cx + 50 * Math.Cos(gradi * Math.PI / 180)) * FontScale), CInt((cy + 50 * Math.Sin(gradi * Math.PI / 180)) * FontScale))
+                                           Premi(f.p, "OnMouseDown", CInt((cx + 50 * Math.Cos(gradi * Math.PI / 180)) * HeightScale), CInt((cy + 50 * Math.Sin(gradi * Math.PI / 180)) * HeightScale))
                                        End Sub
                            punto(260, 110, 260)
                            AssertSbagliato("98")
@@ -110,7 +110,7 @@ Public Class NewScreensTests
                            Apri(51)
                            ' A release on the form over the cell at column c and row r of the grid.
                            Dim cella = Sub(c As Integer, r As Integer)
-                                           Cursor.Position = New Point(CInt((100 + 50 * (c - 0.5)) * rs), CInt((520 - 50 * (r - 0.5)) * FontScale))
+                                           Cursor.Position = New Point(CInt((100 + 50 * (c - 0.5)) * rs), CInt((520 - 50 * (r - 0.5)) * HeightScale))
                                            Premi(f, "OnMouseUp")
                                            FormThread.Solleva(f.OkButton, "OnClick", EventArgs.Empty)
                                        End Sub

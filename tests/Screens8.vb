@@ -51,7 +51,7 @@ Public Class Screens8Tests
                            Ok()
                            Sbagliato(100 - CInt(F.val.Text))
                            FormThread.Premi(l1_t(16))
-                           Dim obiettivo = 10 * 20 * FontScale
+                           Dim obiettivo = 10 * 20 * HeightScale
                            For k = 1 To 1000
                                If pt(1).Height >= obiettivo - 2 Then Exit For
                                FormThread.Solleva(F.esercit, "OnClick", EventArgs.Empty)

@@ -48,7 +48,7 @@ Public Class SheetTests
         FormThread.Run(Sub()
                            FormThread.Apri(51)
                            FormThread.Inizio()
-                           Dim griglia = Rectangle.FromLTRB(CInt(110 * rs), CInt(215 * FontScale), CInt(490 * rs), CInt(510 * FontScale))
+                           Dim griglia = Rectangle.FromLTRB(CInt(110 * rs), CInt(215 * HeightScale), CInt(490 * rs), CInt(510 * HeightScale))
                            Assert.True(Pixel(FormThread.F, griglia, Color.Black) > 1000)
                        End Sub)
     End Sub
