@@ -130,7 +130,7 @@ Module int_ri_vis
         ' WindowState 2 maximises the form before the controls are laid out.
         MainForm.Show() : MainForm.WindowState = 2
         stili2 = {2} : dimi2 = {1} : bencoli = {Color.Black}
-        ' Heights and tops are scaled by RecordHeader, and widths and lefts by RecordSet,
+        ' Heights and tops are scaled by HeightScale, and widths and lefts by rs,
         ' throughout the layout.
         benfo = {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
         xx2 = {70} : yy2 = {40}

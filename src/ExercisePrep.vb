@@ -11,7 +11,7 @@ Module ExercisePrep
         Dim font_intestaz, larg_small, alt_small, Pos_x, Pos_y, col_sfondo, colore_testo, font_piccolo, prof_rilievo, d_rilievo
 
         col_sfondo = {Color.Black}
-        ' Font sizes are multiplied by RecordHeader, the same factor that scales heights and top
+        ' Font sizes are multiplied by HeightScale, the same factor that scales heights and top
         ' positions elsewhere in this module.
         font_intestaz = {New Font("Arial", variabili_public.HeightScale * 18, FontStyle.Bold)}
         larg_small = {larg}
@@ -75,7 +75,7 @@ Module ExercisePrep
 
     ''' <summary>
     ''' Places every fixed control of the exercise screen on MainForm. Horizontal sizes and
-    ''' positions are multiplied by RecordSet; heights, tops and font sizes by RecordHeader. The
+    ''' positions are multiplied by rs; heights, tops and font sizes by HeightScale. The
     ''' explanation panel fills the right column from x 560 to 800, and the status controls sit in
     ''' two rows at tops 540 and 570 below it.
     ''' </summary>

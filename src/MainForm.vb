@@ -92,7 +92,7 @@ Public Class MainForm
 
     Private Sub temporizz_Tick(sender As Object, e As EventArgs) Handles temporizz.Tick
         ' Slides porta_cons right by a thirtieth of its width per tick, rounded to an Integer. At
-        ' width 62 the step is 2.07, so from Left -100 with RecordSet 3 the positions are -98,
+        ' width 62 the step is 2.07, so from Left -100 with rs 3 the positions are -98,
         ' -96, -94, -92, -90.
         porta_cons.Left = porta_cons.Left + porta_cons.Width / 30
         ' At -90 the test -90 >= -30*3 passes, so the timer stops and porta_cons snaps back to 0.

@@ -85,7 +85,7 @@ Module int_ob
     End Sub
     Private Sub prep_intervento()
         ' Widths and left offsets scale by rs, while heights and top offsets scale by
-        ' RecordHeader.
+        ' HeightScale.
         My.Forms.MainForm.rtb.Width = 700 * rs
         My.Forms.MainForm.rtb.Height = 580 * HeightScale
         My.Forms.MainForm.rtb.Top = 10 * HeightScale

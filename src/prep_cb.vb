@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Lays out the next free answer boxes in Cells and shows them. ApplyControlLayout counts the
 ''' visible boxes among 1 to 80, takes the block that follows them, and fills it from parallel
-''' arrays. Heights and tops are scaled by RecordHeader, and widths and lefts by RecordSet.
+''' arrays. Heights and tops are scaled by HeightScale, and widths and lefts by rs.
 ''' ApplyLayoutDefaults supplies one bold Arial font and a dark grey background, then delegates.
 ''' </summary>
 Module prep_cb
@@ -92,7 +92,7 @@ Module prep_cb
     Sub PrepareChoices(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal car, ByVal dati)
         'per sottoprogramma trovaprimosuf e variante (create per raccoglitore)
         Dim caratt(0) As Font, colorito(0) As Color
-        ' For example, car 2 with RecordHeader 10 gives 20-point text.
+        ' For example, car 2 with HeightScale 10 gives 20-point text.
         caratt(0) = New Font("arial", car * HeightScale, FontStyle.Bold)
         colorito(0) = Color.DarkGray
         p_c(alt, larg, dati, x, y, colorito, caratt)

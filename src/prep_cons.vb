@@ -63,7 +63,7 @@ Module prep_cons
     End Sub
     Sub p_cons3_2(ByVal cons, ByVal alt, ByVal car1)
         Dim porta = MainForm.porta_cons
-        ' Height here is scaled by RecordSet, while the font uses RecordHeader.
+        ' Height here is scaled by rs, while the font uses HeightScale.
         porta.Height = alt * rs : porta.Left = -porta.Width
         porta.Font = New Font("arial", car1 * HeightScale)
         porta.text = cons

@@ -93,7 +93,7 @@ Partial Module prep_imm
         Next
 
         For I = Q1 To Q2
-            ' Width uses RecordSet and Height uses RecordHeader, the same factors as Left and Top,
+            ' Width uses rs and Height uses HeightScale, the same factors as Left and Top,
             ' so sizes and positions scale alike.
             variabili_public.pt(I).Width = den(I - Q1) * variabili_public.rs
         Next

@@ -108,7 +108,7 @@ Partial Module prep_imm
         Next
         For c = a To b
 
-            ' A 50-pixel image with coeff 2 and RecordSet 1.5 gets Width 150.
+            ' A 50-pixel image with coeff 2 and rs 1.5 gets Width 150.
             pt(c).Width = e(c - a) * rs
         Next
         For c = a To b

@@ -63,7 +63,7 @@ Partial Module prep_imm
         For item = 0 To UBound(x)
             originalheigth(item) = (pt(inf + item).Height)
         Next
-        ' A natural width of 40 with coeff 0.5 becomes 20, and is then multiplied by RecordSet
+        ' A natural width of 40 with coeff 0.5 becomes 20, and is then multiplied by rs
         ' when it is applied.
         If UBound(coeff) = UBound(x) Then
             For item = 0 To UBound(x)

@@ -57,7 +57,7 @@ Partial Module prep_imm
             Next k
         End If
         ' lsw and lsh hold each picture's natural size, then multiply it by its coefficient.
-        ' Example: width 40 with coeff 1.5 becomes 60, which is then multiplied by RecordSet.
+        ' Example: width 40 with coeff 1.5 becomes 60, which is then multiplied by rs.
         Dim lsw(UBound(x)), lsh(UBound(x))
         For k = 0 To UBound(x)
             lsw(k) = pt(di + k).Width

@@ -3,8 +3,8 @@ Partial Module prep_imm
     ''' <summary>
     ''' Places a block of pictures from the shared PanelSlots pool. It counts the slots already
     ''' tagged "attiva", claims the next UBound(x)+1 slots and fills them from the parallel arrays
-    ''' x, y, bordo, imm and coeff. Positions and sizes are scaled by RecordSet across and
-    ''' RecordHeader down. Each slot is first auto-sized to read its image's own size, then resized
+    ''' x, y, bordo, imm and coeff. Positions and sizes are scaled by rs across and
+    ''' HeightScale down. Each slot is first auto-sized to read its image's own size, then resized
     ''' by coeff with stretching.
     ''' </summary>
     Public Sub p_im2_tag(x, y, imm, coeff, bordo)  'x left, y top, imm immagine, coeff coeff dimensione
@@ -98,7 +98,7 @@ Partial Module prep_imm
         Next
         For i = in1 To in2
             ' A 40-pixel-wide image with coeff 0.5 gives l1 of 20, which is then multiplied by
-            ' RecordSet as the position was.
+            ' rs as the position was.
             pt(i).Width = l1(i - in1) * rs
         Next
         For i = in1 To in2

@@ -88,7 +88,7 @@ Partial Module prep_imm
             pt(i).sizemode = PictureBoxSizeMode.StretchImage
         Next i
         For i = il To fl
-            ' The scaled sizes are multiplied by RecordSet and RecordHeader, like the positions.
+            ' The scaled sizes are multiplied by rs and HeightScale, like the positions.
             pt(i).Width = mioarr(i - il) * rs
         Next i
         For i = il To fl

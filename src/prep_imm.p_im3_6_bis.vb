@@ -21,7 +21,7 @@ Partial Module prep_imm
         Dim ultimo As Object = primo + UBound(x)
 
         For contatore = primo To ultimo
-            ' List values are multiplied by RecordSet horizontally and by RecordHeader vertically
+            ' List values are multiplied by rs horizontally and by HeightScale vertically
             ' to get pixels.
             p3_t(contatore).Left = x(contatore - primo) * rs
         Next
@@ -75,8 +75,8 @@ Partial Module prep_imm
             'vale X
             For contatore = 0 To UBound(x) Step 1
                 ' Width and height are scaled by the same coefficient, so proportions are kept: a
-                ' 40 by 30 image with coeff 1.5 becomes 60 by 45 before the RecordSet and
-                ' RecordHeader factors.
+                ' 40 by 30 image with coeff 1.5 becomes 60 by 45 before the rs and
+                ' HeightScale factors.
                 xl(contatore) *= coeff(contatore)
             Next
         Else 'vale 1 e deve essere ripetuto per tutti i valori

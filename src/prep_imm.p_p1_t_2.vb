@@ -30,7 +30,7 @@ Partial Module prep_imm
 
         ' The blocks below follow the same pattern: a matching upper bound picks per-slot values,
         ' and any other bound repeats element 0. For example, alt = {1} with three slots gives
-        ' every slot the height 1 * RecordHeader.
+        ' every slot the height 1 * HeightScale.
         If UBound(alt, 1) = UBound(x, 1) Then
             For i = firstIndex To lastIndex
                 With FirstPanelSlots(i)
@@ -62,7 +62,7 @@ Partial Module prep_imm
         End If
 
         ' Left has no shared-value fallback, so x must hold one entry per slot. Width and Left are
-        ' scaled by RecordSet, while Height and Top are scaled by RecordHeader.
+        ' scaled by rs, while Height and Top are scaled by HeightScale.
         For i = firstIndex To lastIndex
             With FirstPanelSlots(i)
 

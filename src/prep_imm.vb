@@ -6,7 +6,7 @@ Partial Module prep_imm
     ''' visible slots must be a contiguous block starting at 1. It fills one slot per element of x.
     ''' For every other property list, an upper bound equal to x's means one value per slot; any
     ''' other length means element 0 is shared by all slots. Heights and tops are multiplied by
-    ''' RecordHeader, and widths and lefts by RecordSet. Finally it shows and enables the slots and
+    ''' HeightScale, and widths and lefts by rs. Finally it shows and enables the slots and
     ''' makes their backgrounds transparent.
     ''' </summary>
     Public Sub p_im(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal imm, ByVal adatt, ByVal bordo)

@@ -121,7 +121,7 @@ Module prep_ins
         mat_x = New Object() {x1, x2}
         mat_y = New Object() {y1, y2}
         mat_nome = New String() {"A", "B"}
-        ' The font size scales with RecordHeader, so a value of 1.5 gives 27 points.
+        ' The font size scales with HeightScale, so a value of 1.5 gives 27 points.
         mat_font = New Font() {New Font("arial", 18 * HeightScale, FontStyle.Bold)}
         Dim m3, m4 As Object
         m3 = New Integer() {2}

@@ -18,11 +18,11 @@ Module prep_operaz
         ' Each line's start cell uses the same row-major formula, and the 1-based result indexes
         ' OptionSlots directly.
         For CurrentIndex = 0 To UBound(pl) : pl(CurrentIndex) = col * (posy_l(CurrentIndex) - 1) + posx_l(CurrentIndex) : Next 'casella inizio
-        ' The pixel position is divided by RecordSet horizontally and RecordHeader vertically, the
+        ' The pixel position is divided by rs horizontally and HeightScale vertically, the
         ' same factors layout code multiplies by, so ArrangeLines gets grid units.
         For CurrentIndex = 0 To UBound(pl) : posx_l1(CurrentIndex) = (op_t(pl(CurrentIndex)).Left) / rs : Next 'casella inizio in pixel
         For CurrentIndex = 0 To UBound(pl) : posy_l1(CurrentIndex) = (op_t(pl(CurrentIndex)).Top) / HeightScale : Next 'casella inizio in pixel
-        ' Every cell is taken to be as wide as OptionSlots(1); with width 40, RecordSet 2 and
+        ' Every cell is taken to be as wide as OptionSlots(1); with width 40, rs 2 and
         ' lung_l 3 the length is 60.
         For CurrentIndex = 0 To UBound(lu) : lu(CurrentIndex) = op_t(1).Width / rs * lung_l(CurrentIndex) : Next 'lunghezze sfondo linee in pixel
         Dim bok1 = {0} : Dim img1 = {mag_imm_picturebox(88).image}, sh_al = {3}

@@ -11,7 +11,7 @@ Module prep_pan
         Dim [iN] = i1 + UBound(x)
 
         ' Each property gives one value per panel when its array matches x in length; otherwise
-        ' its first element goes to every panel, so alt = {4} sets all heights to 4*RecordHeader.
+        ' its first element goes to every panel, so alt = {4} sets all heights to 4*HeightScale.
         If UBound(alt) = UBound(x) Then For i = i1 To [iN] : PatternSlots(i).Height = alt(i - i1) * HeightScale : Next
         If UBound(alt) <> UBound(x) Then For i = i1 To [iN] : PatternSlots(i).Height = alt(0) * HeightScale : Next
 

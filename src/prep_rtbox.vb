@@ -2,8 +2,8 @@ Module prep_rtbox
     Public Sub p_rtb(alt, larg, x, y, back_color, testo, fine_testo)
         With MainForm.rtb
             .Enabled = True
-            ' Height and Top are scaled by RecordHeader, while Width and Left are scaled by
-            ' RecordSet, so alt = 3 gives a height of 3 × RecordHeader.
+            ' Height and Top are scaled by HeightScale, while Width and Left are scaled by
+            ' rs, so alt = 3 gives a height of 3 × HeightScale.
             .Height = alt * HeightScale
             .Width = larg * rs
             .Left = x * rs

@@ -4,7 +4,7 @@ Module prep_sh
     ''' already tagged "attiva". Every other argument array either has the same upper bound as x,
     ''' giving one value per slot, or its element 0 is used for all slots. For example, with x = {1,
     ''' 2, 3} and alt = {4}, UBound(alt) is 0 and not 2, so all three slots get height 4 times
-    ''' RecordHeader.
+    ''' HeightScale.
     ''' </summary>
     Public Sub ArrangeLines(alt, larg, x, y, imm, adatt, bordo)
         Dim firstSlot, lastSlot, slot, cont
@@ -27,8 +27,8 @@ Module prep_sh
             ' Later calls count this tag, so marking the slot here keeps the next call from
             ' placing over it.
             StripLines(slot).tag = "attiva"
-            ' Vertical values (height and top) are scaled by RecordHeader, and horizontal ones
-            ' (width and left) by RecordSet.
+            ' Vertical values (height and top) are scaled by HeightScale, and horizontal ones
+            ' (width and left) by rs.
             If UBound(alt) = UBound(x) Then StripLines(slot).Height = alt(slot - firstSlot) * HeightScale Else StripLines(slot).Height = alt(0) * HeightScale
             If UBound(larg) = UBound(x) Then StripLines(slot).Width = larg(slot - firstSlot) * rs Else StripLines(slot).Width = larg(0) * rs
             ' x has no shared fallback, because its bounds set how many slots are filled, so each

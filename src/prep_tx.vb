@@ -46,7 +46,7 @@ Module prep_tx
 
             ' Per-box case: alt has as many entries as x, so the box at slot CurrentIndex takes
             ' alt(CurrentIndex - p), its offset from the first filled slot. Example: alt(1) = 20
-            ' with RecordHeader = 1.5 gives slot p + 1 a Height of 30.
+            ' with HeightScale = 1.5 gives slot p + 1 a Height of 30.
             If UBound(alt) = UBound(x) Then
 
                   For CurrentIndex = p To u
@@ -55,7 +55,7 @@ Module prep_tx
             End If
             ' Broadcast case: alt of any other length, shorter or longer, uses only alt(0) for
             ' every box, so alt = {25} with four x entries sets all four heights to 25 *
-            ' RecordHeader. The two Ifs test opposite conditions, so exactly one of them runs. An
+            ' HeightScale. The two Ifs test opposite conditions, so exactly one of them runs. An
             ' empty alt with a non-empty x also lands here and reads alt(0), which raises
             ' IndexOutOfRangeException.
             If UBound(alt) <> UBound(x) Then
@@ -64,7 +64,7 @@ Module prep_tx
                   Next
             End If
             ' Widths follow the same per-box or broadcast rule as heights but are scaled by
-            ' RecordSet, the factor also used for Left. Vertical values use RecordHeader instead.
+            ' rs, the factor also used for Left. Vertical values use HeightScale instead.
             If UBound(larg) = UBound(x) Then
                   For CurrentIndex = p To u
                         ResultTable(CurrentIndex).Width = larg(CurrentIndex - p) * rs
@@ -76,12 +76,12 @@ Module prep_tx
                   Next
             End If
             ' x is always read per box and has no broadcast branch, because its length defines the
-            ' run. Example: x(2) = 70 with RecordSet = 2 puts slot p + 2 at Left 140.
+            ' run. Example: x(2) = 70 with rs = 2 puts slot p + 2 at Left 140.
             For CurrentIndex = p To u
                   ResultTable(CurrentIndex).Left = x(CurrentIndex - p) * rs
             Next
-            ' Top uses y with the height factor RecordHeader. A one-entry y places every box on
-            ' one row, so y = {12} with RecordHeader = 1.5 puts all tops at 18.
+            ' Top uses y with the height factor HeightScale. A one-entry y places every box on
+            ' one row, so y = {12} with HeightScale = 1.5 puts all tops at 18.
             If UBound(y) = UBound(x) Then
                   For CurrentIndex = p To u
                         ResultTable(CurrentIndex).Top = y(CurrentIndex - p) * HeightScale
@@ -117,7 +117,7 @@ Module prep_tx
                         ResultTable(CurrentIndex).ForeColor = fore_c(0)
                   Next
             End If
-            ' Fonts are not scaled here, because the wrapper routines already fold RecordHeader
+            ' Fonts are not scaled here, because the wrapper routines already fold HeightScale
             ' into the point size when they build each Font.
             If UBound(font) = UBound(x) Then
                   For CurrentIndex = p To u
@@ -834,8 +834,8 @@ Module prep_tx
             yy(0) = y
             datix(0) = dati
             back_cc(0) = back_c
-            ' Point size is car scaled by RecordHeader, the same factor used for heights, so text
-            ' grows with the boxes. Example: car = 12 and RecordHeader = 1.5 give bold Arial at 18
+            ' Point size is car scaled by HeightScale, the same factor used for heights, so text
+            ' grows with the boxes. Example: car = 12 and HeightScale = 1.5 give bold Arial at 18
             ' points.
             fontx(0) = New Font("arial", car * HeightScale, FontStyle.Bold)
             ' Text colour is fixed to black, and the one-entry forey array is broadcast to every
@@ -859,7 +859,7 @@ Module prep_tx
             Dim alty(0), largy(0), xx(0), yy(0), datix(0), fontx(UBound(car)), forey(0), back_cc(0) As Object
             ' This loop also uses the shared CurrentIndex, and ArrangeThirtyTextBoxes resets it to
             ' 1 before counting, so the value left here has no effect. Example: car = {10, 14}
-            ' with RecordHeader = 2 yields fonts of 20 and 28 points.
+            ' with HeightScale = 2 yields fonts of 20 and 28 points.
             For CurrentIndex = 0 To UBound(car)
                   fontx(CurrentIndex) = New Font("arial", car(CurrentIndex) * HeightScale, FontStyle.Bold)
             Next
@@ -900,7 +900,7 @@ Module prep_tx
       Sub p_t2_7(ByVal larg, ByVal alt, ByVal x, ByVal y, ByVal back_c, ByVal dati, ByVal car)
             Dim forey(0), fontx(0) As Object
             forey(0) = Color.Black
-            ' Point size is car times RecordHeader, so car = 9 with RecordHeader = 2 gives
+            ' Point size is car times HeightScale, so car = 9 with HeightScale = 2 gives
             ' 18-point bold Arial for every box.
             fontx(0) = New Font("arial", car * HeightScale, FontStyle.Bold)
             ArrangeTwentyTextBoxes(alt, larg, dati, x, y, back_c, forey, fontx)

@@ -62,7 +62,7 @@ Module vecchie
                         Next
 
                         For CurrentIndex = 0 To UBound(temp_coord2)
-                            ' Coordinates and radius are multiplied by RecordSet before the hit
+                            ' Coordinates and radius are multiplied by rs before the hit
                             ' test, while se_premuto and se_all are passed through unchanged.
                             temp_coord2(CurrentIndex) = val_p_int_ang3(dati_x1(CurrentIndex) * rs, dati_x2(CurrentIndex) * rs, dati_x3(CurrentIndex) * rs, dati_y1(CurrentIndex) * rs, dati_y2(CurrentIndex) * rs, dati_y3(CurrentIndex) * rs, se_premuto, se_all, dati_raggio * rs)
                         Next
@@ -124,7 +124,7 @@ Module vecchie
                 MainForm.inizio.Text = ""
 
                 MainForm.AcceptButton = MainForm.OkButton
-                ' The button's vertical position is 700 scaled by RecordHeader.
+                ' The button's vertical position is 700 scaled by HeightScale.
                 MainForm.OkButton.Top = 700 * HeightScale
                 MainForm.OkButton.Visible = True
                 sotto_es = 2
