@@ -234,7 +234,7 @@ Public Class MainForm
     End Sub
 
     Private Sub PrintDocument1_PrintPage(sender As Object, e As Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
-        ' The page content depends on n_intervento: -7 draws the image of PanelSlots(1) at the
+        ' The page content depends on n_intervento: -7 draws the image of pt(1) at the
         ' top-left corner, -2 draws the text of rtb in black, and any other value gives a blank
         ' page. HasMorePages is never set, so one page is printed.
         If variabili_public.n_intervento = -7 Then

@@ -55,7 +55,7 @@ Module att_risp
 
     ''' <summary>
     ''' Places shape panels into slots. In state 1 it captures the arguments and the current
-    ''' PanelSlots and ShapeSlots collections. In state 2 it checks the pick and, when the pick is
+    ''' pt and ShapeSlots collections. In state 2 it checks the pick and, when the pick is
     ''' right, centres the chosen panel on slot dove.
     ''' </summary>
     Sub att_risposta_mult_im(g, dove, scroll, av)
@@ -65,7 +65,7 @@ Module att_risp
                 qb = g
                 qc = scroll
                 qd = dove
-                ' PanelSlots and ShapeSlots are captured at the first call, so later calls work on
+                ' pt and ShapeSlots are captured at the first call, so later calls work on
                 ' the same collections even if the module-level names change in between.
                 qe = pt
                 qf = ShapeSlots
@@ -159,7 +159,7 @@ Module att_risp
     End Sub
 
     ''' <summary>
-    ''' Same flow as the cell check, but it applies to FirstLabelSlots, listens for kind "l1" and
+    ''' Same flow as the cell check, but it applies to l1_t, listens for kind "l1" and
     ''' keeps its state in qk, ql and qm.
     ''' </summary>
     Sub att_risposte_l1(g, scroll)

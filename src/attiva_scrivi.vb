@@ -13,7 +13,7 @@ Module attiva_scrivi
 
     ''' <summary>
     ''' Wraps the single expected answer, cell index, trailing text and placeholder count into
-    ''' one-element arrays, so one TextSlots cell is driven by the general table routine with the
+    ''' one-element arrays, so one ResultTable cell is driven by the general table routine with the
     ''' same keystroke rules.
     ''' </summary>
     Public Sub att_scrivi_etich_mezzo_t_5(ByVal dato, ByVal indice, ByVal dato_succ, ByVal n_punt, ByVal scroll)

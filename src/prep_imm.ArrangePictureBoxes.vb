@@ -1,7 +1,7 @@
 #Disable Warning IDE1006
 Partial Friend Module prep_imm
     ''' <summary>
-    ''' Places a group of slots from PanelSlots after those already visible, then sets each one's
+    ''' Places a group of slots from pt after those already visible, then sets each one's
     ''' left, bottom, border, image, scale and visibility. Each of y, bordo, imm, coeff and vis is
     ''' per item when its upper bound matches x's; otherwise its element 0 applies to every slot.
     ''' </summary>

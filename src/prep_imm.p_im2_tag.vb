@@ -1,7 +1,7 @@
 Partial Module prep_imm
 
     ''' <summary>
-    ''' Places a block of pictures from the shared PanelSlots pool. It counts the slots already
+    ''' Places a block of pictures from the shared pt pool. It counts the slots already
     ''' tagged "attiva", claims the next UBound(x)+1 slots and fills them from the parallel arrays
     ''' x, y, bordo, imm and coeff. Positions and sizes are scaled by rs across and
     ''' HeightScale down. Each slot is first auto-sized to read its image's own size, then resized

@@ -1,7 +1,7 @@
 Partial Module prep_imm
 
     ''' <summary>
-    ''' Lays out a run of picture slots from the global PanelSlots array on the exercise screen. It
+    ''' Lays out a run of picture slots from the global pt array on the exercise screen. It
     ''' counts the visible slots among 1 to 170 and starts filling at the next index, so already
     ''' visible slots must be a contiguous block starting at 1. It fills one slot per element of x.
     ''' For every other property list, an upper bound equal to x's means one value per slot; any

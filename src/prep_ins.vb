@@ -23,7 +23,7 @@ Module prep_ins
 
     ''' <summary>
     ''' Same setup as p_2elliss, but the pictures are placed through ArrangeEllipses and the
-    ''' elliss_t slots are adjusted instead of LineSlots.
+    ''' elliss_t slots are adjusted instead of StripLines.
     ''' </summary>
     Sub p_2elliss_bis(x1, x2, y1, y2, alt1, alt2, larg1, larg2, color1, color2, spess)
         Dim mat_larg, mat_alt, mat_x, mat_y, mat_image, mat_sizeMode, mat_back As Object

@@ -16,24 +16,24 @@ Module prep_operaz
 
         Dim posx_l1(UBound(posx_l)), posy_l1(UBound(posy_l)), pl(UBound(posx_l)), lu(UBound(lung_l))
         ' Each line's start cell uses the same row-major formula, and the 1-based result indexes
-        ' OptionSlots directly.
+        ' op_t directly.
         For CurrentIndex = 0 To UBound(pl) : pl(CurrentIndex) = col * (posy_l(CurrentIndex) - 1) + posx_l(CurrentIndex) : Next 'casella inizio
         ' The pixel position is divided by rs horizontally and HeightScale vertically, the
         ' same factors layout code multiplies by, so ArrangeLines gets grid units.
         For CurrentIndex = 0 To UBound(pl) : posx_l1(CurrentIndex) = (op_t(pl(CurrentIndex)).Left) / rs : Next 'casella inizio in pixel
         For CurrentIndex = 0 To UBound(pl) : posy_l1(CurrentIndex) = (op_t(pl(CurrentIndex)).Top) / HeightScale : Next 'casella inizio in pixel
-        ' Every cell is taken to be as wide as OptionSlots(1); with width 40, rs 2 and
+        ' Every cell is taken to be as wide as op_t(1); with width 40, rs 2 and
         ' lung_l 3 the length is 60.
         For CurrentIndex = 0 To UBound(lu) : lu(CurrentIndex) = op_t(1).Width / rs * lung_l(CurrentIndex) : Next 'lunghezze sfondo linee in pixel
         Dim bok1 = {0} : Dim img1 = {mag_imm_picturebox(88).image}, sh_al = {3}
         ArrangeLines(sh_al, lu, posx_l1, posy_l1, img1, {PictureBoxSizeMode.StretchImage}, bok1)
 
-        ' LineSlots is 1-based: all line slots are hidden first, then only the first l_v are shown
+        ' StripLines is 1-based: all line slots are hidden first, then only the first l_v are shown
         ' and raised above the cells.
         For CurrentIndex = 0 To UBound(posx_l) : StripLines(CurrentIndex + 1).Visible = False : Next
         For CurrentIndex = 1 To l_v : StripLines(CurrentIndex).Visible = True : Next
         For CurrentIndex = 1 To l_v : StripLines(CurrentIndex).BringToFront() : Next
-        ' The cursor is sized to one cell, using OptionSlots(1) like the line lengths.
+        ' The cursor is sized to one cell, using op_t(1) like the line lengths.
         With My.Forms.MainForm.curs
             .Width = op_t(1).Width : .Height = op_t(1).Height : .BackColor = Color.Cyan
             .BringToFront()

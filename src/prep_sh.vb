@@ -133,7 +133,7 @@ Module prep_sh
     End Sub
 
     ''' <summary>
-    ''' Places controls the same way as ArrangeEllipses but on SecondPanelSlots. Free slots are
+    ''' Places controls the same way as ArrangeEllipses but on p2_t. Free slots are
     ''' found by Visible over slots 1 to 10, and each array is either per slot or shared through
     ''' element 0.
     ''' </summary>

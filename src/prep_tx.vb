@@ -10,10 +10,10 @@
 Module prep_tx
 
       ''' <summary>
-      ''' Fills the next free boxes of TextSlots, whose count loop scans indices 1 to 30. The number
-      ''' of entries in x sets how many boxes are placed. alt, larg, y, back_c, fore_c, font and
-      ''' dati are each either per-box arrays of x's length or arrays whose element 0 is applied to
-      ''' all boxes. Every argument must be an array, since UBound is called on each. Unlike most
+      ''' Fills the next free boxes of ResultTable, whose count loop scans indices 1 to 30. The
+      ''' number of entries in x sets how many boxes are placed. alt, larg, y, back_c, fore_c, font
+      ''' and dati are each either per-box arrays of x's length or arrays whose element 0 is applied
+      ''' to all boxes. Every argument must be an array, since UBound is called on each. Unlike most
       ''' sibling routines, this one also enables the boxes, brings them to the front and makes them
       ''' multiline.
       ''' </summary>
@@ -142,7 +142,7 @@ Module prep_tx
                   Next
             End If
             ' Showing the run is also the bookkeeping step: these boxes now count as visible, so
-            ' the next call on TextSlots starts after them. Boxes hidden by other code free their
+            ' the next call on ResultTable starts after them. Boxes hidden by other code free their
             ' slots for that count.
             For CurrentIndex = p To u
                   ResultTable(CurrentIndex).Visible = True
@@ -608,7 +608,7 @@ Module prep_tx
       End Sub
 
       ''' <summary>
-      ''' Variant for TextSlotGroup7, scanning 40 slots. Unlike the group 4 routine, it leaves
+      ''' Variant for Table7Cells, scanning 40 slots. Unlike the group 4 routine, it leaves
       ''' AutoSize and Enabled alone and only shows the run and makes it multiline.
       ''' </summary>
       Sub PrepareLabels7(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal back_c, ByVal fore_c, ByVal font)
@@ -714,7 +714,7 @@ Module prep_tx
             Next
       End Sub
       ''' <summary>
-      ''' Variant for TextSlotGroup8 with ten slots. It has the same finishing steps as the group 5
+      ''' Variant for t8_t with ten slots. It has the same finishing steps as the group 5
       ''' and group 6 routines: the run becomes visible and multiline, and Enabled is untouched.
       ''' </summary>
       Sub p_t8(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal back_c, ByVal fore_c, ByVal font)

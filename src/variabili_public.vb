@@ -17,7 +17,7 @@ Module variabili_public
     ''' </summary>
     ''' <summary>
     ''' Each array is sized by its upper bound, so Cells(80) holds 81 slots, indexed 0 to 80. The As
-    ''' Object clause types every array listed before it; the arrays after LabelControls have no As
+    ''' Object clause types every array listed before it; the arrays after l3_t have no As
     ''' clause and default to Object.
     ''' </summary>
     Public Cells(80), LabelSlots(70), l1_t(50), Line2Cells(90), op_t(100) As Object, l3_t(1000) As Label, pt(170), FirstPanelSlots(10), p2_t(10), p3_t(50), ResultTable(30), TextSlotGroup1(10), TextSlotGroup2(20), TextSlotGroup3(20), TextSlotGroup4(40), TextSlotGroup5(10), TextSlotGroup6(10), Table7Cells(40), t8_t(10), PatternSlots(10), StripLines(30), elliss_t(10)
