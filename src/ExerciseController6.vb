@@ -22,9 +22,9 @@ Module ExerciseController6
                     ' never parsed.
                     Dim num0 As Object = New String() {"24,68", "46,82", "68,24", "82,46", "28,46"}
                     Dim l_num0 As Object = New String() {"20+4+0,6+0,08", "40+6+0,8+0,02", "60+8+0,2+0,04", "80+2+0,4+0,06", "20+8+0,4+0,06"}
-                    ' l_num1 is l_num0 shuffled for display. The ActivateAxis array below must
-                    ' list the same indices plus one (here 1,4,2,0,3 gives 2,5,3,1,4), so change
-                    ' both together.
+                    ' l_num1 is l_num0 shuffled for display. The HandleLevelTwoEvent array below
+                    ' must list the same indices plus one (here 1,4,2,0,3 gives 2,5,3,1,4), so
+                    ' change both together.
                     Dim l_num1 As Object = New Object() {l_num0(1), l_num0(4), l_num0(2), l_num0(0), l_num0(3)}
                     Dim c_car_le As System.Drawing.Color() = {Color.Yellow}
                     Dim c_bordo_le As System.Drawing.Color() = {Color.Magenta}

@@ -2,7 +2,7 @@
 ''' Lays out the next free answer boxes in Cells and shows them. ApplyControlLayout counts the
 ''' visible boxes among 1 to 80, takes the block that follows them, and fills it from parallel
 ''' arrays. Heights and tops are scaled by HeightScale, and widths and lefts by rs.
-''' ApplyLayoutDefaults supplies one bold Arial font and a dark grey background, then delegates.
+''' PrepareChoices supplies one bold Arial font and a dark grey background, then delegates.
 ''' </summary>
 Module prep_cb
     'prepara la combinazione A-B e D, E-C con le relative caselline o comandi

@@ -102,14 +102,14 @@ Partial Module prep_imm
     End Sub
 
     ''' <summary>
-    ''' Same layout as ApplyImageLayout, but sets no image and assigns BackColor from back_color
+    ''' Same layout as p_im, but sets no image and assigns BackColor from back_color
     ''' with the same one-per-slot or shared rule. BackColor is not reset to transparent.
     ''' </summary>
     Public Sub p_im_bis(ByVal alt, ByVal larg, ByVal x, ByVal y, ByVal adatt, ByVal bordo, ByVal back_color)
         Dim ic, fi, i As Object
         Dim j As Object
         j = 0
-        ' The visible-slot count here scans slots 1 to 170, as in ApplyImageLayout.
+        ' The visible-slot count here scans slots 1 to 170, as in p_im.
         For i = 1 To 170 Step 1
             If (variabili_public.pt(i).visible = True) Then
                 j = j + 1

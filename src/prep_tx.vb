@@ -391,8 +391,8 @@ Module prep_tx
       End Sub
 
       ''' <summary>
-      ''' Variant for TextSlotGroup2 (slots 1 to 20), which ArrangeTwentyTextBoxesFromSingleFont
-      ''' targets. It shows and enables the run but leaves Multiline and stacking order unchanged.
+      ''' Variant for TextSlotGroup2 (slots 1 to 20), which p_t2_7 targets. It shows and enables the
+      ''' run but leaves Multiline and stacking order unchanged.
       ''' </summary>
       Sub ArrangeTwentyTextBoxes(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal back_c, ByVal fore_c, ByVal font)
 
@@ -820,7 +820,7 @@ Module prep_tx
       End Sub
 
       ''' <summary>
-      ''' Single-size form of ArrangeThirtyTextBoxes. Its argument order (alt, larg, x, y, dati,
+      ''' Single-size form of PrepareTable. Its argument order (alt, larg, x, y, dati,
       ''' car, back_c) differs from the target's, and the call below reorders them. alt, larg, x, y,
       ''' dati and back_c are passed through as received, so they must already be arrays as the
       ''' target expects, while car is a single number.
@@ -857,7 +857,7 @@ Module prep_tx
             ' upper bound therefore matches x's in the callee whenever car and x have the same
             ' length.
             Dim alty(0), largy(0), xx(0), yy(0), datix(0), fontx(UBound(car)), forey(0), back_cc(0) As Object
-            ' This loop also uses the shared CurrentIndex, and ArrangeThirtyTextBoxes resets it to
+            ' This loop also uses the shared CurrentIndex, and PrepareTable resets it to
             ' 1 before counting, so the value left here has no effect. Example: car = {10, 14}
             ' with HeightScale = 2 yields fonts of 20 and 28 points.
             For CurrentIndex = 0 To UBound(car)
@@ -876,7 +876,7 @@ Module prep_tx
       ''' <summary>
       ''' Builds per-entry bold Arial fonts from car as the thirty-slot font-array form does, but
       ''' delegates to ArrangeTwentyTextBoxesVariantThree. The boxes therefore come from
-      ''' TextSlotGroup3, not the TextSlotGroup2 used by ArrangeTwentyTextBoxesFromSingleFont. Its
+      ''' TextSlotGroup3, not the TextSlotGroup2 used by p_t2_7. Its
       ''' argument order matches the target's, except that car replaces the fore_c and font pair.
       ''' </summary>
       Sub ArrangeTwentyTextBoxesFromFontArray(ByVal alt, ByVal larg, ByVal dati, ByVal x, ByVal y, ByVal back_c, ByVal car)
