@@ -101,7 +101,7 @@ Module ExerciseController8
                         Select Case memorizza(, , , , , , , , , , , True)
                             Case "inizio"
                                 ' The hint fixes which operation comes first: the large rooms.
-                                ' That is why t2_t(1) later holds 1600 x 7.
+                                ' That is why TextSlotGroup2(1) later holds 1600 x 7.
                                 Dim ss$ = "Scrivi nel cartellino bianco la prima operazione senza risultato e poi premi 'Invio'(calcola prima il costo delle aule grandi)."
                                 prep_cons.p_cons1(ss)
                                 ' Both factor orders are accepted, each with and without a
@@ -178,15 +178,15 @@ Module ExerciseController8
                                     StripLines(SharedIndex).visible = False
                                 Next
                                 MainForm.curs.Visible = False
-                                ' Writes the finished first operation into t2_t(1), the slot
-                                ' number passed as 1 in step 3. Steps 7 and 9 fill t2_t(2) and
-                                ' t2_t(3) the same way.
+                                ' Writes the finished first operation into TextSlotGroup2(1), the
+                                ' slot number passed as 1 in step 3. Steps 7 and 9 fill
+                                ' TextSlotGroup2(2) and TextSlotGroup2(3) the same way.
                                 TextSlotGroup2(1).Text = "1600 x 7 = 11200"
                                 Dim ss$ = "Scrivi nel secondo cartellino bianco la seconda operazione senza il risultato e poi premi 'Invio'."
                                 prep_cons.p_cons3(ss, "", 3)
                                 Dim test$() = {"1200x12", "1200x12=", "12x1200", "12x1200="}
-                                ' The second argument is the t2_t slot for this operation; step 7
-                                ' writes 1200 x 12 = 14400 into t2_t(2).
+                                ' The second argument is the TextSlotGroup2 slot for this operation;
+                                ' step 7 writes 1200 x 12 = 14400 into TextSlotGroup2(2).
                                 attiva_scrivi.att_scrivi_etich_mult_t2_3(test, 2, True)
                         End Select
 

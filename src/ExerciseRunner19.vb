@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Runs the nine exercises of this module: three word problems, each worked step by step, then
-''' matched to an empty diagram, then the diagram completed. Inside each exerciseNN, ActivityStep
+''' matched to an empty diagram, then the diagram completed. Inside each esercizioNN, ActivityStep
 ''' picks the step and sotto_es picks the sub-step.
 ''' </summary>
 Module ExerciseRunner19
@@ -35,7 +35,7 @@ Module ExerciseRunner19
                                 ' answer line completed at the end of the problem.
                                 PrepareTable({28}, {320, 320, 320, 320, 550}, test, {1, 1, 1, 1, 1}, {250, 280, 310, 340, 540}, {Color.Yellow}, test_col, test_size) 'testo
                                 ' Three blank cards, one per operation. Steps 5, 7 and 9 write the
-                                ' finished operations into t2_t(1) to t2_t(3).
+                                ' finished operations into TextSlotGroup2(1) to TextSlotGroup2(3).
                                 p_t2_7({250}, {30}, {1, 1, 1}, {419, 454, 489}, {Color.White}, {"", "", ""}, 14)
                                 ApplyDefaultLabelLayout({20}, {100}, {1, 1, 1}, {230, 400, 520}, {"Dati", "Operazioni", "Risposta"}, 10, {Color.LightCyan}) 'etichetta
                                 att_niente()
@@ -604,8 +604,8 @@ Module ExerciseRunner19
                                 test_col(0) = Color.Black
                                 test_size(0) = New Font("arial", 12 * HeightScale, FontStyle.Bold)
                                 PrepareTable({28}, {320, 320, 320, 550}, test, {1, 1, 1, 1}, {250, 280, 310, 540}, {Color.Yellow}, test_col, test_size) 'testo
-                                ' Two cards because this problem has two operations. t2_t(1) and
-                                ' t2_t(2) are filled in steps 5 and 7.
+                                ' Two cards because this problem has two operations.
+                                ' TextSlotGroup2(1) and TextSlotGroup2(2) are filled in steps 5 and 7.
                                 p_t2_7({230}, {40}, {1, 1}, {419, 464}, {Color.White}, {"", ""}, 18) 'testo
                                 ApplyDefaultLabelLayout({20}, {100}, {1, 1, 1}, {260, 400, 520}, {"Dati", "Operazioni", "Risposta"}, 10, {Color.LightCyan}) 'etichetta
                                 att_niente()
@@ -892,7 +892,7 @@ Module ExerciseRunner19
         End Select
     End Sub
     Public Sub prep_int()
-        ' Each value equals the number of ActivityStep branches in the matching exerciseNN: 10 in
+        ' Each value equals the number of ActivityStep branches in the matching esercizioNN: 10 in
         ' esercizio01, 7 in esercizio04, 8 in esercizio07 and 1 in each identify or complete
         ' exercise. Change it whenever a step is added or removed.
         eserc(1) = 10

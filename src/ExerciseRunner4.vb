@@ -36,8 +36,8 @@ Module ExerciseRunner4
                                 prep_tx.PrepareTable(rr, cc, scrittura, nn, xx, c, v, ff)
 
                                 ' These two white cards receive the first and second operation.
-                                ' Their index order (1, 2) is the one used by t2_t and by the
-                                ' second argument of att_scrivi_etich_mult_t2_3.
+                                ' Their index order (1, 2) is the one used by TextSlotGroup2 and by
+                                ' the second argument of att_scrivi_etich_mult_t2_3.
                                 cc = {230}
                                 rr = {40}
                                 nn = {1, 1}

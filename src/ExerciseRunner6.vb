@@ -1,5 +1,5 @@
 ''' <summary>
-''' Each exerciseNN routine runs one exercise as numbered steps: odd ActivityStep values are
+''' Each esercizioNN routine runs one exercise as numbered steps: odd ActivityStep values are
 ''' colouring steps and even ones are typing steps. Each routine is driven by the events read
 ''' through memorizza, with sotto_es as the sub-step inside a step.
 ''' </summary>

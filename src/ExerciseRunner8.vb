@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Runs this set of two-operation word problems. ritorno picks the exercise from esercx. Each
-''' exerciseNN walks ActivityStep 1 to 8: problem text and table, data, first operation, its grid,
+''' esercizioNN walks ActivityStep 1 to 8: problem text and table, data, first operation, its grid,
 ''' second operation, its grid, answer sentence, end. Setup in a step runs only when sotto_es is 1
 ''' and memorizza returns "inizio". Higher sotto_es values call the input wait again.
 ''' </summary>
@@ -32,7 +32,7 @@ Module ExerciseRunner8
                                         {1, 1, 1, 1}, {280, 315, 350, 540}, {Color.Yellow}, {Color.Black}, {New Font("arial", 12 * HeightScale, FontStyle.Bold)})
                                 ' Two white tags, one per operation. Steps 3 and 5 target them as
                                 ' 1 and 2, and steps 5 and 7 write the finished operations into
-                                ' t2_t(1) and t2_t(2).
+                                ' TextSlotGroup2(1) and TextSlotGroup2(2).
                                 p_t2_7({230}, {40}, {1, 1}, {419, 464}, {Color.White}, {"", ""}, 18)
 
                                 ApplyDefaultLabelLayout({20}, {100}, {1, 1, 1}, {260, 400, 520}, {"Dati", "Operazioni", "Risposta"}, 10, {Color.LightCyan})

@@ -1,7 +1,7 @@
 Module carica_p1_t
     ''' <summary>
-    ''' Fills p1_t(1) to p1_t(10) with new picture boxes on MainForm. ut_n and p1_t(n) refer to the
-    ''' same control.
+    ''' Fills FirstPanelSlots(1) to FirstPanelSlots(10) with new picture boxes on MainForm. ut_n and
+    ''' FirstPanelSlots(n) refer to the same control.
     ''' </summary>
     Public Sub carica_10picturebox1()
         Dim ut_1 As New PictureBox : MainForm.Controls.Add(ut_1) : FirstPanelSlots(1) = ut_1

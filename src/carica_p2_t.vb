@@ -1,7 +1,7 @@
 Module carica_p2_t
     ''' <summary>
-    ''' Same pattern as the p1_t pool, for p2_t(1) to p2_t(10). Each call adds ten more controls to
-    ''' MainForm, and earlier ones stay in its Controls collection.
+    ''' Same pattern as the FirstPanelSlots pool, for p2_t(1) to p2_t(10). Each call adds ten more
+    ''' controls to MainForm, and earlier ones stay in its Controls collection.
     ''' </summary>
     Public Sub carica_10picturebox2()
         Dim vast_1 As New PictureBox : MainForm.Controls.Add(vast_1) : p2_t(1) = vast_1
