@@ -88,49 +88,49 @@ Module entrata
             Case -2
                 int_ob.prep_int()
             Case -1
-                ExerciseController10.prep_int()
+                ScreenMenu.prep_int()
             Case 0
-                ExerciseFlow.prep_int()
+                ScreenStartPage.prep_int()
             Case 1
                 ArithmeticBlockExercises.prep_int()
             Case 2
-                ExerciseController.prep_int()
+                ThousandsAbacusExercises.prep_int()
             Case 3
-                ExerciseRunner.prep_int()
+                CountingByOnesTensHundredsExercises.prep_int()
             Case 4
-                ExerciseRunner2.prep_int()
+                WholeNumberDecompositionExercises.prep_int()
             Case 5
                 SetExercises.prep_int()
             Case 6
-                ExerciseRunner3.prep_int()
+                OneOrTwoOperationProblems.prep_int()
             Case 7
-                ExerciseRunner4.prep_int()
+                AddThenSubtractProblems.prep_int()
             Case 8
-                ExerciseController2.prep_int()
+                CountingBy10And11Exercises.prep_int()
             Case 9
                 MeasureExercises.prep_int()
             Case 10
-                ExerciseController3.prep_int()
+                MetreMultipleConversionExercises.prep_int()
             Case 11
-                ExerciseRunner5.prep_int()
+                TenthsAndHundredthsExercises.prep_int()
             Case 12
-                ExerciseController4.prep_int()
+                DecimalReadingWritingExercises.prep_int()
             Case 13
-                ExerciseRunner6.prep_int()
+                AddRemoveTenthsHundredthsExercises.prep_int()
             Case 14
-                ExerciseController5.prep_int()
+                DecimalAbacusExercises.prep_int()
             Case 15
-                ExerciseRunner7.prep_int()
+                LogicalConnectiveExercises.prep_int()
             Case 16
-                ExerciseRunner8.prep_int()
+                MultiplyFirstProblems.prep_int()
             Case 17
-                ExerciseFlow2.prep_int()
+                DiagramIntroductionProblems.prep_int()
             Case 18
                 TimesTableExercises.prep_int()
             Case 19
-                Exercises.prep_int()
+                PolygonExercises.prep_int()
             Case 20
-                ExerciseRunner9.prep_int()
+                QuadrilateralRecognitionExercises.prep_int()
             Case 21
                 ExerciseModule.prep_int()
             Case 22
@@ -279,7 +279,7 @@ Module entrata
     ''' screen opens only after they exist.
     ''' </summary>
     Sub partenza()
-        ' -1 selects ExerciseController10 as the first screen shown.
+        ' -1 selects ScreenMenu as the first screen shown.
         n_intervento = -1
         carica_ct.carica_80button()
         carica_lt.carica_70label()
@@ -328,49 +328,49 @@ Module entrata
             Case -2
                 int_ob.ritorno_int()
             Case -1
-                ExerciseController10.ritorno_int()
+                ScreenMenu.ritorno_int()
             Case 0
-                ExerciseFlow.ritorno_int()
+                ScreenStartPage.ritorno_int()
             Case 1
                 ArithmeticBlockExercises.ritorno_int()
             Case 2
-                ExerciseController.ritorno_int()
+                ThousandsAbacusExercises.ritorno_int()
             Case 3
-                ExerciseRunner.ritorno_int()
+                CountingByOnesTensHundredsExercises.ritorno_int()
             Case 4
-                ExerciseRunner2.ritorno_int()
+                WholeNumberDecompositionExercises.ritorno_int()
             Case 5
                 SetExercises.ritorno_int()
             Case 6
-                ExerciseRunner3.ritorno_int()
+                OneOrTwoOperationProblems.ritorno_int()
             Case 7
-                ExerciseRunner4.ritorno_int()
+                AddThenSubtractProblems.ritorno_int()
             Case 8
-                ExerciseController2.ritorno_int()
+                CountingBy10And11Exercises.ritorno_int()
             Case 9
                 MeasureExercises.ritorno_int()
             Case 10
-                ExerciseController3.ritorno_int()
+                MetreMultipleConversionExercises.ritorno_int()
             Case 11
-                ExerciseRunner5.ritorno_int()
+                TenthsAndHundredthsExercises.ritorno_int()
             Case 12
-                ExerciseController4.ritorno_int()
+                DecimalReadingWritingExercises.ritorno_int()
             Case 13
-                ExerciseRunner6.ritorno_int()
+                AddRemoveTenthsHundredthsExercises.ritorno_int()
             Case 14
-                ExerciseController5.ritorno_int()
+                DecimalAbacusExercises.ritorno_int()
             Case 15
-                ExerciseRunner7.ritorno_int()
+                LogicalConnectiveExercises.ritorno_int()
             Case 16
-                ExerciseRunner8.ritorno_int()
+                MultiplyFirstProblems.ritorno_int()
             Case 17
-                ExerciseFlow2.ritorno_int()
+                DiagramIntroductionProblems.ritorno_int()
             Case 18
                 TimesTableExercises.ritorno_int()
             Case 19
-                Exercises.ritorno_int()
+                PolygonExercises.ritorno_int()
             Case 20
-                ExerciseRunner9.ritorno_int()
+                QuadrilateralRecognitionExercises.ritorno_int()
             Case 21
                 ExerciseModule.ritorno_int()
             Case 22

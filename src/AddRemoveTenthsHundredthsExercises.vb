@@ -3,7 +3,7 @@
 ''' colouring steps and even ones are typing steps. Each routine is driven by the events read
 ''' through memorizza, with sotto_es as the sub-step inside a step.
 ''' </summary>
-Module ExerciseRunner6
+Module AddRemoveTenthsHundredthsExercises
     ''' <summary>
     ''' Adds one tenth on the tenth boards, four times. Steps 1-2, 3-4, 5-6 and 7-8 are pairs, so
     ''' eserc(1) in prep_int must stay 8.

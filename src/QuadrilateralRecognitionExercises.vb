@@ -3,7 +3,7 @@
 ''' the polygon pictures, exercise 2 has the pupil draw them on the sheet, checked by the
 ''' quadrilateral validators of prep_disegno.
 ''' </summary>
-Module ExerciseRunner9
+Module QuadrilateralRecognitionExercises
     ''' <summary>
     ''' Quadrilateral picking among the twenty polygon pictures 321 to 340, the same set as screen
     ''' 19; pictures 3, 9 and 17 are the quadrilaterals.

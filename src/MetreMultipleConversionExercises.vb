@@ -1,4 +1,4 @@
-Module ExerciseController3
+Module MetreMultipleConversionExercises
 
 
 #Region "Esercizi 1 - 12"

@@ -1,4 +1,4 @@
-Module ExerciseController4
+Module DecimalReadingWritingExercises
     ''' <summary>
     ''' Exercise 1 has four steps. The pupil counts the coloured tablets and types the value in
     ''' words; the values go no further than tenths.

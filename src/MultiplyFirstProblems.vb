@@ -4,7 +4,7 @@
 ''' second operation, its grid, answer sentence, end. Setup in a step runs only when sotto_es is 1
 ''' and memorizza returns "inizio". Higher sotto_es values call the input wait again.
 ''' </summary>
-Module ExerciseRunner8
+Module MultiplyFirstProblems
 
     ''' <summary>
     ''' Guitar problem: 7 guitars at 85 euro plus a keyboard at 160 euro, so 85 x 7 = 595, then 595

@@ -2,7 +2,7 @@
 ''' Runs the number-row exercises. prep_int sets up the sequence, and ritorno dispatches to the
 ''' exercise chosen by esercx.
 ''' </summary>
-Module ExerciseRunner
+Module CountingByOnesTensHundredsExercises
    ''' <summary>
    ''' Adding-1 exercise. Only ActivityStep 1 with sub-step 1 builds the grid; any other step falls
    ''' into an empty case.

@@ -1,4 +1,4 @@
-Module ExerciseRunner5
+Module TenthsAndHundredthsExercises
     ''' <summary>
     ''' Sheet of eight scenarios picked by ActivityStep. Within each scenario, sotto_es tracks
     ''' progress: 1 is setup on the "inizio" event, 2 handles coloring and the check, and 3 handles

@@ -1,4 +1,4 @@
-Module ExerciseRunner7
+Module LogicalConnectiveExercises
     Private Sub esercizio01()
         Select Case ActivityStep
             Case Is = 1

@@ -6,7 +6,7 @@ Imports MathExercises.prep_cons
 Imports MathExercises.spostam
 Imports MathExercises.ExercisePrep
 Imports MathExercises.attiva
-Module ExerciseController2
+Module CountingBy10And11Exercises
     ''' <summary>
     ''' Setup runs only on the first sub-step, and only when memorizza returns "inizio". Later
     ''' sub-steps call att_calc_vel2 with no arguments, so they depend on the time and answers

@@ -1,4 +1,4 @@
-Module ExerciseFlow
+Module ScreenStartPage
 #Region "ESERCITAZIONI"
     Private Sub esercizio01()
         Dim cb, gi, ev

@@ -2,7 +2,7 @@ Imports MathExercises.variabili_public
 Imports MathExercises.ExerciseEngine
 Imports MathExercises.attiva
 
-Module ExerciseRunner3
+Module OneOrTwoOperationProblems
 
     ''' <summary>
     ''' Exercise 1, a two-step problem. ActivityStep 1 draws the screen, 2 checks the data, 3 and 4

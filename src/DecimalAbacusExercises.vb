@@ -1,4 +1,4 @@
-Module ExerciseController5
+Module DecimalAbacusExercises
     Private Sub esercizio01()
         Dim c, ts, ne2, kris
         Dim txt_concl

@@ -4,7 +4,7 @@
 ''' any other result leaves the screen as it is. Higher sotto_es values make only the zero-argument
 ''' answer call.
 ''' </summary>
-Module ExerciseFlow2
+Module DiagramIntroductionProblems
 
     ''' <summary>
     ''' A single step: cell 1 starts at 500 and the pupil completes 500 x 4 = 2000, then 5000 - 2000

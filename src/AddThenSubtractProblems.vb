@@ -1,4 +1,4 @@
-Module ExerciseRunner4
+Module AddThenSubtractProblems
 
     Private Sub esercizio01()
 

@@ -1,4 +1,4 @@
-Module ExerciseController10
+Module ScreenMenu
     Public Sub prep_int()
         eserc(1) = 1
         eserc(2) = 1

@@ -1,4 +1,4 @@
-Module Exercises
+Module PolygonExercises
     ''' <summary>
     ''' Concave-angle counting on eight pictures. Each picture gets one yellow card where the pupil
     ''' types a number.

@@ -1,4 +1,4 @@
-Module ExerciseController
+Module ThousandsAbacusExercises
 
     ''' <summary>
     ''' Three steps, for a ten, a hundred and a thousand. Sub-step 1 draws the question; later
