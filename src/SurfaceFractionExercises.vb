@@ -1,4 +1,4 @@
-Module ExerciseRunner10
+Module SurfaceFractionExercises
     ''' <summary>
     ''' Multiple-choice exercise: six strips, each followed by three written answers, and one click
     ''' per strip picks an answer.

@@ -3,7 +3,7 @@
 ''' quadrilateral each step names; the validators of prep_disegno check the drawing. Exercise 1:
 ''' trapezio and parallelogramma; exercise 2: rettangolo and quadrato.
 ''' </summary>
-Module ExerciseRunner13
+Module QuadrilateralClassificationExercises
     ''' <summary>
     ''' The prompt of the step: esercx and ActivityStep pick the quadrilateral.
     ''' </summary>

@@ -1,4 +1,4 @@
-Module ExerciseRunner12
+Module CountingBy3To40Exercises
     Private Sub esercizio01()
         Select Case (ActivityStep)
             Case 1

@@ -3,7 +3,7 @@
 ''' twelve choices, and exercises 4 to 9 ask two questions with six choices. ritorno picks the
 ''' exercise from esercx, and prep_int decides which exercises are in play.
 ''' </summary>
-Module ExerciseModule3
+Module SubtractionMeaningProblems
 
     ''' <summary>
     ''' The screen is built only on sub-step 1 of step 1. Later sub-steps only re-apply the same

@@ -1,4 +1,4 @@
-Module ExerciseRunner11
+Module OperationChoiceDiagramProblems
     ''' <summary>
     ''' Operation-choice exercise over eight problems, one per ActivityStep. Each step shows one
     ''' problem and five operation buttons, then waits for the pupil's click.

@@ -1,4 +1,4 @@
-Module ExerciseModule4
+Module BarChartDrawingExercises
 
     Private Sub esercizio01()
         ' Step 1 shows the problem and draws the empty chart. Step 2 asks for the first column.

@@ -3,7 +3,7 @@
 ''' Exercises 4 to 8 build a chart one column per ActivityStep. Work is done on sub-step 1, and
 ''' later sub-steps call the step's handler with zeros or no arguments.
 ''' </summary>
-Module ExerciseLesson
+Module BarChartReadingExercises
 
     Private Sub esercizio01()
         Dim numi, tips, lx, ly, r_x, r_y, font_la, spessore, colore_la, colore_car

@@ -1,4 +1,4 @@
-Module ExerciseModule
+Module DecimalCountingExercises
     ''' <summary>
     ''' Exercise 1 adds one hundredth each step. The table is built only on step 1, sub-step 1, and
     ''' only when memorizza returns "inizio". In any other state the screen is left as it is.

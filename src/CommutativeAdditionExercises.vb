@@ -1,4 +1,4 @@
-Module ExerciseSession
+Module CommutativeAdditionExercises
 
     ''' <summary>
     ''' A yes/no exercise: the eight sums are laid out through ApplyCompactLabelLayout, and the

@@ -2,7 +2,7 @@
 ''' Each esercizioNN routine holds one exercise. ritorno picks the routine by esercx, and each
 ''' routine branches on ActivityStep and then on sotto_es.
 ''' </summary>
-Module ExerciseController7
+Module DecimalAdditionExercises
     Private Sub esercizio01()
         ' Exercises 1 to 5 use two steps. Step 1 draws the sum and the first addend and calls
         ' att_niente. Step 2 starts att_operaz_2 for the second addend and the result.

@@ -1,4 +1,4 @@
-Module Exercises2
+Module InvariantPropertyExercises
 
 #Region "PROCEDURA INIZIO"
     'Viene avviata quando si clicca il bottone  corrispondente  del livello-intermedio attivato nella pagina  UNO

@@ -2,7 +2,7 @@
 ''' Drives four word problems one step at a time. esercx picks the problem, ActivityStep picks its
 ''' step, and sotto_es tells the first sub-step of a step from later ones.
 ''' </summary>
-Module ExerciseController8
+Module ThreeOperationProblems
 
     ''' <summary>
     ''' Ten steps: show the problem, enter the data, then write and work 1600 x 7, 1200 x 12 and

@@ -1,4 +1,4 @@
-Module ExerciseRunner14
+Module CountingBy35To240Exercises
 
     Private Sub esercizio01()
         If ActivityStep = 1 Then

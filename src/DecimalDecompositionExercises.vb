@@ -1,4 +1,4 @@
-Module ExerciseController6
+Module DecimalDecompositionExercises
     Private Sub esercizio01()
         If ActivityStep = 1 Then
             If sotto_es = 1 Then

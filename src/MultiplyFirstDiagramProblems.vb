@@ -1,4 +1,4 @@
-Module ExerciseModule2
+Module MultiplyFirstDiagramProblems
 
 
     Private Sub esercizio01()

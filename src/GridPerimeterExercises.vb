@@ -3,7 +3,7 @@
 ''' square, a rectangle and an equilateral triangle. Each call to ritorno runs exactly one branch,
 ''' chosen by the current values of esercx, ActivityStep and sotto_es.
 ''' </summary>
-Module ExerciseFlow3
+Module GridPerimeterExercises
     ''' <summary>
     ''' Triangle ABC. Step 1 draws the figure and the tags. Steps 2 to 4 ask for AB (11), BC (11)
     ''' and AC (10). Step 5 asks for the perimeter (32).
