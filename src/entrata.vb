@@ -176,41 +176,41 @@ Module entrata
             Case 42
                 SubtractionExercises.prep_int()
             Case 43
-                ExerciseRunner15.prep_int()
+                ComplementaryFractionExercises.prep_int()
             Case 44
                 FractionExercises.prep_int()
             Case 45
                 FlowchartExercises.prep_int()
             Case 46
-                ExerciseRunner16.prep_int()
+                GrossNetWeightProblems.prep_int()
             Case 47
-                ExerciseSet.prep_int()
+                IntermediateUnknownEuroAndLitreProblems.prep_int()
             Case 48
-                Exercises3.prep_int()
+                TimesTableOf8And9Exercises.prep_int()
             Case 49
-                ExerciseFlow4.prep_int()
+                AngleClassificationExercises.prep_int()
             Case 50
-                ExerciseHandler.prep_int()
+                MetreSubmultipleExercises.prep_int()
             Case 51
-                MathExerciseRunner.prep_int()
+                MultiplicationArrayExercises.prep_int()
             Case 52
-                ExerciseRunner17.prep_int()
+                MultiplicationPropertyExercises.prep_int()
             Case 53
                 DecimalMultiplicationExercises.prep_int()
             Case 54
-                ExerciseRunner18.prep_int()
+                DecimalMultiplicationWithZerosExercises.prep_int()
             Case 55
-                ExerciseController9.prep_int()
+                ProbabilityExercises.prep_int()
             Case 56
-                ExerciseRunner19.prep_int()
+                IntermediateUnknownCountingProblems.prep_int()
             Case 57
-                ExerciseRunner20.prep_int()
+                CostProfitRevenueProblems.prep_int()
             Case 58
-                ExerciseModule5.prep_int()
+                TimesTableOf6To9Exercises.prep_int()
             Case 59
                 MetricConversionExercises.prep_int()
             Case 60
-                ExerciseRunner21.prep_int()
+                WeightUnitExercises.prep_int()
         End Select
     End Sub
     ''' <summary>
@@ -416,41 +416,41 @@ Module entrata
             Case 42
                 SubtractionExercises.ritorno_int()
             Case 43
-                ExerciseRunner15.ritorno_int()
+                ComplementaryFractionExercises.ritorno_int()
             Case 44
                 FractionExercises.ritorno_int()
             Case 45
                 FlowchartExercises.ritorno_int()
             Case 46
-                ExerciseRunner16.ritorno_int()
+                GrossNetWeightProblems.ritorno_int()
             Case 47
-                ExerciseSet.ritorno_int()
+                IntermediateUnknownEuroAndLitreProblems.ritorno_int()
             Case 48
-                Exercises3.ritorno_int()
+                TimesTableOf8And9Exercises.ritorno_int()
             Case 49
-                ExerciseFlow4.ritorno_int()
+                AngleClassificationExercises.ritorno_int()
             Case 50
-                ExerciseHandler.ritorno_int()
+                MetreSubmultipleExercises.ritorno_int()
             Case 51
-                MathExerciseRunner.ritorno_int()
+                MultiplicationArrayExercises.ritorno_int()
             Case 52
-                ExerciseRunner17.ritorno_int()
+                MultiplicationPropertyExercises.ritorno_int()
             Case 53
                 DecimalMultiplicationExercises.ritorno_int()
             Case 54
-                ExerciseRunner18.ritorno_int()
+                DecimalMultiplicationWithZerosExercises.ritorno_int()
             Case 55
-                ExerciseController9.ritorno_int()
+                ProbabilityExercises.ritorno_int()
             Case 56
-                ExerciseRunner19.ritorno_int()
+                IntermediateUnknownCountingProblems.ritorno_int()
             Case 57
-                ExerciseRunner20.ritorno_int()
+                CostProfitRevenueProblems.ritorno_int()
             Case 58
-                ExerciseModule5.ritorno_int()
+                TimesTableOf6To9Exercises.ritorno_int()
             Case 59
                 MetricConversionExercises.ritorno_int()
             Case 60
-                ExerciseRunner21.ritorno_int()
+                WeightUnitExercises.ritorno_int()
         End Select
     End Sub
 End Module

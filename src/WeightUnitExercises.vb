@@ -1,4 +1,4 @@
-Module ExerciseRunner21
+Module WeightUnitExercises
     Private Sub esercizio01()
         ' Only ActivityStep 1 builds anything. At sotto_es 1 the cards are laid out, and later
         ' sub-steps call HandleLevelTwoEvent with 0 instead of an order list. Any other

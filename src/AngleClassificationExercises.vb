@@ -1,4 +1,4 @@
-Module ExerciseFlow4
+Module AngleClassificationExercises
 
 #Region "Esercizi"
     Private Sub esercizio01()

@@ -2,7 +2,7 @@
 ''' Seven profit, cost and revenue exercises. ritorno picks the exercise by esercx, and each
 ''' esercizioNN picks its screen by ActivityStep and sotto_es.
 ''' </summary>
-Module ExerciseRunner20
+Module CostProfitRevenueProblems
     Private Sub esercizio01()
         Select Case ActivityStep
             Case 1

@@ -1,4 +1,4 @@
-Module ExerciseRunner18
+Module DecimalMultiplicationWithZerosExercises
 
     Private Sub esercizio01()
 

@@ -2,7 +2,7 @@
 ''' Runs the six two-step weight problems. Each esercizioNN dispatches on ActivityStep (one screen
 ''' step) and then sotto_es (the pass within that step).
 ''' </summary>
-Module ExerciseRunner16
+Module GrossNetWeightProblems
     ''' <summary>
     ''' Problem 71. The first operation converts 30 hg to 3 kg, dividing by 10 because 1 kg = 10 hg.
     ''' The second adds that 3 kg to 25 kg, giving 28 kg. It has six steps: setup, two operations,

@@ -3,7 +3,7 @@
 ''' sotto_es from variabili_public. When sotto_es = 1 it builds the screen once; higher values only
 ''' call the activation routine again.
 ''' </summary>
-Module ExerciseHandler
+Module MetreSubmultipleExercises
 
 #Region "inizio"
     Private Sub esercizio01()

@@ -1,4 +1,4 @@
-Module ExerciseRunner15
+Module ComplementaryFractionExercises
     ''' <summary>
     ''' Steps 1 to 4 each show a circle with some sectors coloured, and the pupil picks the
     ''' uncoloured fraction from three choices.

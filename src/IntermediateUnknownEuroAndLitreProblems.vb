@@ -1,4 +1,4 @@
-Module ExerciseSet
+Module IntermediateUnknownEuroAndLitreProblems
     Private Sub esercizio01()
         ' Problem 77 is solved in seven steps: show the problem, enter the data, enter three
         ' operations, then complete the answer sentence. Each step builds its screen only when

@@ -2,7 +2,7 @@
 ''' Screens of unit INT 1.3. ritorno picks esercizioNN from esercx. Inside each one, ActivityStep
 ''' selects the step, and sotto_es chooses between building the screen (1) and checking (above 1).
 ''' </summary>
-Module ExerciseRunner17
+Module MultiplicationPropertyExercises
     ' Screen data shared by the exercises below: each one sets them before handing them to the
     ' layout routines, so they hold texts, arrays, fonts or colours as each call needs.
     Private testo_7, tab_t_3, cart_par_txt0, cart_par_gruppo, h_b, v_b, listanumscelte, posxlista, posylista,

@@ -3,7 +3,7 @@
 ''' exercise) and sotto_es (which pass through that screen). Setup work runs only when sotto_es is
 ''' 1. Later passes only forward to the active widget.
 ''' </summary>
-Module ExerciseController9
+Module ProbabilityExercises
     ''' <summary>
     ''' Four rounds of three steps over the same ten cards. Steps 1, 4, 7 and 10 deal, steps 2, 5, 8
     ''' and 11 ask a question, and steps 3, 6, 9 and 12 turn the cards over. The step count of 12

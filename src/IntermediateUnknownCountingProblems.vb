@@ -3,7 +3,7 @@
 ''' matched to an empty diagram, then the diagram completed. Inside each esercizioNN, ActivityStep
 ''' picks the step and sotto_es picks the sub-step.
 ''' </summary>
-Module ExerciseRunner19
+Module IntermediateUnknownCountingProblems
     Private Sub esercizio01()
         Select Case ActivityStep
             Case 1 'diagrammi

@@ -1,4 +1,4 @@
-Module Exercises3
+Module TimesTableOf8And9Exercises
 
     ''' <summary>
     ''' Exercise 1: the 8 table in order within 20 seconds. Only ActivityStep 1 is handled; any

@@ -1,4 +1,4 @@
-Module ExerciseModule5
+Module TimesTableOf6To9Exercises
 
     ''' <summary>
     ''' Runs the 6-times drill; only step 1, sub-step 1 builds the screen, and only when memorizza
