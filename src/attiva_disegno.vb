@@ -332,8 +332,9 @@ Module attiva_disegno
 
                         ' Cursor.Position is in screen coordinates, so it is converted to the
                         ' panel's client coordinates here.
-                        xxx = MainForm.p.PointToClient(pos).X
-                        yyy = MainForm.p.PointToClient(pos).Y
+                        pos = MainForm.p.PointToClient(pos)
+                        xxx = pos.X
+                        yyy = pos.Y
 
                         d0 = 0 + i - 2
                         d1 = 1 + i - 2
