@@ -30,7 +30,7 @@ Module ExercisePrep
         Pos_x = {180, 70, 70}
         Pos_y = {100, 150, 170}
         dati = {"Tatiera a video", "Cronometro", "0.0"}
-        font_piccolo = {New Font("arial", variabili_public.HeightScale * 8, FontStyle.Bold), "arial", variabili_public.HeightScale * 10, FontStyle.Bold, "arial", variabili_public.HeightScale * 24, FontStyle.Bold}
+        font_piccolo = {New Font("arial", variabili_public.HeightScale * 8, FontStyle.Bold), New Font("arial", variabili_public.HeightScale * 10, FontStyle.Bold), New Font("arial", variabili_public.HeightScale * 24, FontStyle.Bold)}
         prof_rilievo = {2}
         d_rilievo = {1}
         col_sfondo = {Color.DarkGray, Color.DarkGray, Color.White}

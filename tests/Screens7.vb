@@ -138,6 +138,7 @@ Public Class Screens7Tests
                            FormThread.Apri(28)
                            Inizio()
                            Assert.Equal("40", Line2Cells(3).Text)
+                           Assert.Equal(CSng(HeightScale * 24), Line2Cells(3).Font.Size)
                            Scrivi(ResultTable(2), "5")
                            Assert.Equal("Sbagliato", F.esatt.Text)
                            Dim serie = {"169", "178", "187", "196", "205", "214", "223", "232", "241"}
