@@ -22,17 +22,17 @@ Partial Friend Module prep_imm
         If UBound(y) <> UBound(x) Then For k = i To o : pt(k).Top = y(0) * HeightScale : Next k
         If UBound(bordo) = UBound(x) Then For k = i To o : pt(k).BorderStyle = bordo(k - i) : Next k
         If UBound(bordo) <> UBound(x) Then For k = i To o : pt(k).BorderStyle = bordo(0) : Next k
-        ' AutoSize makes the image assignment below give each slot its image's own pixel size,
-        ' which is read back into tabx and taby.
+        ' AutoSize makes the image assignment below give each slot its image's own pixel size as
+        ' PreferredSize, which is read back into tabx and taby (Mono does not resize a hidden slot).
         For k = i To o : pt(k).SizeMode = PictureBoxSizeMode.AutoSize : Next k
         If UBound(imm) = UBound(x) Then For k = i To o : pt(k).image = mag_imm_picturebox(imm(k - i)).image : Next k
         If UBound(imm) <> UBound(x) Then For k = i To o : pt(k).image = mag_imm_picturebox(imm(0)).image : Next k
         ReDim tabx(UBound(x)) : ReDim taby(UBound(x))
         For k = 0 To UBound(x)
-            tabx(k) = pt(i + k).Width
+            tabx(k) = pt(i + k).PreferredSize.Width
         Next k
         For k = 0 To UBound(x)
-            taby(k) = pt(i + k).Height
+            taby(k) = pt(i + k).PreferredSize.Height
         Next k
         ' A natural width of 50 with coeff 2 gives 100 before the display factor is applied.
         If UBound(coeff) = UBound(x) Then For k = 0 To UBound(x) : tabx(k) = tabx(k) * coeff(k) : Next k

@@ -40,8 +40,8 @@ Partial Module prep_imm
         End If
 
         For I = Q1 To Q2
-            ' AutoSize makes each box take its image's natural size, which the Width and Height
-            ' reads below pick up as the base size.
+            ' AutoSize makes each box's image's natural size its PreferredSize, which the reads
+            ' below pick up as the base size (Mono does not resize a hidden box to it).
             variabili_public.pt(I).SizeMode = PictureBoxSizeMode.AutoSize
         Next
 
@@ -60,10 +60,10 @@ Partial Module prep_imm
         ' den and q4 hold base widths and heights indexed from 0, matching x, before coeff scales
         ' them.
         For c = 0 To UBound(x)
-            den(c) = variabili_public.pt(Q1 + c).Width
+            den(c) = variabili_public.pt(Q1 + c).PreferredSize.Width
         Next
         For c = 0 To UBound(x)
-            q4(c) = variabili_public.pt(Q1 + c).Height
+            q4(c) = variabili_public.pt(Q1 + c).PreferredSize.Height
         Next
 
         If UBound(coeff) = UBound(x) Then

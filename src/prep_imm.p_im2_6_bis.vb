@@ -41,8 +41,8 @@ Partial Module prep_imm
             Next
         End If
         For item = inf To sup
-            ' AutoSize makes each slot take the natural size of its image, so the image must be
-            ' set before the width and height are read below.
+            ' AutoSize makes the natural size of its image each slot's PreferredSize, so the image
+            ' must be set before it is read below (Mono does not resize a hidden slot to it).
             pt(item).SizeMode = PictureBoxSizeMode.AutoSize
         Next
         If UBound(imm) = UBound(x) Then
@@ -58,10 +58,10 @@ Partial Module prep_imm
         ' inf.
         Dim originalwidth(UBound(x)), originalheigth(UBound(x))
         For item = 0 To UBound(x)
-            originalwidth(item) = (pt(inf + item).Width)
+            originalwidth(item) = (pt(inf + item).PreferredSize.Width)
         Next
         For item = 0 To UBound(x)
-            originalheigth(item) = (pt(inf + item).Height)
+            originalheigth(item) = (pt(inf + item).PreferredSize.Height)
         Next
         ' A natural width of 40 with coeff 0.5 becomes 20, and is then multiplied by rs
         ' when it is applied.

@@ -41,8 +41,8 @@ Partial Module prep_imm
             Next k
         End If
 
-        ' AutoSize makes Width and Height match the image's natural size, which the scaling below
-        ' reads back.
+        ' AutoSize makes the image's natural size the PreferredSize, which the scaling below reads
+        ' back (Mono does not resize a hidden slot to it).
         For k = di To j
             pt(k).SizeMode = PictureBoxSizeMode.AutoSize
         Next k
@@ -60,11 +60,11 @@ Partial Module prep_imm
         ' Example: width 40 with coeff 1.5 becomes 60, which is then multiplied by rs.
         Dim lsw(UBound(x)), lsh(UBound(x))
         For k = 0 To UBound(x)
-            lsw(k) = pt(di + k).Width
+            lsw(k) = pt(di + k).PreferredSize.Width
         Next k
 
         For k = 0 To UBound(x)
-            lsh(k) = pt(di + k).Height
+            lsh(k) = pt(di + k).PreferredSize.Height
         Next k
 
 

@@ -43,9 +43,10 @@ Partial Module prep_imm
                 pt(i).BorderStyle = bordo(0)
             Next i
         End If
-        ' Each image is assigned before the widths and heights are read below.
+        ' AutoSize makes each image's natural size the box's PreferredSize, read below as the starting
+        ' size (Mono does not resize a hidden box to it).
         For i = il To fl
-            pt(i).SizeMode = PictureBoxSizeMode.CenterImage
+            pt(i).SizeMode = PictureBoxSizeMode.AutoSize
         Next i
         If UBound(imm) = UBound(x) Then
             For i = il To fl
@@ -61,10 +62,10 @@ Partial Module prep_imm
         ReDim mioarr(UBound(x))
         ReDim miolarr(UBound(x))
         For i = 0 To UBound(x)
-            mioarr(i) = pt(il + i).Width
+            mioarr(i) = pt(il + i).PreferredSize.Width
         Next i
         For i = 0 To UBound(x)
-            miolarr(i) = pt(il + i).Height
+            miolarr(i) = pt(il + i).PreferredSize.Height
         Next i
         If UBound(coeff) = UBound(x) Then
             For i = 0 To UBound(x)

@@ -44,8 +44,8 @@ Partial Module prep_imm
             Next
         End If
         For contatore = primo To ultimo
-            ' AutoSize makes each box take the natural size of the image assigned below, which is
-            ' then read as the starting size.
+            ' AutoSize makes the natural size of the image assigned below each box's PreferredSize,
+            ' which is then read as the starting size (Mono does not resize a hidden box to it).
             p3_t(contatore).SizeMode = PictureBoxSizeMode.AutoSize
         Next
         If UBound(imm) = UBound(x) Then
@@ -64,10 +64,10 @@ Partial Module prep_imm
 
         'imposta le dimensioni x e y iniziali
         For contatore = 0 To UBound(x) Step 1
-            xl(contatore) = p3_t(primo + contatore).Width
+            xl(contatore) = p3_t(primo + contatore).PreferredSize.Width
         Next
         For contatore = 0 To UBound(x) Step 1
-            yl(contatore) = p3_t(primo + contatore).Height
+            yl(contatore) = p3_t(primo + contatore).PreferredSize.Height
         Next
 
         'imposta le dimensioni del coeff

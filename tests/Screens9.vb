@@ -242,6 +242,24 @@ Public Class Screens9Tests
     End Sub
 
     ''' <summary>
+    ''' 56, exercise 2: the four diagrams take their pictures' own size, halved, each time the
+    ''' screen is opened.
+    ''' </summary>
+    <Fact>
+    Public Sub Screen56DiagramsKeepTheirSizeWhenOpenedAgain()
+        FormThread.Run(Sub()
+                           For volta = 1 To 2
+                               FormThread.Apri(56)
+                               Inizio()
+                               Alza(F.conta_es, "OnClick", EventArgs.Empty)
+                               For k = 1 To 4
+                                   Assert.Equal(CInt(mag_imm_picturebox(11 + k).Image.Width * 0.5 * rs), pt(k).Width)
+                               Next
+                           Next
+                       End Sub)
+    End Sub
+
+    ''' <summary>
     ''' 57: after reading problem 83, selling milk bought at 0,5 euro for 0,7 euro gains 0,2 euro.
     ''' </summary>
     <Fact>
