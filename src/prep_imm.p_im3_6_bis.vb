@@ -133,6 +133,7 @@ Partial Module prep_imm
         End If
         For contatore = primo To ultimo
             p3_t(contatore).Enabled = True
+            p3_t(contatore).tag = "attiva"
         Next
         For contatore = primo To ultimo
             ' Boxes are brought forward in list order, so later boxes end up above earlier ones.
