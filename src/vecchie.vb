@@ -38,6 +38,7 @@ Module vecchie
                 conta_coll = 0
                 i = -1
                 dove_coll = -1
+                ReDim temp_coord(UBound(x1))
                 For CurrentIndex = 0 To UBound(temp_coord)
                     temp_coord(CurrentIndex) = -1
                 Next
@@ -90,8 +91,8 @@ Module vecchie
                         End If
 
                         ' For example, with six entries in x1 (UBound 5), the exercise moves on
-                        ' once four distinct sectors have been found.
-                        If conta_coll = UBound(dati_x1) - 1 Then
+                        ' once all six distinct sectors have been found.
+                        If conta_coll = UBound(dati_x1) + 1 Then
                             p_inizio(3, dati_scroll)
                         End If
                     End If
